@@ -1,0 +1,57 @@
+Partial Class FrmEntry
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents PnlTrade As System.Windows.Forms.Panel
+    Friend WithEvents pnlPreveiw As System.Windows.Forms.Panel
+    Friend WithEvents Panel84 As System.Windows.Forms.Panel
+    Friend WithEvents txtPreview As System.Windows.Forms.TextBox
+    Friend WithEvents btnPrints As System.Windows.Forms.Button
+    Friend WithEvents btnPreClose As System.Windows.Forms.Button
+    Friend WithEvents pnlReceive As System.Windows.Forms.Panel
+    Friend WithEvents txtNowM As System.Windows.Forms.TextBox
+    Friend WithEvents txtTodayM As System.Windows.Forms.TextBox
+    Friend WithEvents txtOldM As System.Windows.Forms.TextBox
+    Friend WithEvents txtTotalm As System.Windows.Forms.TextBox
+    Friend WithEvents txtInprice As System.Windows.Forms.TextBox
+    Friend WithEvents pnlProduct As System.Windows.Forms.Panel
+    Friend WithEvents Label74 As System.Windows.Forms.Label
+    Friend WithEvents Panel82 As System.Windows.Forms.Panel
+    Friend WithEvents DGProduct As System.Windows.Forms.DataGrid
+    Friend WithEvents btnPclose As System.Windows.Forms.Button
+    Friend WithEvents pnlCustomer As System.Windows.Forms.Panel
+    Friend WithEvents Label73 As System.Windows.Forms.Label
+    Friend WithEvents Panel80 As System.Windows.Forms.Panel
+    Friend WithEvents DGCustomer As System.Windows.Forms.DataGrid
+    Friend WithEvents btnCclose As System.Windows.Forms.Button
+    Friend WithEvents BtnBig As System.Windows.Forms.Button
+    Friend WithEvents DGTrade As System.Windows.Forms.DataGrid
+    Friend WithEvents dtPDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents cbStorage As System.Windows.Forms.ComboBox
+    Friend WithEvents dtODate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents cbDate As System.Windows.Forms.ComboBox
+    Friend WithEvents cbWhere As System.Windows.Forms.ComboBox
+    Friend WithEvents lblWhere As System.Windows.Forms.Label
+    Friend WithEvents txtCcode As System.Windows.Forms.TextBox
+    Friend WithEvents txtCName As System.Windows.Forms.TextBox
+    Friend WithEvents lblCname As System.Windows.Forms.Label
+    Friend WithEvents txtPCode As System.Windows.Forms.TextBox
+    Friend WithEvents txtQty As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txtPNorm As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txtPName As System.Windows.Forms.TextBox
+    Friend WithEvents lblPname As System.Windows.Forms.Label
+    Friend WithEvents DdPrice As System.Windows.Forms.DomainUpDown
+    Friend WithEvents btnPrice As System.Windows.Forms.Button
+    Friend WithEvents LabDan As System.Windows.Forms.Label
+    Friend WithEvents BtnTxtClear5 As System.Windows.Forms.Button
+    Friend WithEvents BtnTxtClear4 As System.Windows.Forms.Button
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents BtnMinus As System.Windows.Forms.Button
+    Friend WithEvents BtnPlus As System.Windows.Forms.Button
+    Friend WithEvents BtnClose As System.Windows.Forms.Button
+    Friend WithEvents BtnPrint As System.Windows.Forms.Button
+    Friend WithEvents BtnDel As System.Windows.Forms.Button
+    Friend WithEvents BtnSave As System.Windows.Forms.Button
+    Friend WithEvents BtnCustom As System.Windows.Forms.Button
+End Class

@@ -1,0 +1,62 @@
+Partial Class FrmMove
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents InputPanel1 As Microsoft.WindowsCE.Forms.InputPanel
+    Friend WithEvents pnlProductMove As System.Windows.Forms.Panel
+    Friend WithEvents Panel99 As System.Windows.Forms.Panel
+    Friend WithEvents DGProductMove As System.Windows.Forms.DataGrid
+    Friend WithEvents Label91 As System.Windows.Forms.Label
+    Friend WithEvents btnPcloseMove As System.Windows.Forms.Button
+    Friend WithEvents PnlMain As System.Windows.Forms.Panel
+    Friend WithEvents CmbInStore As System.Windows.Forms.ComboBox
+    Friend WithEvents BtnTxtClear6 As System.Windows.Forms.Button
+    Friend WithEvents Panel102 As System.Windows.Forms.Panel
+    Friend WithEvents DGMove As System.Windows.Forms.DataGrid
+    Friend WithEvents ChkMoveAutSave As System.Windows.Forms.CheckBox
+    Friend WithEvents btnMoveSave As System.Windows.Forms.Button
+    Friend WithEvents btnMoveMinus As System.Windows.Forms.Button
+    Friend WithEvents btnMovePlus As System.Windows.Forms.Button
+    Friend WithEvents txtMoveNum As System.Windows.Forms.TextBox
+    Friend WithEvents txtMoveProCode As System.Windows.Forms.TextBox
+    Friend WithEvents btnMoveProSel As System.Windows.Forms.Button
+    Friend WithEvents txtMovePro As System.Windows.Forms.TextBox
+    Friend WithEvents CmbOutStore As System.Windows.Forms.ComboBox
+    Friend WithEvents BtnClose As System.Windows.Forms.Button
+    Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem3 As System.Windows.Forms.MenuItem
+    Friend WithEvents ContextMenu1 As System.Windows.Forms.ContextMenu
+    Friend WithEvents PnlSave As System.Windows.Forms.Panel
+    Friend WithEvents PicSave As System.Windows.Forms.PictureBox
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents BtnDel As System.Windows.Forms.Button
+    Friend WithEvents PnlDel As System.Windows.Forms.Panel
+    Friend WithEvents PicDel As System.Windows.Forms.PictureBox
+    Friend WithEvents MenuItem4 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem5 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem6 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem7 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem8 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem9 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem10 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem11 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem12 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem13 As System.Windows.Forms.MenuItem
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Panel24 As System.Windows.Forms.Panel
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents Panel7 As System.Windows.Forms.Panel
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents TxtBox As System.Windows.Forms.TextBox
+    Friend WithEvents Panel8 As System.Windows.Forms.Panel
+    Friend WithEvents Panel9 As System.Windows.Forms.Panel
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+
+End Class
