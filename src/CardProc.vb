@@ -52,10 +52,10 @@ Public Class STMMsgWindow
     ''' </summary>
     Public Sub MsrOpen()
         'Card Open
-        Call CardOpen(Me.Hwnd)
+        Call modSTMCardReader.CardOpen(Me.Hwnd)
     End Sub
     Public Sub MsrClose()
-        Call CardClose()
+        Call modSTMCardReader.CardClose()
     End Sub
 
     Protected Overrides Sub WndProc(ByRef m As Microsoft.WindowsCE.Forms.Message)

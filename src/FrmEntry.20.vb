@@ -4,26 +4,6 @@ Imports System.Runtime.InteropServices
 Partial Public Class FrmEntry
     Inherits System.Windows.Forms.Form
 
-    <DllImport("Porti_IrDA.dll", EntryPoint:="InitPrinter")> _
-    Public Shared Function InitPrinter(ByVal sPortName As String, ByVal BaudRate As Integer, ByVal Protocol As Boolean) As Integer
-    End Function
-
-    <DllImport("Porti_IrDA.dll", EntryPoint:="ControlCommand")> _
-    Public Shared Function ControlCommand(ByVal Cmd() As Byte, ByVal Length As Integer) As Integer
-    End Function
-
-    <DllImport("Porti_IrDA.dll", EntryPoint:="SaveSpool")> _
-    Public Shared Function SaveSpool(ByVal strData As String, ByVal FontValue As Integer, ByVal Emphasis As Boolean) As Integer
-    End Function
-
-    <DllImport("Porti_IrDA.dll", EntryPoint:="PrintSpool")> _
-    Public Shared Function PrintSpool(ByVal Delete_Spool As Boolean) As Integer
-    End Function
-
-    <DllImport("Porti_IrDA.dll", EntryPoint:="ClosePrinter")> _
-    Public Shared Function ClosePrinter() As Boolean
-    End Function
-
     Private Sub Woosim_PrintBig()
         Dim dNowMisu, dNowMisu2, dMisuOld, dNowIpgum, dNowOldMisu, dTotOldMisu As Double
         Dim nSBarComPort As Integer

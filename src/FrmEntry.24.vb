@@ -4,14 +4,6 @@ Imports System.Data.SqlServerCe
 Partial Public Class FrmEntry
     Inherits System.Windows.Forms.Form
 
-#Region "WoosimPrint"
-    Public Declare Function InitPrinter Lib "Porti_IrDA.dll" (ByVal sPortName As String, ByVal BaudRate As Integer, ByVal Protocol As Boolean) As Integer
-    Public Declare Function ControlCommand Lib "Porti_IrDA.dll" (ByVal Cmd As Byte(), ByVal Length As Integer) As Integer
-    Public Declare Function SaveSpool Lib "Porti_IrDA.dll" (ByVal strData As String, ByVal FontValue As Integer, ByVal Emphasis As Boolean) As Integer
-    Public Declare Function PrintSpool Lib "Porti_IrDA.dll" (ByVal Delete_Spool As Boolean) As Integer
-    Public Declare Function ClosePrinter Lib "Porti_IrDA.dll" () As Boolean
-#End Region
-
     Private Sub Woosim_Print()
         Dim o_Recv1 As SqlCeDataReader = Nothing
         Dim nRecvAmt As Double, nTotReVal As Double, nYetAmt As Double, nUnCollect As Double

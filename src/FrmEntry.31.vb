@@ -464,6 +464,36 @@ Partial Public Class FrmEntry
         End Try
 	End Sub
     ''' <summary>
+    ''' Prints the slip of printer option 3 (BP45, small letters) on the Bluebird printer: the
+    ''' lines of its preview, Print_Preview1300_Big, bold by OPT_PrtBold.
+    ''' </summary>
+    Private Sub Blue_Print1300_Big()
+        Dim Printer As New Bluebird.BIP.Printer.Printer
+        Dim BoldFlag As Long = IIf(OPT_PrtBold = "True", 1, 0)
+
+        Print_Preview1300_Big()
+        Try
+            If Not Printer.Open(0) Then
+                MessageBox.Show("Open Error")
+                Exit Sub
+            End If
+            Printer.SetDensity(4)
+            Printer.SetLineSpacing(24)
+            Printer.RegisterFontType(2)
+            For Each sLine As String In txtPreview.Lines
+                Printer.PrintText(sLine & vbCrLf, BoldFlag)
+            Next
+            For i As Integer = 0 To Val(OPT_PrtBlank)
+                Printer.PrintText(vbCrLf, 0)
+            Next
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+        Finally
+            Printer.WaitUntilPrintEnd()
+            Printer.Close()
+        End Try
+    End Sub
+    ''' <summary>
     ''' Appends one line plus a line break at the end of the preview text.
     ''' </summary>
     Private Sub AddLog(ByVal sLog As String)

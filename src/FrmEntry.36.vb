@@ -3,7 +3,6 @@ Imports M3PosDllNet
 Imports PrinterDLL_Net.dllPrinter
 Imports System.IO ' FileStream function
 Imports System.Text ' Encoding function
-Imports System.String
 Imports System.Data.SqlClient
 
 Imports System.Data.SqlServerCe

@@ -110,7 +110,7 @@ Partial Public Class FrmEntry
                 srt = 0
             End If
 
-            With PrinterControl
+            With New PrinterControl
                 .PrinterOpen()
                 .PrinterSetBarCodeHeight(50)
                 .PrinterSetBarCodeWidth(2211)
@@ -182,7 +182,7 @@ Partial Public Class FrmEntry
                 k = k + h
                 gm = gm + g + h '20180920
 
-                With PrinterControl
+                With New PrinterControl
                     ' The date is followed by the payment right-aligned in COL_순번2 (16) characters
                     ' and the discount in 13. Changing either width shifts the columns against the
                     ' heading line above.
@@ -192,7 +192,7 @@ Partial Public Class FrmEntry
 
             Next
 
-            With PrinterControl
+            With New PrinterControl
                 .PrinterPrint("------------------------------------------" & vbCrLf)
                 .PrinterSetFontSize(2004, 2000)
                 .PrinterPrint("합계: " & Format(gm - k, "#,##0.###").PadLeft(15) & vbCrLf)
@@ -249,7 +249,7 @@ Partial Public Class FrmEntry
                     b = NowInputPrice2(txtCcode.Text, sNowInputPrice, sSkipInput)
                 End If
 
-                With PrinterControl
+                With New PrinterControl
                     .PrinterPrint("------------------------------------------" & vbCrLf)
                     .PrinterPrint("    입금액: " & Format(b, "#,##0.###").PadLeft(30) & vbCrLf) '20170306
                     '20180920 영수증에서 잔액표시할때는 부가세 포함해야함 다른 입금관련 잔액표시는 부가세 포함안되어 있음
@@ -275,14 +275,14 @@ Partial Public Class FrmEntry
             ' non-empty.
             If PrintMemo_Opt <> "" Then
 
-                With PrinterControl
+                With New PrinterControl
                     .PrinterPrint("==========================================" & vbCrLf)
                     .PrinterPrint(PrintMemo_Opt & vbCrLf) '비고사항 출력 2020.07.20.
                 End With
 
             End If
 
-            With PrinterControl
+            With New PrinterControl
                 .PrinterPrint("==========================================" & vbCrLf)
                 .PrinterPrint("" & vbCrLf)
                 .PrinterSetFontSize(2004, 2000)

@@ -30,7 +30,7 @@ Public Class FrmMain2
                 FrmCreditCard.g_sCardNum2 = SzSeparate(0).ToString
                 FrmCreditCard.g_sCardNum = SzSeparate(0).ToString
                 FrmCreditCard.g_sTermAll = SzSeparate(1).ToString
-                FrmCreditCard.g_sTerm = Left(FrmCreditCard.g_sTermAll, 4)
+                FrmCreditCard.g_sTerm = Strings.Left(FrmCreditCard.g_sTermAll, 4)
                 FrmCreditCard.SetText(FrmCreditCard.g_sCardNum)
             End If
         End If

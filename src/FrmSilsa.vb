@@ -848,7 +848,7 @@ ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtStorePro.KeyPress
                 prt2_char = 0
             End If
 
-            With PrinterControl
+            With New PrinterControl
                 .PrinterOpen()
                 .PrinterSetBarCodeHeight(50) '바코드 높이
                 .PrinterSetBarCodeWidth(2211) '바코드 넓이
@@ -1081,7 +1081,7 @@ ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtStorePro.KeyPress
                 prt2_char = 0
             End If
 
-            With PrinterControl
+            With New PrinterControl
                 .PrinterOpen()
                 .PrinterSetBarCodeHeight(50) '바코드 높이
                 .PrinterSetBarCodeWidth(2211) '바코드 넓이

@@ -133,7 +133,7 @@ Module ModSTM7100Prt
         ' PRINTER_lineFeed(): 이송시키기(현재 Position에서 다음줄의 Position까지)
         ' PRINTER_tab(): 탭 방식으로 이송시키기
         '-----------------------------------------------------------------------------
-        Public Declare Function PrinterPrint Lib "PRN_DLL.dll" (ByVal strData As String) As Integer
+        Public Declare Function PrinterPrint Lib "PRN_DLL.dll" (<Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal strData As String) As Integer
         Public Declare Function PrinterLineFeed Lib "PRN_DLL.dll" (ByVal nNum As Integer) As Integer
         Public Declare Function PrinterTab Lib "PRN_DLL.dll" (ByVal nNum As Integer) As Integer
 

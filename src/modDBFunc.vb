@@ -37,10 +37,11 @@ Module modDBFunc
 
     End Function
 
-    Public Function SqlExecute(ByVal sSQL As String) As Boolean
+    Public Function SqlExecute(ByVal sSQL As String, ByVal ParamArray values() As Object) As Boolean
         If Not DBConnect() Then Return False
 
         m_cmd.CommandText = sSQL
+        SetParameters(values)
 
         Try
             m_cmd.ExecuteNonQuery()
@@ -48,15 +49,18 @@ Module modDBFunc
         Catch e As Exception
             MessageBox.Show(e.Message & vbCrLf & sSQL, "SqlExecute Error")
             SqlExecute = False
+        Finally
+            m_cmd.Parameters.Clear()
         End Try
 
     End Function
 
-    Public Function GetSqlReader(ByVal sSQL As String, ByRef sdr As SqlCeDataReader) As Boolean
+    Public Function GetSqlReader(ByVal sSQL As String, ByRef sdr As SqlCeDataReader, ByVal ParamArray values() As Object) As Boolean
 
         If Not DBConnect() Then Return False
 
         m_cmd.CommandText = sSQL
+        SetParameters(values)
 
         Try
             ' On failure sdr is left as it was. The caller must close any reader it gets.
@@ -65,6 +69,8 @@ Module modDBFunc
         Catch e As Exception
             MessageBox.Show(e.Message & vbCrLf & sSQL, "GetSqlReader Error!")
             GetSqlReader = False
+        Finally
+            m_cmd.Parameters.Clear()
         End Try
 
     End Function
@@ -144,6 +150,36 @@ Module modDBFunc
             GetDataTable = Nothing
         Finally
             cmd.Dispose()
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The values go into the SQL as the parameters @p0, @p1, ... in order.
+    ''' </summary>
+    Private Sub SetParameters(ByVal values() As Object)
+        For i As Integer = 0 To values.Length - 1
+            m_cmd.Parameters.AddWithValue("@p" & i, values(i))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The first field of the first row of sSQL run with its parameters, or "" (also on an error).
+    ''' </summary>
+    Public Function GetSqlValue(ByVal sSQL As String, ByVal ParamArray values() As Object) As String
+        If Not DBConnect() Then Return ""
+
+        m_cmd.CommandText = sSQL
+        SetParameters(values)
+
+        Try
+            Dim rtnobj As Object = m_cmd.ExecuteScalar()
+            If rtnobj Is Nothing Then Return ""
+            GetSqlValue = rtnobj.ToString
+        Catch e As Exception
+            MessageBox.Show(e.Message & vbCrLf & sSQL, "GetSqlValue Error")
+            GetSqlValue = ""
+        Finally
+            m_cmd.Parameters.Clear()
         End Try
     End Function
 

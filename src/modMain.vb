@@ -1,0 +1,360 @@
+Imports System.IO
+Imports System.Data.SqlServerCe
+
+Module modMain
+
+#Region "Variable"
+    ''' <summary>
+    ''' The folder of the running program; DBS\, FormIni\, Options\ and TestDBS\ sit below it.
+    ''' </summary>
+    Public APP_Path As String = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location)
+    Public gCfg As XmlConfig
+
+    Public g_sVersion As String = "Ver. " & System.Reflection.Assembly.GetExecutingAssembly.GetName.Version.ToString(3)
+    Public g_sPDAUpVer As String = g_sVersion
+    Public g_sProjectName As String = "TORLAREX"
+
+    '====== 로그인 사용자 / 사업장
+    Public g_sUserId As String = ""
+    Public g_sUsernm As String = ""
+    Public g_sUserhp As String = ""
+    Public g_sUsercode As String = ""
+    Public g_nOcode As Long = 0
+    Public g_sOname As String = ""
+    Public g_DBver As String = "001"
+
+    '====== 화면
+    Public g_iOS As Integer = 0
+    Public g_iPicel As Integer = 0
+    Public g_iOSX As Integer = 0
+    Public g_iOSY As Integer = 0
+    Public g_dMulty As Double = 1
+
+    Public g_nTimerTime As Integer = 1000
+    Public g_nMaxLine As Integer = 1000
+    Public g_iWonDecNum As Integer = 0
+    Public g_iPriDecNum As Integer = 0
+    Public g_RowCount As Integer = 0
+
+    '====== 숫자판 (FrmNum / FrmNumInput)
+    Public g_sNum As String = ""
+    Public g_bNumView As Boolean = True
+    Public g_sSaveClick As String = "0"
+    Public g_sBigo As String = ""
+
+    Public g_bPriceChang As Boolean = True
+    Public g_bUseBCode6 As Boolean = True
+    Public g_sBuySale As String = "0"
+    Public g_sSaveErrorMsg As String = "저장중 오류가 발생했습니다."
+    Public g_bInternet As Boolean = False
+
+    '====== 프린터
+    Public g_iAT970Speed As Integer = 0
+    Public g_iAT970Strobe1 As Integer = 0
+    Public g_iAT970Strobe2 As Integer = 0
+    Public print As PrinterDLL_Net.Printer
+    Public dllPrinter As M3PosDllNet.M3PosPrinterNet
+    Public dllMsr As M3PosDllNet.M3PosMsrNet
+
+    Public Traderdt As New DataTable
+
+    ''' <summary>
+    ''' Added to the STM printers' bold base value 2000: 2002 is bold, 2000 normal.
+    ''' </summary>
+    Public Enum PrintFont
+        한글강조해제 = 0
+        한글강조선택 = 2
+    End Enum
+#End Region
+
+#Region "Options"
+    Public CmbPda_Opt As Integer
+    Public KeyBoardView_Opt, KeyNumView_Opt, KeyNumEnterSave_Opt, ChkStartNum_Opt As String
+    Public ChkAT970Prt_Title_Opt, ChkAT970Prt_Time_Opt, ChkAT970Prt_Give_Opt, ChkAT970Prt_Recive_Opt As String
+    Public ChkAT970Prt_Sale1_Opt, ChkAT970Prt_Sale2_Opt, ChkAT970Prt_Sale3_Opt, ChkAT970Prt_Sale4_Opt As String
+    Public ChkAT970Prt_BuyT1_Opt, ChkAT970Prt_BuyT2_Opt, ChkAT970Prt_Total_Opt, ChkAT970Prt_Remo_Opt As String
+    Public ChkAT970Prt_Omisu_Opt, ChkAT970Prt_Nmisu_Opt, ChkAT970Prt_Bank_Opt, ChkAT970Prt_Memo_Opt, ChkAT970Prt_Sign_Opt As String
+    Public OPT_PrtBold, OPT_PrtBlank As String
+    Public PrintBarcodeNot_Opt, PrintDivLine_Opt, PrintDangaNot_Opt, PrintQutNot_Opt, PrintPreviewUse_Opt As String
+    Public PrintPageNum_Opt, PrintMemo_Opt, PrintTitle_Opt As String
+    Public PrintNormNot_Opt, SelectBoxAutoCalc_Opt, SelectCusPro_Opt As Boolean
+    Public SelectBarcode_Opt, SelectProd_Opt, SelectNorm_Opt, SelectPcode_Opt, SelectPcode2_Opt As String
+    Public SelectCname_Opt, SelectCcode_Opt, SelectProdQuc_Opt, SelectInJego_Opt As String
+    Public SelectBoxUse_Opt, SelectBoxSave_Opt, SelectPiceSave_Opt, SelectQntUse_Opt As String
+    Public SelectCusDC_Opt, SelectPclDC_Opt, SelectSpePriceNow_Opt, SelectStartSave_Opt As String
+    Public SelectMeltypNO_Opt, SelectMultyPro_Opt, SelectStockMsg_Opt As String
+    Public SelectGongOfficeCode_Opt, SelectMyStore_Opt, SelectMyStoreCode_Opt As Integer
+    Public SelectDCGubun_Opt, SelectDCKind_Opt, iCmbArrInput_Opt, iProdLine_Opt, iCustLine_Opt As Integer
+    Public BasicNum_Opt, SilsaBasicNum_Opt As Double
+    Public OPT_PC_iDCType As Integer
+
+    ''' <summary>
+    ''' Loads every *_Opt and OPT_* global from the local options, each under its own name
+    ''' without the _Opt / OPT_ part.
+    ''' </summary>
+    Public Sub Option_Check()
+        CmbPda_Opt = Val(GetOptionValue("CmbPda", "0"))
+        KeyBoardView_Opt = GetOptionValue("KeyBoardView", "False")
+        KeyNumView_Opt = GetOptionValue("KeyNumView", "False")
+        KeyNumEnterSave_Opt = GetOptionValue("KeyNumEnterSave", "False")
+        ChkStartNum_Opt = GetOptionValue("ChkStartNum", "False")
+
+        ChkAT970Prt_Title_Opt = GetOptionValue("ChkAT970Prt_Title", "True")
+        ChkAT970Prt_Time_Opt = GetOptionValue("ChkAT970Prt_Time", "True")
+        ChkAT970Prt_Give_Opt = GetOptionValue("ChkAT970Prt_Give", "True")
+        ChkAT970Prt_Recive_Opt = GetOptionValue("ChkAT970Prt_Recive", "True")
+        ChkAT970Prt_Sale1_Opt = GetOptionValue("ChkAT970Prt_Sale1", "True")
+        ChkAT970Prt_Sale2_Opt = GetOptionValue("ChkAT970Prt_Sale2", "True")
+        ChkAT970Prt_Sale3_Opt = GetOptionValue("ChkAT970Prt_Sale3", "True")
+        ChkAT970Prt_Sale4_Opt = GetOptionValue("ChkAT970Prt_Sale4", "True")
+        ChkAT970Prt_BuyT1_Opt = GetOptionValue("ChkAT970Prt_BuyT1", "True")
+        ChkAT970Prt_BuyT2_Opt = GetOptionValue("ChkAT970Prt_BuyT2", "True")
+        ChkAT970Prt_Total_Opt = GetOptionValue("ChkAT970Prt_Total", "True")
+        ChkAT970Prt_Remo_Opt = GetOptionValue("ChkAT970Prt_Remo", "True")
+        ChkAT970Prt_Omisu_Opt = GetOptionValue("ChkAT970Prt_Omisu", "True")
+        ChkAT970Prt_Nmisu_Opt = GetOptionValue("ChkAT970Prt_Nmisu", "True")
+        ChkAT970Prt_Bank_Opt = GetOptionValue("ChkAT970Prt_Bank", "True")
+        ChkAT970Prt_Memo_Opt = GetOptionValue("ChkAT970Prt_Memo", "True")
+        ChkAT970Prt_Sign_Opt = GetOptionValue("ChkAT970Prt_Sign", "True")
+
+        OPT_PrtBold = GetOptionValue("PrtBold", "False")
+        OPT_PrtBlank = GetOptionValue("PrtBlank", "3")
+        PrintBarcodeNot_Opt = GetOptionValue("PrintBarcodeNot", "False")
+        PrintDivLine_Opt = GetOptionValue("PrintDivLine", "False")
+        PrintDangaNot_Opt = GetOptionValue("PrintDangaNot", "False")
+        PrintQutNot_Opt = GetOptionValue("PrintQutNot", "False")
+        PrintPreviewUse_Opt = GetOptionValue("PrintPreviewUse", "False")
+        PrintPageNum_Opt = GetOptionValue("PrintPageNum", "1")
+        PrintMemo_Opt = GetOptionValue("PrintMemo", "")
+        PrintTitle_Opt = GetOptionValue("PrintTitle", "거래명세표")
+        PrintNormNot_Opt = CBool(GetOptionValue("PrintNormNot", "False"))
+        SelectBoxAutoCalc_Opt = CBool(GetOptionValue("SelectBoxAutoCalc", "False"))
+        SelectCusPro_Opt = CBool(GetOptionValue("SelectCusPro", "False"))
+
+        SelectBarcode_Opt = GetOptionValue("SelectBarcode", "True")
+        SelectProd_Opt = GetOptionValue("SelectProd", "True")
+        SelectNorm_Opt = GetOptionValue("SelectNorm", "False")
+        SelectPcode_Opt = GetOptionValue("SelectPcode", "True")
+        SelectPcode2_Opt = GetOptionValue("SelectPcode2", "False")
+        SelectCname_Opt = GetOptionValue("SelectCname", "True")
+        SelectCcode_Opt = GetOptionValue("SelectCcode", "False")
+        SelectProdQuc_Opt = GetOptionValue("SelectProdQuc", "False")
+        SelectInJego_Opt = GetOptionValue("SelectInJego", "False")
+        SelectBoxUse_Opt = GetOptionValue("SelectBoxUse", "True")
+        SelectBoxSave_Opt = GetOptionValue("SelectBoxSave", "False")
+        SelectPiceSave_Opt = GetOptionValue("SelectPiceSave", "False")
+        SelectQntUse_Opt = GetOptionValue("SelectQntUse", "False")
+        SelectCusDC_Opt = GetOptionValue("SelectCusDC", "False")
+        SelectPclDC_Opt = GetOptionValue("SelectPclDC", "False")
+        SelectSpePriceNow_Opt = GetOptionValue("SelectSpePriceNow", "False")
+        SelectStartSave_Opt = GetOptionValue("SelectStartSave", "False")
+        SelectMeltypNO_Opt = GetOptionValue("SelectMeltypNO", "False")
+        SelectMultyPro_Opt = GetOptionValue("SelectMultyPro", "False")
+        SelectStockMsg_Opt = GetOptionValue("SelectStockMsg", "False")
+
+        SelectGongOfficeCode_Opt = Val(GetOptionValue("SelectGongOfficeCode", "0"))
+        SelectMyStore_Opt = Val(GetOptionValue("SelectMyStore", "0"))
+        SelectMyStoreCode_Opt = Val(GetOptionValue("SelectMyStoreCode", "1"))
+        SelectDCGubun_Opt = Val(GetOptionValue("SelectDCGubun", "0"))
+        SelectDCKind_Opt = Val(GetOptionValue("SelectDCKind", "0"))
+        iCmbArrInput_Opt = Val(GetOptionValue("iCmbArrInput", "0"))
+        iProdLine_Opt = Val(GetOptionValue("iProdLine", "0"))
+        iCustLine_Opt = Val(GetOptionValue("iCustLine", "0"))
+        BasicNum_Opt = Val(GetOptionValue("BasicNum", "0"))
+        SilsaBasicNum_Opt = Val(GetOptionValue("SilsaBasicNum", "0"))
+        OPT_PC_iDCType = Val(GetOptionValue_PC("iDCType", "0"))
+    End Sub
+
+    Public Function GetOptionValue(ByVal sKey As String, ByVal sDefault As Object) As String
+        Return gCfg.GetData(sKey, CStr(sDefault))
+    End Function
+
+    Public Sub SetOptionValue(ByVal sKey As String, ByVal sValue As Object)
+        gCfg.SetData(sKey, CStr(sValue))
+    End Sub
+
+    ''' <summary>
+    ''' An option the PC program sends in the options table (code, detail).
+    ''' </summary>
+    Public Function GetOptionValue_PC(ByVal sKey As String, ByVal sDefault As Object) As String
+        Dim sValue As String = GetSqlValue("SELECT detail FROM options WHERE code = @p0", sKey)
+        If sValue = "" Then Return CStr(sDefault)
+        Return sValue
+    End Function
+#End Region
+
+    Public Sub Main()
+        Application.Run(FrmLogin)
+    End Sub
+
+    Public Function GetRegeditValue(ByVal sName As String, ByVal sDefault As String) As String
+        Return Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\" & g_sProjectName).GetValue(sName, sDefault).ToString
+    End Function
+
+    Public Sub SetRegeditValue(ByVal sName As String, ByVal sValue As String)
+        Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\" & g_sProjectName).SetValue(sName, sValue)
+    End Sub
+
+    ''' <summary>
+    ''' Sizes the form to the PDA screen of the chosen resolution (g_iPicel): 240 by 296 scaled by
+    ''' g_dMulty, less the bars g_iOSY takes off.
+    ''' </summary>
+    Public Sub FormInit(ByVal frm As Form)
+        frm.ClientSize = New Size(CInt(240 * g_dMulty), CInt(296 * g_dMulty) + g_iOSY)
+    End Sub
+
+    ''' <summary>
+    ''' Checks the maker's hosts; without bCheck it returns the last result.
+    ''' </summary>
+    Public Function InternetConn(ByVal bCheck As Boolean, ByVal bBugVerCheck As Boolean) As Boolean
+        If Not bCheck Then Return g_bInternet
+        Return ModDownLoad.PdaConnection("http://was.vendor.example/", "http://vendor-site.example/", bBugVerCheck)
+    End Function
+
+    ''' <summary>
+    ''' 데이터백업: a copy of the database beside it. A failure is raised to the caller.
+    ''' </summary>
+    Public Sub SaveDate()
+        File.Copy(APP_Path & "\DBS\dbMain.sdf", APP_Path & "\DBS\dbMain_" & Format(Now, "yyyyMMdd") & ".sdf", True)
+    End Sub
+
+    ''' <summary>
+    ''' MC-8800p: raises the printer's state when it is not ready, so the test print stops.
+    ''' </summary>
+    Public Sub CheckStatus()
+        If dllPrinter.Get_Status_Printer() <> M3PosDllNet.M3PosPrinterNet.STATUS_READY Then
+            Throw New Exception("MC-8800p 프린터 상태를 확인하세요." & vbCrLf & dllPrinter.Get_POSError_Printer())
+        End If
+    End Sub
+
+    Public Function DataFormatChange(ByVal sDate As String) As String
+        Return Format(CDate(sDate), "yyyy-MM-dd")
+    End Function
+
+    Public Function RPad(ByVal sText As String, ByVal nLen As Integer) As String
+        Return HLeft(sText, nLen, False)
+    End Function
+
+    Public Function RPadi(ByVal sText As String, ByVal nLen As Integer) As String
+        Return Left(sText, nLen).PadRight(nLen)
+    End Function
+
+#Region "Grid column widths (APP_Path\FormIni)"
+    ''' <summary>
+    ''' Reads the width saved by SetColWD: lines "A01=40", where the key is a letter and the
+    ''' column number.
+    ''' </summary>
+    Public Function ColWithIni(ByVal sFile As String, ByVal sKey As String, ByVal nDefault As Integer) As Integer
+        Dim sPath As String = APP_Path & "\FormIni\" & sFile
+        If Not File.Exists(sPath) Then Return nDefault
+        For Each sLine As String In File.ReadAllLines(sPath)
+            Dim sPart() As String = Split(sLine, "=")
+            If sPart.Length = 2 AndAlso Mid(sPart(0), 2) = sKey Then Return CInt(Val(sPart(1)))
+        Next
+        Return nDefault
+    End Function
+
+    Public Function GetRecentColWD1(ByVal sFile As String, ByVal sKey As String, ByVal nDefault As Integer) As Integer
+        Return ColWithIni(sFile, sKey, nDefault)
+    End Function
+
+    Public Sub SetColWD(ByVal sFile As String, ByVal sLines() As String)
+        Directory.CreateDirectory(APP_Path & "\FormIni")
+        File.WriteAllLines(APP_Path & "\FormIni\" & sFile, sLines)
+    End Sub
+
+    Public Sub FileDelete(ByVal sFile As String)
+        If File.Exists(APP_Path & "\FormIni\" & sFile) Then File.Delete(APP_Path & "\FormIni\" & sFile)
+    End Sub
+#End Region
+
+    Public Function PcodeToBcode(ByVal sPcode As String) As String
+        Return GetSqlValue("SELECT bcode FROM product_m WHERE code = @p0", sPcode)
+    End Function
+
+#Region "재고"
+    ''' <summary>
+    ''' Adds dQnt (negative takes out) to the stock of the product in warehouse scode.
+    ''' </summary>
+    Public Sub UpdateCurnInvnQnt(ByVal sPcode As String, ByVal dQnt As Double, ByVal scode As Object)
+        If GetSqlValue("SELECT COUNT(*) FROM invn_real WHERE pcode = @p0 AND scode = @p1", sPcode, Val(scode)) = "0" Then
+            SqlExecute("INSERT INTO invn_real (pcode, scode, qnt) VALUES (@p0, @p1, 0)", sPcode, Val(scode))
+        End If
+        SqlExecute("UPDATE invn_real SET qnt = qnt + @p0 WHERE pcode = @p1 AND scode = @p2", dQnt, sPcode, Val(scode))
+    End Sub
+
+    ''' <summary>
+    ''' Moves dQnt from warehouse nOut to nIn; a negative dQnt reverses the move.
+    ''' </summary>
+    Public Sub UpdateMoveInvnQnt(ByVal nOut As Object, ByVal nIn As Object, ByVal dQnt As Double, ByVal sPcode As String)
+        UpdateCurnInvnQnt(sPcode, -dQnt, nOut)
+        UpdateCurnInvnQnt(sPcode, dQnt, nIn)
+    End Sub
+#End Region
+
+#Region "입금 / 출금"
+    ''' <summary>
+    ''' Sums price + dc of the customer's rows in receive or payment under sWhere; dPrice and dDC
+    ''' get the two parts.
+    ''' </summary>
+    Private Function MoneySum(ByVal sTable As String, ByVal sWhere As String, ByRef dPrice As Double, ByRef dDC As Double, ByVal ParamArray values() As Object) As Double
+        Dim rd As SqlCeDataReader = Nothing
+        dPrice = 0 : dDC = 0
+        Try
+            If GetSqlReader("SELECT SUM(price), SUM(dc) FROM " & sTable & " WHERE ccode = @p0 AND " & sWhere, rd, values) AndAlso rd.Read() Then
+                dPrice = Val(rd(0).ToString)
+                dDC = Val(rd(1).ToString)
+            End If
+        Finally
+            If rd IsNot Nothing Then rd.Close()
+        End Try
+        Return dPrice + dDC
+    End Function
+
+    ''' <summary>
+    ''' 당일 입금액
+    ''' </summary>
+    Public Function NowInputPrice(ByVal sCcode As String) As Double
+        Return MoneySum("receive", "dealdate = @p1", 0, 0, sCcode, Format(Now, "yyyy-MM-dd"))
+    End Function
+
+    ''' <summary>
+    ''' 당일 출금액
+    ''' </summary>
+    Public Function NowPayPrice(ByVal sCcode As String) As Double
+        Return MoneySum("payment", "dealdate = @p1", 0, 0, sCcode, Format(Now, "yyyy-MM-dd"))
+    End Function
+
+    Public Function NowInputPrice2(ByVal sCcode As String, ByRef dPrice As Double, ByRef dDC As Double) As Double
+        Return MoneySum("receive", "dealdate = @p1", dPrice, dDC, sCcode, Format(Now, "yyyy-MM-dd"))
+    End Function
+
+    ''' <summary>
+    ''' Received on the slips before nSeq.
+    ''' </summary>
+    Public Function NowInputPriceSeq(ByVal sCcode As String, ByVal nSeq As Integer, ByRef dPrice As Double, ByRef dDC As Double) As Double
+        Return MoneySum("receive", "seq < @p1", dPrice, dDC, sCcode, nSeq)
+    End Function
+
+    Public Function NowInputPriceSeqNow(ByVal sCcode As String, ByVal nSeq As Integer, ByRef dPrice As Double, ByRef dDC As Double) As Double
+        Return MoneySum("receive", "seq = @p1", dPrice, dDC, sCcode, nSeq)
+    End Function
+
+    Public Function NowInputPriceSeqMulti(ByVal sCcode As String, ByVal nSeqMin As Integer, ByVal nSeqMax As Integer, ByRef dPrice As Double, ByRef dDC As Double) As Double
+        Return MoneySum("receive", "seq BETWEEN @p1 AND @p2", dPrice, dDC, sCcode, nSeqMin, nSeqMax)
+    End Function
+#End Region
+
+End Module
+
+''' <summary>
+''' The id the registration calls send as the device's "mac": the first network card's address.
+''' </summary>
+Public Class DeviceManager
+    Public Shared Function GetDeviceID() As String
+        For Each nic As System.Net.NetworkInformation.NetworkInterface In System.Net.NetworkInformation.NetworkInterface.GetAllNetworkInterfaces()
+            If nic.NetworkInterfaceType <> System.Net.NetworkInformation.NetworkInterfaceType.Loopback Then Return nic.GetPhysicalAddress().ToString()
+        Next
+        Return Environment.MachineName
+    End Function
+End Class
