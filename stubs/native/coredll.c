@@ -1,7 +1,7 @@
 /* Stand-in for the Windows CE system library CoreDll.Dll: CreateMutexW and GetLastError, as
  * FrmLogin.vb declares them, and a posted-message queue (PostMessageW/PeekMessageW) through which
  * native stand-ins such as MSR_DLL reach a MessageWindow (the WindowsCE.Forms stand-in polls it).
- * A named mutex is a lock file /tmp/<name>.mutex held with flock for the life of the process. */
+ * A named mutex is a lock file $TMPDIR/<name>.mutex (/tmp without TMPDIR) held with flock for the life of the process. */
 #include <fcntl.h>
 #include <pthread.h>
 #include <stdint.h>
@@ -25,7 +25,7 @@ intptr_t CreateMutexW(void *attributes, int initialOwner, const char *name)
 {
     char path[512];
     int fd;
-    snprintf(path, sizeof path, "/tmp/%s.mutex", name);
+    snprintf(path, sizeof path, "%s/%s.mutex", getenv("TMPDIR") ? getenv("TMPDIR") : "/tmp", name);
     for (char *p = path + 5; *p; p++)
         if (*p == '/') *p = '_';
     fd = open(path, O_RDWR | O_CREAT | O_CLOEXEC, 0666);
