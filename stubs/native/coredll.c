@@ -1,7 +1,8 @@
 /* Stand-in for the Windows CE system library CoreDll.Dll: CreateMutexW and GetLastError, as
  * FrmLogin.vb declares them, and a posted-message queue (PostMessageW/PeekMessageW) through which
  * native stand-ins such as MSR_DLL reach a MessageWindow (the WindowsCE.Forms stand-in polls it).
- * A named mutex is a lock file $TMPDIR/<name>.mutex (/tmp without TMPDIR) held with flock for the life of the process. */
+ * A named mutex is a lock file $TMPDIR/<name>.mutex (/tmp without TMPDIR) held with flock for the
+ * life of the process. */
 #include <fcntl.h>
 #include <pthread.h>
 #include <stdint.h>
@@ -24,9 +25,9 @@ int GetLastError(void) { return last_error; }
 intptr_t CreateMutexW(void *attributes, int initialOwner, const char *name)
 {
     char path[512];
-    int fd;
-    snprintf(path, sizeof path, "%s/%s.mutex", getenv("TMPDIR") ? getenv("TMPDIR") : "/tmp", name);
-    for (char *p = path + 5; *p; p++)
+    int fd, n = snprintf(path, sizeof path, "%s/", getenv("TMPDIR") ? getenv("TMPDIR") : "/tmp");
+    snprintf(path + n, sizeof path - n, "%s.mutex", name);
+    for (char *p = path + n; *p; p++)
         if (*p == '/') *p = '_';
     fd = open(path, O_RDWR | O_CREAT | O_CLOEXEC, 0666);
     if (fd < 0) { last_error = 5; return 0; }          /* ERROR_ACCESS_DENIED */
