@@ -50,9 +50,9 @@ Public Class FrmLogin
         Select Case g_iPDAOSType
 
             Case 2
-                g_sActiveSKComIP = "169.254.2.2"
+                g_sActiveSKComIP = GetOptionValue("ActiveSKComIP_WM", "169.254.2.2")
             Case Else
-                g_sActiveSKComIP = "192.168.55.100"
+                g_sActiveSKComIP = GetOptionValue("ActiveSKComIP", "192.168.55.100")
 
         End Select
 

@@ -87,15 +87,14 @@ Public Class FrmMisu2
         sSQL += " SELECT s.ccode, SUM(total) AS saletot"
         ' sTable and sTable1 come only from the combo choice above, never from typed text.
         sSQL += " FROM " & sTable & " s"
-        ' Both ends of between are inclusive. The Date values are turned into text by the current
-        ' culture when concatenated, and the database has to read that format.
-        sSQL += " WHERE s.dealdate between '" & DTdate1.Value & "' and '" & DTdate2.Value & "'"
+        ' Both ends of between are inclusive. The dates go in as the 'yyyy-MM-dd' text dealdate holds.
+        sSQL += " WHERE s.dealdate between '" & Format(DTdate1.Value, "yyyy-MM-dd") & "' and '" & Format(DTdate2.Value, "yyyy-MM-dd") & "'"
         sSQL += " group by s.ccode) AS a ON c.code = a.ccode"
 
         sSQL += " LEFT JOIN ("
         sSQL += " SELECT s.ccode, SUM(price) AS recv, SUM(dc) AS recvdc"
         sSQL += " FROM " & sTable1 & " s"
-        sSQL += " WHERE s.dealdate between '" & DTdate1.Value & "' and '" & DTdate2.Value & "'"
+        sSQL += " WHERE s.dealdate between '" & Format(DTdate1.Value, "yyyy-MM-dd") & "' and '" & Format(DTdate2.Value, "yyyy-MM-dd") & "'"
         sSQL += " group by s.ccode) AS b ON c.code = b.ccode"
 
         ' Drops customers with no rows on either side in the range. With one side missing, that
