@@ -23,6 +23,8 @@ Public Class FrmDetail
         DTdate1.Value = Today
         DTdate2.Value = Today
         modDBGrid.DG_Design(dgList)
+        ' Today's rows at once; the DataGrid also fails when it loses focus with no data bound.
+        Call Refresh_Sheet()
     End Sub
 
     Private Sub Refresh_Sheet()
@@ -38,7 +40,7 @@ Public Class FrmDetail
             sSQL = "SELECT " & sDate & ", cname, pname, qnt, total FROM " & m_sTables(CmbKind.SelectedIndex)
             sSQL += " WHERE " & sDate & " BETWEEN @p0 AND @p1 ORDER BY code"
             sHead = New String() {"일자", "거래처", "상품", "수량", "금액"}
-            nWidth = New Integer() {70, 70, 70, 35, 60}
+            nWidth = New Integer() {72, 62, 62, 35, 55}
             sAmount = "4"
         Else
             ' Received or paid with the discount: together they settle the balance.
@@ -46,7 +48,7 @@ Public Class FrmDetail
             sSQL += " LEFT JOIN customer AS c ON c.code = t.ccode"
             sSQL += " WHERE t.dealdate BETWEEN @p0 AND @p1 ORDER BY t.code"
             sHead = New String() {"일자", "거래처", "금액", "할인", "합계"}
-            nWidth = New Integer() {70, 70, 60, 50, 60}
+            nWidth = New Integer() {72, 62, 55, 45, 55}
             sAmount = "2,3,4"
         End If
 

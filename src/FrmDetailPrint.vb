@@ -20,11 +20,13 @@ Public Class FrmDetailPrint
         modDBGrid.DG_Design(dgList)
         Dim dgTabStyle As New DataGridTableStyle
         dgTabStyle.MappingName = "print"
-        Call AddGridColumnStyle(dgTabStyle, "거래처", "거래처", 80)
+        Call AddGridColumnStyle(dgTabStyle, "거래처", "거래처", 70)
         For Each sKind As String In m_sKinds
-            Call AddGridColumnStyle(dgTabStyle, sKind, sKind, 60)
+            Call AddGridColumnStyle(dgTabStyle, sKind, sKind, 55)
         Next
         dgList.TableStyles.Add(dgTabStyle)
+        ' Today's totals at once; the DataGrid also fails when it loses focus with no data bound.
+        Call Refresh_Sheet()
     End Sub
 
     Private Sub Refresh_Sheet()

@@ -65,7 +65,7 @@ Partial Class FrmOptions
         Me.Panel63.Controls.Add(Me.DGOptions)
         Me.Panel63.Location = New System.Drawing.Point(4, 4)
         Me.Panel63.Name = "Panel63"
-        Me.Panel63.Size = New System.Drawing.Size(232, 234)
+        Me.Panel63.Size = New System.Drawing.Size(232, 222)
         '
         'DGOptions
         '
@@ -73,16 +73,16 @@ Partial Class FrmOptions
         Me.DGOptions.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
         Me.DGOptions.Location = New System.Drawing.Point(2, 2)
         Me.DGOptions.Name = "DGOptions"
-        Me.DGOptions.Size = New System.Drawing.Size(228, 230)
+        Me.DGOptions.Size = New System.Drawing.Size(228, 218)
         Me.DGOptions.TabIndex = 1
         '
         'LblPrinter
         '
         Me.LblPrinter.Font = New System.Drawing.Font("Tahoma", 7.0!, System.Drawing.FontStyle.Regular)
         Me.LblPrinter.ForeColor = System.Drawing.Color.Black
-        Me.LblPrinter.Location = New System.Drawing.Point(4, 240)
+        Me.LblPrinter.Location = New System.Drawing.Point(4, 228)
         Me.LblPrinter.Name = "LblPrinter"
-        Me.LblPrinter.Size = New System.Drawing.Size(232, 30)
+        Me.LblPrinter.Size = New System.Drawing.Size(232, 42)
         Me.LblPrinter.Text = "Printer: 0,1,3,6,7,9,14,15 블루버드, 10,11 AT970, 12,13 STM7100, 16,17 MC-8800p, 18~23 STM7700 / CmbPda: 2 AT970, 3 MC-8800p"
         '
         'BtnSave

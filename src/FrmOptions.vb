@@ -57,8 +57,8 @@ Public Class FrmOptions
         modDBGrid.DG_Design(DGOptions)
         Dim dgTabStyle As New DataGridTableStyle
         dgTabStyle.MappingName = "options"
-        Call AddGridColumnStyle(dgTabStyle, "항목", "code", 110)
-        Call AddGridColumnStyle(dgTabStyle, "값", "detail", 100)
+        Call AddGridColumnStyle(dgTabStyle, "항목", "code", 100)
+        Call AddGridColumnStyle(dgTabStyle, "값", "detail", 90)
         dgTabStyle.GridColumnStyles(0).ReadOnly = True
         DGOptions.TableStyles.Add(dgTabStyle)
         DGOptions.DataSource = m_table

@@ -22,8 +22,8 @@ Public Class FrmSendData
         modDBGrid.DG_Design(dgList)
         Dim dgTabStyle As New DataGridTableStyle
         dgTabStyle.MappingName = "send"
-        Call AddGridColumnStyle(dgTabStyle, "구분", "name", 110)
-        Call AddGridColumnStyle(dgTabStyle, "건수", "cnt", 100)
+        Call AddGridColumnStyle(dgTabStyle, "구분", "name", 90)
+        Call AddGridColumnStyle(dgTabStyle, "건수", "cnt", 80)
         dgList.TableStyles.Add(dgTabStyle)
 
         Refresh_Sheet()

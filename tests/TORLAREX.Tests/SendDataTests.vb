@@ -16,7 +16,13 @@ Public Class SendDataTests
         File.Delete(PcServer.Server.FilePath)
         Dim listener As New TcpListener(IPAddress.Loopback, 25030)
         listener.Start()
-        Dim pc As New Thread(Sub() PcServer.Server.Serve(listener))
+        ' Stopping the listener ends a wait that no send came to.
+        Dim pc As New Thread(Sub()
+                                 Try
+                                     PcServer.Server.Serve(listener)
+                                 Catch ex As SocketException
+                                 End Try
+                             End Sub)
         pc.Start()
         Dim frm As New FrmSendData
         frm.Show()
