@@ -283,7 +283,7 @@ Partial Public Class FrmMove
                         If PrevPacking > 0 Then
                             CalBonPice2 = Val(g_sNum) - Val(DGMove(RowNum, 3))
                             CalBonQnt = CalBonPice2
-                            PrevQnt = (Val(DGMove(RowNum, 2)) * PrevPacking) + Val(DGMove(RowNum, 3).ToString.Replace(",", ""))
+                            PrevQnt = (Val(DGMove(RowNum, 2)) * PrevPacking) + Val(g_sNum)
                             DGMove(RowNum, 4) = Val(DGMove(RowNum, 4).ToString.Replace(",", "")) + CalBonPice2
                             DGMove(RowNum, 3) = Val(g_sNum)
                             DGMove(RowNum, COL_금액) = Format(Val(DGMove(RowNum, 4).ToString.Replace(",", "")) * Price, "#,##0.###")
