@@ -184,7 +184,19 @@ Module modMain
 #End Region
 
     Public Sub Main()
+        AddHandler Application.ThreadException, AddressOf OnThreadException
         Application.Run(FrmLogin)
+    End Sub
+
+    ''' <summary>
+    ''' Mono's DataGrid.OnLeave ends the edit of its list even when no list is bound, so a grid
+    ''' left empty throws when it loses the focus: that fault of the runtime is passed over. Any
+    ''' other exception is shown as the runtime shows it.
+    ''' </summary>
+    Private Sub OnThreadException(ByVal sender As Object, ByVal e As System.Threading.ThreadExceptionEventArgs)
+        If TypeOf e.Exception Is NullReferenceException AndAlso e.Exception.TargetSite IsNot Nothing _
+            AndAlso e.Exception.TargetSite.DeclaringType Is GetType(DataGrid) Then Return
+        Call New ThreadExceptionDialog(e.Exception).ShowDialog()
     End Sub
 
     Public Function GetRegeditValue(ByVal sName As String, ByVal sDefault As String) As String
@@ -197,10 +209,12 @@ Module modMain
 
     ''' <summary>
     ''' Sizes the form to the PDA screen of the chosen resolution (g_iPicel): 240 by 296 scaled by
-    ''' g_dMulty, less the bars g_iOSY takes off.
+    ''' g_dMulty, less the bars g_iOSY takes off. The PDA's Tahoma, at 8 points so that a text
+    ''' fits the 21-pixel buttons here.
     ''' </summary>
     Public Sub FormInit(ByVal frm As Form)
         frm.ClientSize = New Size(CInt(240 * g_dMulty), CInt(296 * g_dMulty) + g_iOSY)
+        frm.Font = New Font("Tahoma", 8.0!, FontStyle.Regular)
     End Sub
 
     ''' <summary>
