@@ -67,6 +67,7 @@ Partial Class FrmBasic
         'BtnSelect
         '
         Me.BtnSelect.BackColor = System.Drawing.Color.LightSteelBlue
+        Me.BtnSelect.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
         Me.BtnSelect.Location = New System.Drawing.Point(182, 4)
         Me.BtnSelect.Name = "BtnSelect"
         Me.BtnSelect.Size = New System.Drawing.Size(54, 21)

@@ -196,6 +196,7 @@ Partial Class FrmComp
         'BtnSave
         '
         Me.BtnSave.BackColor = System.Drawing.Color.LightSteelBlue
+        Me.BtnSave.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
         Me.BtnSave.Text = "저장"
         Me.BtnSave.Location = New System.Drawing.Point(184, 183)
         Me.BtnSave.Name = "BtnSave"
