@@ -273,7 +273,6 @@ Module modMain
     End Function
 
     Public Sub SetColWD(ByVal sFile As String, ByVal sLines() As String)
-        Directory.CreateDirectory(APP_Path & "\FormIni")
         File.WriteAllLines(APP_Path & "\FormIni\" & sFile, sLines)
     End Sub
 
