@@ -1,0 +1,92 @@
+''' <summary>
+''' FrmEntry on the sales page with the customer 다라슈퍼 (1002) picked, as a user does after login.
+''' </summary>
+Public Class EntryTests
+    Implements IDisposable
+
+    Private ReadOnly m_frm As FrmEntry
+
+    Public Sub New()
+        TestSetup.Ready()
+        ' What the login leaves: the user's office and the database version.
+        g_nOcode = 1
+        g_DBver = GetSqlValue("SELECT sdate FROM udate WHERE code = 2")
+        m_frm = New FrmEntry
+        m_frm.Show()
+        m_frm.cbWhere.SelectedIndex = 2
+        m_frm.txtCName.Text = "다라"
+        m_frm.BtnCustom.PerformClick()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        m_frm.Close()
+        SetOptionValue("Printer", 0)
+    End Sub
+
+    Private Sub SaveLine()
+        m_frm.txtPName.Text = "생수"
+        m_frm.BtnProduct.PerformClick()
+        m_frm.txtQty.Text = "2"
+        m_frm.BtnSave.PerformClick()
+    End Sub
+
+    Private Function Num(ByVal sSql As String) As Double
+        Return Val(GetSqlValue(sSql))
+    End Function
+
+    <Fact>
+    Public Sub ASaleSavedOnTheScreenLandsInSaleAndTakesTheStock()
+        Dim nLines As Double = Num("SELECT COUNT(*) FROM sale WHERE ccode = '1002' AND pcode = '10004' AND qnt = 2")
+        Dim dStock As Double = Num("SELECT SUM(qnt) FROM invn_real WHERE pcode = '10004'")
+
+        SaveLine()
+
+        Assert.Equal(nLines + 1, Num("SELECT COUNT(*) FROM sale WHERE ccode = '1002' AND pcode = '10004' AND qnt = 2"))
+        Assert.Equal(dStock - 2, Num("SELECT SUM(qnt) FROM invn_real WHERE pcode = '10004'"))
+    End Sub
+
+    <Fact>
+    Public Sub AReceiptSavedAndDeletedMovesTheBalance()
+        Const sCount As String = "SELECT COUNT(*) FROM receive WHERE ccode = '1002' AND price = 1000 AND dc = 100 AND type = 5"
+        m_frm.btnPrice.PerformClick()
+        Dim nBefore As Double = Num(sCount)
+        Dim dBalance As Double = Val(m_frm.txtNowM.Text.Replace(",", ""))
+
+        m_frm.CmbCashType.SelectedIndex = 1 '카드
+        m_frm.txtInprice.Text = "1,000"
+        m_frm.TxtIPDC.Text = "100"
+        m_frm.BtnipSave.PerformClick()
+
+        Assert.Equal(nBefore + 1, Num(sCount))
+        Assert.Equal(dBalance - 1100, Val(m_frm.txtNowM.Text.Replace(",", "")))
+
+        ' The new receipt is the last row of the list.
+        m_frm.DGReceive.CurrentRowIndex = CType(m_frm.DGReceive.DataSource, DataTable).Rows.Count - 1
+        m_frm.BtnipDel.PerformClick()
+
+        Assert.Equal(nBefore, Num(sCount))
+        Assert.Equal(dBalance, Val(m_frm.txtNowM.Text.Replace(",", "")))
+    End Sub
+
+    <Theory>
+    <InlineData(0, "Bluebird")>
+    <InlineData(12, "STM")>
+    <InlineData(10, "AT970")>
+    Public Sub TheSlipPrintsOnEachPrinterFamily(ByVal nPrinter As Integer, ByVal sDevice As String)
+        SetOptionValue("Printer", nPrinter)
+        If nPrinter = 10 Then
+            ' As the main menu does for the AT970 model (option CmbPda 2).
+            modMain.print = New PrinterDLL_Net.Printer(New FrmMain2)
+            modMain.print.PrnDef_PowerSet(True)
+            modMain.print.PrnDef_OpenEx()
+        End If
+        SaveLine()
+        m_frm.BtnChk.PerformClick()
+
+        Dim sOut As String = TestSetup.Printed(Sub() m_frm.BtnPrint.PerformClick())
+
+        Assert.Contains("==== " & sDevice & " ====", sOut)
+        Assert.Contains("다라슈퍼", sOut)
+        Assert.Contains("생수", sOut)
+    End Sub
+End Class
