@@ -543,6 +543,8 @@ Module modDBGrid
         DG.HeaderBackColor = Color.FromArgb(128, 128, 255)
         DG.HeaderForeColor = Color.White
         DG.GridLineColor = Color.Gray
+        ' The PDA's grid has no caption bar.
+        DG.CaptionVisible = False
 
     End Sub
 

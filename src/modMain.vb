@@ -106,7 +106,7 @@ Module modMain
         ChkAT970Prt_Sale1_Opt = GetOptionValue("ChkAT970Prt_Sale1", "True")
         ChkAT970Prt_Sale2_Opt = GetOptionValue("ChkAT970Prt_Sale2", "True")
         ChkAT970Prt_Sale3_Opt = GetOptionValue("ChkAT970Prt_Sale3", "True")
-        ChkAT970Prt_Sale4_Opt = GetOptionValue("ChkAT970Prt_Sale4", "True")
+        ChkAT970Prt_Sale4_Opt = GetOptionValue("ChkAT970Prt_Sale4", "False")
         ChkAT970Prt_BuyT1_Opt = GetOptionValue("ChkAT970Prt_BuyT1", "True")
         ChkAT970Prt_BuyT2_Opt = GetOptionValue("ChkAT970Prt_BuyT2", "True")
         ChkAT970Prt_Total_Opt = GetOptionValue("ChkAT970Prt_Total", "True")

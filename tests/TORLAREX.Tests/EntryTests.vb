@@ -68,6 +68,18 @@ Public Class EntryTests
         Assert.Equal(dBalance, Val(m_frm.txtNowM.Text.Replace(",", "")))
     End Sub
 
+    <Fact>
+    Public Sub TheSlipPrintsOnTheWoosim()
+        SetOptionValue("Printer", 2)
+        SaveLine()
+        m_frm.BtnChk.PerformClick()
+
+        Dim sOut As String = TestSetup.Printed(Sub() Assert.True(TestSetup.ClosingMessageBoxes(Sub() m_frm.BtnPrint.PerformClick())))
+
+        Assert.Contains("==== Woosim ====", sOut)
+        Assert.Contains("생수", sOut)
+    End Sub
+
     <Theory>
     <InlineData(0, "Bluebird")>
     <InlineData(12, "STM")>
@@ -88,5 +100,6 @@ Public Class EntryTests
         Assert.Contains("==== " & sDevice & " ====", sOut)
         Assert.Contains("다라슈퍼", sOut)
         Assert.Contains("생수", sOut)
+        If nPrinter = 10 Then modMain.print.Printer_Close()
     End Sub
 End Class

@@ -22,6 +22,31 @@ Public Module TestSetup
     End Sub
 
     ''' <summary>
+    ''' Runs the action; a message box it shows is closed by a timer that runs in the box's own
+    ''' message loop. Tells whether one was shown.
+    ''' </summary>
+    Public Function ClosingMessageBoxes(ByVal action As Action) As Boolean
+        Dim bBox As Boolean = False
+        Dim tmr As New System.Windows.Forms.Timer With {.Interval = 200}
+        AddHandler tmr.Tick, Sub()
+                                 For Each f As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms
+                                     If f.GetType.Name = "MessageBoxForm" Then
+                                         bBox = True
+                                         f.Close()
+                                         Exit For
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+        Try
+            action()
+        Finally
+            tmr.Dispose()
+        End Try
+        Return bBox
+    End Function
+
+    ''' <summary>
     ''' What the printer stand-ins append to PrinterOut.txt while the action runs.
     ''' </summary>
     Public Function Printed(ByVal action As Action) As String

@@ -31,25 +31,12 @@ Public Class VendorWebTests
     End Sub
 
     ''' <summary>
-    ''' FrmLogin.BugVerCheck as the login screen runs it. Its message box, if it shows, is closed
-    ''' by a timer that runs in the box's own message loop, and bShown tells of it.
+    ''' FrmLogin.BugVerCheck as the login screen runs it; bShown tells whether its message box showed.
     ''' </summary>
     Private Function BugVerCheck(ByRef bShown As Boolean) As Boolean
-        Dim bBox As Boolean = False
-        Dim tmr As New Timer With {.Interval = 200}
-        AddHandler tmr.Tick, Sub()
-                                 For Each f As Form In Application.OpenForms
-                                     If f.GetType.Name = "MessageBoxForm" Then
-                                         bBox = True
-                                         f.Close()
-                                         Exit For
-                                     End If
-                                 Next
-                             End Sub
-        tmr.Start()
-        BugVerCheck = GetType(FrmLogin).GetMethod("BugVerCheck", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(New FrmLogin, Nothing)
-        tmr.Dispose()
-        bShown = bBox
+        Dim bResult As Boolean
+        bShown = TestSetup.ClosingMessageBoxes(Sub() bResult = GetType(FrmLogin).GetMethod("BugVerCheck", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(New FrmLogin, Nothing))
+        Return bResult
     End Function
 
     <Fact>
