@@ -55,6 +55,9 @@ Public Class FrmOptions
         Next
 
         modDBGrid.DG_Design(DGOptions)
+        ' The values are changed in the grid; its rows are the options.
+        DGOptions.ReadOnly = False
+        m_table.DefaultView.AllowNew = False
         Dim dgTabStyle As New DataGridTableStyle
         dgTabStyle.MappingName = "options"
         Call AddGridColumnStyle(dgTabStyle, "항목", "code", 100)

@@ -543,8 +543,9 @@ Module modDBGrid
         DG.HeaderBackColor = Color.FromArgb(128, 128, 255)
         DG.HeaderForeColor = Color.White
         DG.GridLineColor = Color.Gray
-        ' The PDA's grid has no caption bar.
+        ' The PDA's grid only shows rows: no caption bar, no editing in place, no new-row line.
         DG.CaptionVisible = False
+        DG.ReadOnly = True
 
     End Sub
 

@@ -209,12 +209,20 @@ Module modMain
 
     ''' <summary>
     ''' Sizes the form to the PDA screen of the chosen resolution (g_iPicel): 240 by 296 scaled by
-    ''' g_dMulty, less the bars g_iOSY takes off. The PDA's Tahoma, at 8 points so that a text
-    ''' fits the 21-pixel buttons here.
+    ''' g_dMulty, less the bars g_iOSY takes off. The PDA's Tahoma, at 8 points: here a text
+    ''' shows in a control of the PDA's 21-pixel height only up to that size.
     ''' </summary>
     Public Sub FormInit(ByVal frm As Form)
         frm.ClientSize = New Size(CInt(240 * g_dMulty), CInt(296 * g_dMulty) + g_iOSY)
         frm.Font = New Font("Tahoma", 8.0!, FontStyle.Regular)
+        FitFonts(frm)
+    End Sub
+
+    Private Sub FitFonts(ByVal parent As Control)
+        For Each c As Control In parent.Controls
+            If c.Height <= 21 AndAlso c.Font.Size > 8 Then c.Font = New Font(c.Font.FontFamily, 8.0!, c.Font.Style)
+            FitFonts(c)
+        Next
     End Sub
 
     ''' <summary>
