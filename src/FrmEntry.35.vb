@@ -94,7 +94,7 @@ Partial Public Class FrmEntry
                             Me.DGTrade.Item(SubRowIdx2, 7) = RoundArith(BGongDC, 0)
 
 
-                            Trade_Change(SumRowIdx, sPCode, BQnt, BPriceNew, BGongDC, sPrnGubun2, Val(g_sNum), Val(Me.DGTrade.Item(SubRowIdx2, 4).ToString.Replace(",", "")))
+                            Trade_Change(SumRowIdx, sPCode, BQnt, BPriceNew, RoundArith(BGongDC, 0), sPrnGubun2, Val(g_sNum), Val(Me.DGTrade.Item(SubRowIdx2, 4).ToString.Replace(",", "")))
 
                             If m_sTblnm = "sale" Then
                                 UpdateCurnInvnQnt(sPCode, Val(Me.DGTrade.Item(SubRowIdx2, 5).ToString.Replace(",", "")) * -1, sPrnGubun2)
@@ -131,7 +131,7 @@ Partial Public Class FrmEntry
                             Me.DGTrade.Item(SubRowIdx2, 7) = RoundArith(BGongDC, 0)
 
 
-                            Trade_Change(SumRowIdx, sPCode, BQnt, BPriceNew, BGongDC, sPrnGubun2, Val(Me.DGTrade.Item(SubRowIdx2, 3).ToString.Replace(",", "")), Val(g_sNum))
+                            Trade_Change(SumRowIdx, sPCode, BQnt, BPriceNew, RoundArith(BGongDC, 0), sPrnGubun2, Val(Me.DGTrade.Item(SubRowIdx2, 3).ToString.Replace(",", "")), Val(g_sNum))
 
                             If m_sTblnm = "sale" Then
                                 UpdateCurnInvnQnt(sPCode, Val(Me.DGTrade.Item(SubRowIdx2, 5).ToString.Replace(",", "")) * -1, sPrnGubun2)
@@ -233,7 +233,7 @@ Partial Public Class FrmEntry
                             Me.DGTrade.Item(SubRowIdx, 8) = RoundArith(BGongDC, 0)
 
 
-                            Trade_Change(SumRowIdx, sPCode, BQnt, BPriceNew, BGongDC, sPrnGubun, Val(g_sNum), Val(Me.DGTrade.Item(SubRowIdx, 5).ToString.Replace(",", "")))
+                            Trade_Change(SumRowIdx, sPCode, BQnt, BPriceNew, RoundArith(BGongDC, 0), sPrnGubun, Val(g_sNum), Val(Me.DGTrade.Item(SubRowIdx, 5).ToString.Replace(",", "")))
 
                             If m_sTblnm = "sale" Then
                                 UpdateCurnInvnQnt(sPCode, Val(Me.DGTrade.Item(SubRowIdx, 6).ToString.Replace(",", "")) * -1, sPrnGubun)
@@ -284,7 +284,7 @@ Partial Public Class FrmEntry
                             Me.DGTrade.Item(SubRowIdx, 8) = RoundArith(BGongDC, 0)
 
 
-                            Trade_Change(SumRowIdx, sPCode, BQnt, BPriceNew, BGongDC, sPrnGubun, Val(Me.DGTrade.Item(SubRowIdx, 4).ToString.Replace(",", "")), Val(g_sNum))
+                            Trade_Change(SumRowIdx, sPCode, BQnt, BPriceNew, RoundArith(BGongDC, 0), sPrnGubun, Val(Me.DGTrade.Item(SubRowIdx, 4).ToString.Replace(",", "")), Val(g_sNum))
 
                             If m_sTblnm = "sale" Then
                                 UpdateCurnInvnQnt(sPCode, Val(Me.DGTrade.Item(SubRowIdx, 6).ToString.Replace(",", "")) * -1, sPrnGubun)

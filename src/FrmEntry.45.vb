@@ -168,18 +168,27 @@ Partial Public Class FrmEntry
 #Region "입금처리"
     Private Sub BtnipSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnipSave.Click
         Dim iType As Integer = 1 '현금
+        Dim sItem As String = ""
+        Dim iSub As Integer
+        Dim sCols As String = "ccode, cname, price, dealdate, dealtime, dc, type, subcode, submemo, fee, seq"
+        Dim sVals As String = "@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10"
         Try
             If txtInprice.Text = "" Then
                 MessageBox.Show("금액을 입력하세요")
                 Exit Sub
             End If
-            ' The type codes are the ones Load_receive maps back: 1 cash, 5 card, 6 bank.
-            If CmbCashType.SelectedIndex = 1 Then iType = 5
-            If CmbCashType.SelectedIndex = 2 Then iType = 6
+            ' The type codes are the ones Load_receive maps back: 1 cash, 5 card, 6 bank. As in
+            ' BtnPaySave, the card or bank item is "code name" and a card's fee comes from crcard.
+            If CmbCashType.SelectedIndex = 1 Then iType = 5 : sItem = CmbCard.SelectedItem
+            If CmbCashType.SelectedIndex = 2 Then iType = 6 : sItem = CmbBank.SelectedItem
+            iSub = Val(Strings.Left(sItem, InStr(sItem, " ")))
+            ' createdate exists only from DB version "008"; it is the deal date.
+            If g_DBver >= "008" Then sCols &= ", createdate" : sVals &= ", @p3"
 
-            If SqlExecute("INSERT INTO receive (ccode, dealdate, price, dc, type, seq) VALUES (@p0, @p1, @p2, @p3, @p4, @p5)",
-                          txtCcode.Text, Format(Now, "yyyy-MM-dd"), Val(txtInprice.Text.Replace(",", "")),
-                          Val(TxtIPDC.Text.Replace(",", "")), iType, m_seq) = False Then
+            If SqlExecute("INSERT INTO receive (" & sCols & ") VALUES (" & sVals & ")",
+                          txtCcode.Text, txtCName.Text, Val(txtInprice.Text.Replace(",", "")), Format(Now, "yyyy-MM-dd"),
+                          Format(Now, "HHmm"), Val(TxtIPDC.Text.Replace(",", "")), iType, iSub, Mid(sItem, InStr(sItem, " ") + 1),
+                          If(iType = 5, Val(GetSqlValue("SELECT fee FROM crcard WHERE code = @p0", iSub)), 0), m_seq) = False Then
                 MessageBox.Show(modMain.g_sSaveErrorMsg)
                 Exit Sub
             End If

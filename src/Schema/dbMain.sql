@@ -198,11 +198,17 @@ CREATE TABLE sale (
 CREATE TABLE receive (
     code INTEGER PRIMARY KEY AUTOINCREMENT,
     ccode TEXT COLLATE NOCASE,
+    cname TEXT COLLATE NOCASE,
     dealdate TEXT,
+    dealtime TEXT,
     price FLOAT,
     dc FLOAT,
     type INTEGER,
-    seq INTEGER
+    subcode INTEGER,
+    submemo TEXT COLLATE NOCASE,
+    fee FLOAT,
+    seq INTEGER,
+    createdate TEXT
 );
 
 CREATE TABLE payment (

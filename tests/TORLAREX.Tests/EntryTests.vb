@@ -46,8 +46,9 @@ Public Class EntryTests
     End Sub
 
     <Fact>
-    Public Sub AReceiptSavedAndDeletedMovesTheBalance()
+    Public Sub ACardReceiptSavedKeepsTheCardAndDeletedMovesTheBalance()
         Const sCount As String = "SELECT COUNT(*) FROM receive WHERE ccode = '1002' AND price = 1000 AND dc = 100 AND type = 5"
+        SqlExecute("UPDATE crcard SET fee = 2.5 WHERE code = 1")
         m_frm.btnPrice.PerformClick()
         Dim nBefore As Double = Num(sCount)
         Dim dBalance As Double = Val(m_frm.txtNowM.Text.Replace(",", ""))
@@ -56,8 +57,12 @@ Public Class EntryTests
         m_frm.txtInprice.Text = "1,000"
         m_frm.TxtIPDC.Text = "100"
         m_frm.BtnipSave.PerformClick()
+        SqlExecute("UPDATE crcard SET fee = 0 WHERE code = 1")
 
         Assert.Equal(nBefore + 1, Num(sCount))
+        ' The customer, the card's code, name and fee, as a payment keeps them.
+        Assert.Equal("다라슈퍼|1|한빛카드|2.5|" & Format(Now, "yyyy-MM-dd"),
+                     GetSqlValue("SELECT cname || '|' || subcode || '|' || submemo || '|' || fee || '|' || createdate FROM receive WHERE code = (SELECT MAX(code) FROM receive)"))
         Assert.Equal(dBalance - 1100, Val(m_frm.txtNowM.Text.Replace(",", "")))
 
         ' The new receipt is the last row of the list.
@@ -101,5 +106,26 @@ Public Class EntryTests
         Assert.Contains("다라슈퍼", sOut)
         Assert.Contains("생수", sOut)
         If nPrinter = 10 Then modMain.print.Printer_Close()
+    End Sub
+
+    <Fact>
+    Public Sub AQuantityChangedInTheGridStoresTheWholeDiscountItShows()
+        m_frm.txtPName.Text = "생수"
+        m_frm.BtnProduct.PerformClick()
+        m_frm.txtQty.Text = "2"
+        m_frm.TxtDC.Text = "85"
+        m_frm.BtnSave.PerformClick()
+        Dim nCode As Integer = Num("SELECT MAX(code) FROM sale")
+        Dim i As Integer = 0
+        While Val(m_frm.DGTrade(i, 13).ToString) <> nCode
+            i += 1
+        End While
+
+        ' 85 off 2 pieces becomes 127.5 off 3, shown as 128.
+        g_bNumView = False
+        g_sNum = "3"
+        m_frm.DGTrade.CurrentCell = New System.Windows.Forms.DataGridCell(i, 5)
+
+        Assert.Equal(128.0, Num("SELECT dc FROM sale WHERE code = " & nCode))
     End Sub
 End Class
