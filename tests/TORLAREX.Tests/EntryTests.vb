@@ -69,6 +69,31 @@ Public Class EntryTests
     End Sub
 
     <Fact>
+    Public Sub APaymentSavedAndDeletedMovesWhatIsOwed()
+        Const sCount As String = "SELECT COUNT(*) FROM payment WHERE ccode = '2001' AND price = 3000 AND dc = 200 AND type = 1"
+        m_frm.cbWhere.SelectedIndex = 1 '매입
+        m_frm.txtCName.Text = "마바"
+        m_frm.BtnCustom.PerformClick()
+        m_frm.btnPrice.PerformClick() '출금
+        Dim nBefore As Double = Num(sCount)
+        Dim dPaid As Double = Val(m_frm.TxtTodayPay.Text.Replace(",", ""))
+        Dim dOwed As Double = Val(m_frm.TxtTodayMibul.Text.Replace(",", ""))
+
+        m_frm.TxtPayPrice.Text = "3,000"
+        m_frm.TxtPayDC.Text = "200"
+        m_frm.BtnPaySave.PerformClick()
+
+        Assert.Equal(nBefore + 1, Num(sCount))
+        Assert.Equal(dPaid + 3200, Val(m_frm.TxtTodayPay.Text.Replace(",", "")))
+        Assert.Equal(dOwed - 3200, Val(m_frm.TxtTodayMibul.Text.Replace(",", "")))
+
+        ' The new payment is the last row of the list.
+        m_frm.DGPayment.CurrentRowIndex = CType(m_frm.DGPayment.DataSource, DataTable).Rows.Count - 1
+        m_frm.BtnPayDel.PerformClick()
+        Assert.Equal(nBefore, Num(sCount))
+    End Sub
+
+    <Fact>
     Public Sub TheSlipPrintsOnTheWoosim()
         SetOptionValue("Printer", 2)
         SaveLine()
@@ -86,12 +111,8 @@ Public Class EntryTests
     <InlineData(10, "AT970")>
     Public Sub TheSlipPrintsOnEachPrinterFamily(ByVal nPrinter As Integer, ByVal sDevice As String)
         SetOptionValue("Printer", nPrinter)
-        If nPrinter = 10 Then
-            ' As the main menu does for the AT970 model (option CmbPda 2).
-            modMain.print = New PrinterDLL_Net.Printer(New FrmMain2)
-            modMain.print.PrnDef_PowerSet(True)
-            modMain.print.PrnDef_OpenEx()
-        End If
+        ' The main menu opens the AT970 for the option CmbPda 2.
+        Dim main As FrmMain2 = If(nPrinter = 10, TestSetup.MainMenu(2), Nothing)
         SaveLine()
         m_frm.BtnChk.PerformClick()
 
@@ -100,6 +121,6 @@ Public Class EntryTests
         Assert.Contains("==== " & sDevice & " ====", sOut)
         Assert.Contains("다라슈퍼", sOut)
         Assert.Contains("생수", sOut)
-        If nPrinter = 10 Then modMain.print.Printer_Close()
+        If main IsNot Nothing Then TestSetup.CloseMainMenu(main)
     End Sub
 End Class

@@ -31,18 +31,15 @@ Public Class PrintTests
 
     <Fact>
     Public Sub AT970PrintsTheReceivables()
-        print = New PrinterDLL_Net.Printer(New FrmMain2)
-        print.PrnDef_PowerSet(True)
-        print.PrnDef_OpenEx()
+        Dim main As FrmMain2 = TestSetup.MainMenu(2)
         Assert.Contains("[L]최종미수현황", PrintMisu(10))
-        print.Printer_Close()
+        TestSetup.CloseMainMenu(main)
     End Sub
 
     <Fact>
     Public Sub MC8800pPrintsTheReceivables()
-        dllPrinter = New M3PosDllNet.M3PosPrinterNet
-        dllPrinter.Init_Printer(IntPtr.Zero, "COM2:", 9600)
+        Dim main As FrmMain2 = TestSetup.MainMenu(3)
         Assert.Contains("==== MC-8800p ====", PrintMisu(16))
-        dllPrinter.Close_Printer()
+        TestSetup.CloseMainMenu(main)
     End Sub
 End Class

@@ -23,16 +23,18 @@ Public Module TestSetup
 
     ''' <summary>
     ''' Runs the action; a message box it shows is closed by a timer that runs in the box's own
-    ''' message loop. Tells whether one was shown.
+    ''' message loop, or answered with its button sAnswer ("Yes", "No") where it has one. Tells
+    ''' whether one was shown.
     ''' </summary>
-    Public Function ClosingMessageBoxes(ByVal action As Action) As Boolean
+    Public Function ClosingMessageBoxes(ByVal action As Action, Optional ByVal sAnswer As String = "") As Boolean
         Dim bBox As Boolean = False
         Dim tmr As New System.Windows.Forms.Timer With {.Interval = 200}
         AddHandler tmr.Tick, Sub()
                                  For Each f As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms
                                      If f.GetType.Name = "MessageBoxForm" Then
                                          bBox = True
-                                         f.Close()
+                                         Dim btn As System.Windows.Forms.Button = f.Controls.OfType(Of System.Windows.Forms.Button).FirstOrDefault(Function(b) b.Text = sAnswer)
+                                         If btn Is Nothing Then f.Close() Else btn.PerformClick()
                                          Exit For
                                      End If
                                  Next
@@ -45,6 +47,28 @@ Public Module TestSetup
         End Try
         Return bBox
     End Function
+
+    ''' <summary>
+    ''' The main menu (FrmMain2) as the login opens it, with the option CmbPda: 2 opens the AT970,
+    ''' 3 the MC-8800p.
+    ''' </summary>
+    Public Function MainMenu(ByVal nPda As Integer) As FrmMain2
+        SetOptionValue("CmbPda", nPda)
+        Dim frm As New FrmMain2
+        frm.Show()
+        Return frm
+    End Function
+
+    ''' <summary>
+    ''' 종료, answered Yes: the main menu closes its printer, keeps the options and ends the program
+    ''' (Application.Exit closes every form). The quit that leaves is taken, as the program's loop
+    ''' takes it, so the next dialog shows.
+    ''' </summary>
+    Public Sub CloseMainMenu(ByVal frm As FrmMain2)
+        ClosingMessageBoxes(Sub() frm.MenuItem_Close.PerformClick(), "Yes")
+        System.Windows.Forms.Application.DoEvents()
+        SetOptionValue("CmbPda", 0)
+    End Sub
 
     ''' <summary>
     ''' What the printer stand-ins append to PrinterOut.txt while the action runs.
