@@ -544,9 +544,38 @@ Module modDBGrid
         DG.HeaderForeColor = Color.White
         DG.GridLineColor = Color.Gray
         ' The PDA's grid only shows rows: no caption bar, no editing in place, no new-row line.
+        ' Mono draws that line for a list that allows new rows, and edits a cell such a list does
+        ' not have when it is empty; so new rows go off, with the list unbound meanwhile, or the
+        ' change would move the grid to row 0 and pick it.
         DG.CaptionVisible = False
+        Dim table As DataTable = TryCast(DG.DataSource, DataTable)
+        If table IsNot Nothing AndAlso table.DefaultView.AllowNew Then
+            DG.DataSource = Nothing
+            table.DefaultView.AllowNew = False
+            DG.DataSource = table
+        End If
         DG.ReadOnly = True
+        ' Mono leaves the edit box of a list's last pick over the new rows when the list was hidden,
+        ' and does not pick a clicked cell it is editing: the boxes go, and a click ends the edit.
+        For Each c As Control In DG.Controls
+            If TypeOf c Is TextBox Then c.Visible = False
+        Next
+        RemoveHandler DG.MouseDown, AddressOf DG_MouseDown
+        AddHandler DG.MouseDown, AddressOf DG_MouseDown
 
+    End Sub
+
+    ' EndEdit asks for a column: this one is none of a grid's, whose own edit box the grid hides
+    ' when it sets the clicked cell.
+    Private ReadOnly m_NoColumn As New DataGridTextBoxColumn
+
+    ''' <summary>
+    ''' Before Mono's grid takes a click on a cell of a read-only list, its edit ends: it then sets
+    ''' the clicked cell and raises CurrentCellChanged, also for the cell it was on.
+    ''' </summary>
+    Private Sub DG_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
+        Dim DG As DataGrid = CType(sender, DataGrid)
+        If DG.ReadOnly AndAlso DG.HitTest(e.X, e.Y).Type = DataGrid.HitTestType.Cell Then DG.EndEdit(m_NoColumn, DG.CurrentRowIndex, True)
     End Sub
 
 End Module

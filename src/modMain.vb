@@ -210,12 +210,15 @@ Module modMain
     ''' <summary>
     ''' Sizes the form to the PDA screen of the chosen resolution (g_iPicel): 240 by 296 scaled by
     ''' g_dMulty, less the bars g_iOSY takes off. The PDA's Tahoma, at 8 points: here a text
-    ''' shows in a control of the PDA's 21-pixel height only up to that size.
+    ''' shows in a control of the PDA's 21-pixel height only up to that size. A click on a screen's
+    ''' text box goes through PadClickFilter.
     ''' </summary>
     Public Sub FormInit(ByVal frm As Form)
         frm.ClientSize = New Size(CInt(240 * g_dMulty), CInt(296 * g_dMulty) + g_iOSY)
         frm.Font = New Font("Tahoma", 8.0!, FontStyle.Regular)
         FitFonts(frm)
+        Application.RemoveMessageFilter(m_PadClick)
+        Application.AddMessageFilter(m_PadClick)
     End Sub
 
     Private Sub FitFonts(ByVal parent As Control)
@@ -224,6 +227,26 @@ Module modMain
             FitFonts(c)
         Next
     End Sub
+
+    Private ReadOnly m_PadClick As New PadClickFilter
+
+    ''' <summary>
+    ''' Mono focuses a clicked text box twice in one mouse-down, then captures the mouse for it: a
+    ''' box whose GotFocus opens the number pad (FrmNum) and moves the focus on opened it again and
+    ''' took the next clicks. With the pad on, the click focuses the box first, and is done when the
+    ''' focus moved on.
+    ''' </summary>
+    Private Class PadClickFilter
+        Implements IMessageFilter
+
+        Public Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
+            If m.Msg <> &H201 OrElse KeyNumView_Opt <> "True" Then Return False '&H201 WM_LBUTTONDOWN
+            Dim box As TextBox = TryCast(Control.FromHandle(m.HWnd), TextBox)
+            If box Is Nothing OrElse box.Focused OrElse Not box.CanFocus Then Return False
+            box.Focus()
+            Return Not box.Focused
+        End Function
+    End Class
 
     ''' <summary>
     ''' Checks the maker's hosts; without bCheck it returns the last result.
