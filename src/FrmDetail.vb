@@ -23,7 +23,7 @@ Public Class FrmDetail
         DTdate1.Value = Today
         DTdate2.Value = Today
         modDBGrid.DG_Design(dgList)
-        ' Today's rows at once; the DataGrid also fails when it loses focus with no data bound.
+        ' Today's rows at once.
         Call Refresh_Sheet()
     End Sub
 

@@ -25,7 +25,7 @@ Public Class FrmDetailPrint
             Call AddGridColumnStyle(dgTabStyle, sKind, sKind, 55)
         Next
         dgList.TableStyles.Add(dgTabStyle)
-        ' Today's totals at once; the DataGrid also fails when it loses focus with no data bound.
+        ' Today's totals at once.
         Call Refresh_Sheet()
     End Sub
 

@@ -140,6 +140,10 @@ Public Class FrmInitCustomer
         Cursor.Current = Cursors.Default
         PnlChoSel.Visible = False
     End Sub
+
+    Private Sub BtnChosungClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnChosungClose.Click
+        PnlChoSel.Visible = False
+    End Sub
 #End Region
 
     Private Sub DGCustomer_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DGCustomer.CurrentCellChanged

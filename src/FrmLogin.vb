@@ -50,9 +50,9 @@ Public Class FrmLogin
         Select Case g_iPDAOSType
 
             Case 2
-                g_sActiveSKComIP = GetOptionValue("ActiveSKComIP_WM", "169.254.2.2")
+                g_sActiveSKComIP = GetOptionValue("ActiveSKComIP_WM")
             Case Else
-                g_sActiveSKComIP = GetOptionValue("ActiveSKComIP", "192.168.55.100")
+                g_sActiveSKComIP = GetOptionValue("ActiveSKComIP")
 
         End Select
 
@@ -71,6 +71,7 @@ Public Class FrmLogin
             If newAppInstance = True Then
                 MessageBox.Show("이미 프로그램 실행중입니다.")
                 Application.Exit()
+                Return
             End If
 
             If (Directory.Exists(APP_Path & "\DBS") <> True) Then

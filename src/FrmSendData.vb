@@ -34,7 +34,7 @@ Public Class FrmSendData
         table.Columns.Add(New DataColumn("name", GetType(String)))
         table.Columns.Add(New DataColumn("cnt", GetType(String)))
         For i As Integer = 0 To m_sTables.Length - 1
-            table.Rows.Add(m_sNames(i), GetSqlValue("SELECT COUNT(*) FROM " & m_sTables(i)))
+            table.Rows.Add(m_sNames(i), GetSQLCount(m_sTables(i)))
         Next
         dgList.DataSource = table
     End Sub

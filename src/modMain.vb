@@ -89,83 +89,123 @@ Module modMain
     Public OPT_PC_iDCType As Integer
 
     ''' <summary>
+    ''' The local options 환경설정 (FrmOptions) shows, with the defaults the program reads them
+    ''' with: GetOptionValue without a default takes it from here. The login, screen and licence
+    ''' keys are set on their own screens.
+    ''' </summary>
+    Public ReadOnly g_sOptions(,) As String = { _
+        {"Printer", "0"}, {"CmbPda", "0"}, {"SetPort", "1"}, {"BaudRate", "0"}, {"SetProtcol", "0"}, _
+        {"CardKind", "0"}, {"EquitMent", "0"}, {"DanNO", ""}, {"AccountNum", ""}, _
+        {"ActiveSKComIP", "192.168.55.100"}, {"ActiveSKComIP_WM", "169.254.2.2"}, _
+        {"PrtBold", "False"}, {"PrtBlank", "3"}, {"PrintTitle", "거래명세표"}, {"PrintMemo", ""}, _
+        {"PrintPageNum", "1"}, {"PrintBarcodeNot", "False"}, {"PrintDivLine", "False"}, _
+        {"PrintDangaNot", "False"}, {"PrintQutNot", "False"}, {"PrintNormNot", "False"}, _
+        {"PrintPreviewUse", "False"}, {"PrintSpaceLine", "False"}, _
+        {"ChkAT970Prt_Title", "True"}, {"ChkAT970Prt_Time", "True"}, {"ChkAT970Prt_Give", "True"}, _
+        {"ChkAT970Prt_Recive", "True"}, {"ChkAT970Prt_Sale1", "True"}, {"ChkAT970Prt_Sale2", "True"}, _
+        {"ChkAT970Prt_Sale3", "True"}, {"ChkAT970Prt_Sale4", "False"}, {"ChkAT970Prt_BuyT1", "True"}, _
+        {"ChkAT970Prt_BuyT2", "True"}, {"ChkAT970Prt_Total", "True"}, {"ChkAT970Prt_Remo", "True"}, _
+        {"ChkAT970Prt_Omisu", "True"}, {"ChkAT970Prt_Nmisu", "True"}, {"ChkAT970Prt_Bank", "True"}, _
+        {"ChkAT970Prt_Memo", "True"}, {"ChkAT970Prt_Sign", "True"}, _
+        {"chkSysBigo1", "True"}, {"chkSysBigo2", "True"}, {"chkUsrBigo1", "False"}, {"txtUsrBigo1", ""}, _
+        {"chkUsrBigo2", "False"}, {"txtUsrBigo2", ""}, {"chkUsrBigo3", "False"}, {"txtUsrBigo3", ""}, _
+        {"KeyBoardView", "False"}, {"KeyNumView", "False"}, {"KeyNumEnterSave", "False"}, _
+        {"ChkStartNum", "False"}, {"ChkBoxFirst", "False"}, {"ChkHideAmt", "False"}, _
+        {"ChkMibulUse", "False"}, {"ChkSeqInputPrice", "True"}, {"ChkStarOpt", "True"}, _
+        {"chkHidebtnNew", "False"}, _
+        {"SelectBarcode", "True"}, {"SelectProd", "True"}, {"SelectNorm", "False"}, _
+        {"SelectPcode", "True"}, {"SelectPcode2", "False"}, {"SelectCname", "True"}, _
+        {"SelectCcode", "False"}, {"SelectProdQuc", "False"}, {"SelectInJego", "False"}, _
+        {"SelectBoxUse", "True"}, {"SelectBoxSave", "False"}, {"SelectPiceSave", "False"}, _
+        {"SelectBoxAutoCalc", "False"}, {"SelectQntUse", "False"}, {"SelectCusPro", "False"}, _
+        {"SelectCusDC", "False"}, {"SelectPclDC", "False"}, {"SelectSpePriceNow", "False"}, _
+        {"SelectStartSave", "False"}, {"SelectMeltypNO", "False"}, {"SelectMultyPro", "False"}, _
+        {"SelectStockMsg", "False"}, {"SelectGongOfficeCode", "0"}, {"SelectMyStore", "0"}, _
+        {"SelectMyStoreCode", "1"}, {"SelectDCGubun", "0"}, {"SelectDCKind", "0"}, _
+        {"iCmbArrInput", "0"}, {"iProdLine", "0"}, {"iCustLine", "0"}, _
+        {"BasicNum", "0"}, {"SilsaBasicNum", "0"}}
+
+    ''' <summary>
     ''' Loads every *_Opt and OPT_* global from the local options, each under its own name
     ''' without the _Opt / OPT_ part.
     ''' </summary>
     Public Sub Option_Check()
-        CmbPda_Opt = Val(GetOptionValue("CmbPda", "0"))
-        KeyBoardView_Opt = GetOptionValue("KeyBoardView", "False")
-        KeyNumView_Opt = GetOptionValue("KeyNumView", "False")
-        KeyNumEnterSave_Opt = GetOptionValue("KeyNumEnterSave", "False")
-        ChkStartNum_Opt = GetOptionValue("ChkStartNum", "False")
+        CmbPda_Opt = Val(GetOptionValue("CmbPda"))
+        KeyBoardView_Opt = GetOptionValue("KeyBoardView")
+        KeyNumView_Opt = GetOptionValue("KeyNumView")
+        KeyNumEnterSave_Opt = GetOptionValue("KeyNumEnterSave")
+        ChkStartNum_Opt = GetOptionValue("ChkStartNum")
 
-        ChkAT970Prt_Title_Opt = GetOptionValue("ChkAT970Prt_Title", "True")
-        ChkAT970Prt_Time_Opt = GetOptionValue("ChkAT970Prt_Time", "True")
-        ChkAT970Prt_Give_Opt = GetOptionValue("ChkAT970Prt_Give", "True")
-        ChkAT970Prt_Recive_Opt = GetOptionValue("ChkAT970Prt_Recive", "True")
-        ChkAT970Prt_Sale1_Opt = GetOptionValue("ChkAT970Prt_Sale1", "True")
-        ChkAT970Prt_Sale2_Opt = GetOptionValue("ChkAT970Prt_Sale2", "True")
-        ChkAT970Prt_Sale3_Opt = GetOptionValue("ChkAT970Prt_Sale3", "True")
-        ChkAT970Prt_Sale4_Opt = GetOptionValue("ChkAT970Prt_Sale4", "False")
-        ChkAT970Prt_BuyT1_Opt = GetOptionValue("ChkAT970Prt_BuyT1", "True")
-        ChkAT970Prt_BuyT2_Opt = GetOptionValue("ChkAT970Prt_BuyT2", "True")
-        ChkAT970Prt_Total_Opt = GetOptionValue("ChkAT970Prt_Total", "True")
-        ChkAT970Prt_Remo_Opt = GetOptionValue("ChkAT970Prt_Remo", "True")
-        ChkAT970Prt_Omisu_Opt = GetOptionValue("ChkAT970Prt_Omisu", "True")
-        ChkAT970Prt_Nmisu_Opt = GetOptionValue("ChkAT970Prt_Nmisu", "True")
-        ChkAT970Prt_Bank_Opt = GetOptionValue("ChkAT970Prt_Bank", "True")
-        ChkAT970Prt_Memo_Opt = GetOptionValue("ChkAT970Prt_Memo", "True")
-        ChkAT970Prt_Sign_Opt = GetOptionValue("ChkAT970Prt_Sign", "True")
+        ChkAT970Prt_Title_Opt = GetOptionValue("ChkAT970Prt_Title")
+        ChkAT970Prt_Time_Opt = GetOptionValue("ChkAT970Prt_Time")
+        ChkAT970Prt_Give_Opt = GetOptionValue("ChkAT970Prt_Give")
+        ChkAT970Prt_Recive_Opt = GetOptionValue("ChkAT970Prt_Recive")
+        ChkAT970Prt_Sale1_Opt = GetOptionValue("ChkAT970Prt_Sale1")
+        ChkAT970Prt_Sale2_Opt = GetOptionValue("ChkAT970Prt_Sale2")
+        ChkAT970Prt_Sale3_Opt = GetOptionValue("ChkAT970Prt_Sale3")
+        ChkAT970Prt_Sale4_Opt = GetOptionValue("ChkAT970Prt_Sale4")
+        ChkAT970Prt_BuyT1_Opt = GetOptionValue("ChkAT970Prt_BuyT1")
+        ChkAT970Prt_BuyT2_Opt = GetOptionValue("ChkAT970Prt_BuyT2")
+        ChkAT970Prt_Total_Opt = GetOptionValue("ChkAT970Prt_Total")
+        ChkAT970Prt_Remo_Opt = GetOptionValue("ChkAT970Prt_Remo")
+        ChkAT970Prt_Omisu_Opt = GetOptionValue("ChkAT970Prt_Omisu")
+        ChkAT970Prt_Nmisu_Opt = GetOptionValue("ChkAT970Prt_Nmisu")
+        ChkAT970Prt_Bank_Opt = GetOptionValue("ChkAT970Prt_Bank")
+        ChkAT970Prt_Memo_Opt = GetOptionValue("ChkAT970Prt_Memo")
+        ChkAT970Prt_Sign_Opt = GetOptionValue("ChkAT970Prt_Sign")
 
-        OPT_PrtBold = GetOptionValue("PrtBold", "False")
-        OPT_PrtBlank = GetOptionValue("PrtBlank", "3")
-        PrintBarcodeNot_Opt = GetOptionValue("PrintBarcodeNot", "False")
-        PrintDivLine_Opt = GetOptionValue("PrintDivLine", "False")
-        PrintDangaNot_Opt = GetOptionValue("PrintDangaNot", "False")
-        PrintQutNot_Opt = GetOptionValue("PrintQutNot", "False")
-        PrintPreviewUse_Opt = GetOptionValue("PrintPreviewUse", "False")
-        PrintPageNum_Opt = GetOptionValue("PrintPageNum", "1")
-        PrintMemo_Opt = GetOptionValue("PrintMemo", "")
-        PrintTitle_Opt = GetOptionValue("PrintTitle", "거래명세표")
-        PrintNormNot_Opt = CBool(GetOptionValue("PrintNormNot", "False"))
-        SelectBoxAutoCalc_Opt = CBool(GetOptionValue("SelectBoxAutoCalc", "False"))
-        SelectCusPro_Opt = CBool(GetOptionValue("SelectCusPro", "False"))
+        OPT_PrtBold = GetOptionValue("PrtBold")
+        OPT_PrtBlank = GetOptionValue("PrtBlank")
+        PrintBarcodeNot_Opt = GetOptionValue("PrintBarcodeNot")
+        PrintDivLine_Opt = GetOptionValue("PrintDivLine")
+        PrintDangaNot_Opt = GetOptionValue("PrintDangaNot")
+        PrintQutNot_Opt = GetOptionValue("PrintQutNot")
+        PrintPreviewUse_Opt = GetOptionValue("PrintPreviewUse")
+        PrintPageNum_Opt = GetOptionValue("PrintPageNum")
+        PrintMemo_Opt = GetOptionValue("PrintMemo")
+        PrintTitle_Opt = GetOptionValue("PrintTitle")
+        PrintNormNot_Opt = CBool(GetOptionValue("PrintNormNot"))
+        SelectBoxAutoCalc_Opt = CBool(GetOptionValue("SelectBoxAutoCalc"))
+        SelectCusPro_Opt = CBool(GetOptionValue("SelectCusPro"))
 
-        SelectBarcode_Opt = GetOptionValue("SelectBarcode", "True")
-        SelectProd_Opt = GetOptionValue("SelectProd", "True")
-        SelectNorm_Opt = GetOptionValue("SelectNorm", "False")
-        SelectPcode_Opt = GetOptionValue("SelectPcode", "True")
-        SelectPcode2_Opt = GetOptionValue("SelectPcode2", "False")
-        SelectCname_Opt = GetOptionValue("SelectCname", "True")
-        SelectCcode_Opt = GetOptionValue("SelectCcode", "False")
-        SelectProdQuc_Opt = GetOptionValue("SelectProdQuc", "False")
-        SelectInJego_Opt = GetOptionValue("SelectInJego", "False")
-        SelectBoxUse_Opt = GetOptionValue("SelectBoxUse", "True")
-        SelectBoxSave_Opt = GetOptionValue("SelectBoxSave", "False")
-        SelectPiceSave_Opt = GetOptionValue("SelectPiceSave", "False")
-        SelectQntUse_Opt = GetOptionValue("SelectQntUse", "False")
-        SelectCusDC_Opt = GetOptionValue("SelectCusDC", "False")
-        SelectPclDC_Opt = GetOptionValue("SelectPclDC", "False")
-        SelectSpePriceNow_Opt = GetOptionValue("SelectSpePriceNow", "False")
-        SelectStartSave_Opt = GetOptionValue("SelectStartSave", "False")
-        SelectMeltypNO_Opt = GetOptionValue("SelectMeltypNO", "False")
-        SelectMultyPro_Opt = GetOptionValue("SelectMultyPro", "False")
-        SelectStockMsg_Opt = GetOptionValue("SelectStockMsg", "False")
+        SelectBarcode_Opt = GetOptionValue("SelectBarcode")
+        SelectProd_Opt = GetOptionValue("SelectProd")
+        SelectNorm_Opt = GetOptionValue("SelectNorm")
+        SelectPcode_Opt = GetOptionValue("SelectPcode")
+        SelectPcode2_Opt = GetOptionValue("SelectPcode2")
+        SelectCname_Opt = GetOptionValue("SelectCname")
+        SelectCcode_Opt = GetOptionValue("SelectCcode")
+        SelectProdQuc_Opt = GetOptionValue("SelectProdQuc")
+        SelectInJego_Opt = GetOptionValue("SelectInJego")
+        SelectBoxUse_Opt = GetOptionValue("SelectBoxUse")
+        SelectBoxSave_Opt = GetOptionValue("SelectBoxSave")
+        SelectPiceSave_Opt = GetOptionValue("SelectPiceSave")
+        SelectQntUse_Opt = GetOptionValue("SelectQntUse")
+        SelectCusDC_Opt = GetOptionValue("SelectCusDC")
+        SelectPclDC_Opt = GetOptionValue("SelectPclDC")
+        SelectSpePriceNow_Opt = GetOptionValue("SelectSpePriceNow")
+        SelectStartSave_Opt = GetOptionValue("SelectStartSave")
+        SelectMeltypNO_Opt = GetOptionValue("SelectMeltypNO")
+        SelectMultyPro_Opt = GetOptionValue("SelectMultyPro")
+        SelectStockMsg_Opt = GetOptionValue("SelectStockMsg")
 
-        SelectGongOfficeCode_Opt = Val(GetOptionValue("SelectGongOfficeCode", "0"))
-        SelectMyStore_Opt = Val(GetOptionValue("SelectMyStore", "0"))
-        SelectMyStoreCode_Opt = Val(GetOptionValue("SelectMyStoreCode", "1"))
-        SelectDCGubun_Opt = Val(GetOptionValue("SelectDCGubun", "0"))
-        SelectDCKind_Opt = Val(GetOptionValue("SelectDCKind", "0"))
-        iCmbArrInput_Opt = Val(GetOptionValue("iCmbArrInput", "0"))
-        iProdLine_Opt = Val(GetOptionValue("iProdLine", "0"))
-        iCustLine_Opt = Val(GetOptionValue("iCustLine", "0"))
-        BasicNum_Opt = Val(GetOptionValue("BasicNum", "0"))
-        SilsaBasicNum_Opt = Val(GetOptionValue("SilsaBasicNum", "0"))
+        SelectGongOfficeCode_Opt = Val(GetOptionValue("SelectGongOfficeCode"))
+        SelectMyStore_Opt = Val(GetOptionValue("SelectMyStore"))
+        SelectMyStoreCode_Opt = Val(GetOptionValue("SelectMyStoreCode"))
+        SelectDCGubun_Opt = Val(GetOptionValue("SelectDCGubun"))
+        SelectDCKind_Opt = Val(GetOptionValue("SelectDCKind"))
+        iCmbArrInput_Opt = Val(GetOptionValue("iCmbArrInput"))
+        iProdLine_Opt = Val(GetOptionValue("iProdLine"))
+        iCustLine_Opt = Val(GetOptionValue("iCustLine"))
+        BasicNum_Opt = Val(GetOptionValue("BasicNum"))
+        SilsaBasicNum_Opt = Val(GetOptionValue("SilsaBasicNum"))
         OPT_PC_iDCType = Val(GetOptionValue_PC("iDCType", "0"))
     End Sub
 
-    Public Function GetOptionValue(ByVal sKey As String, ByVal sDefault As Object) As String
+    Public Function GetOptionValue(ByVal sKey As String, Optional ByVal sDefault As Object = Nothing) As String
+        For i As Integer = 0 To g_sOptions.GetLength(0) - 1
+            If sDefault Is Nothing AndAlso g_sOptions(i, 0) = sKey Then sDefault = g_sOptions(i, 1)
+        Next
         Return gCfg.GetData(sKey, CStr(sDefault))
     End Function
 
@@ -183,9 +223,17 @@ Module modMain
     End Function
 #End Region
 
+    ''' <summary>
+    ''' When the login ends the program in its Load (Application.Exit disposes it), Mono's
+    ''' Application.Run still sets the disposed form's menu and throws; the program has ended.
+    ''' </summary>
     Public Sub Main()
         AddHandler Application.ThreadException, AddressOf OnThreadException
-        Application.Run(FrmLogin)
+        Dim frm As Form = FrmLogin
+        Try
+            Application.Run(frm)
+        Catch ex As NullReferenceException When frm.IsDisposed
+        End Try
     End Sub
 
     ''' <summary>

@@ -1,7 +1,7 @@
 ' Stands in for Microsoft.WindowsCE.Forms.MessageWindow, a hidden window that native code sends
-' messages to by its Hwnd. Messages posted to that Hwnd (PostMessage below, or PostMessageW in the
-' CoreDll stand-in, libcoredll.so) wait in the CoreDll stand-in's queue; a timer on the thread that
-' made the window takes them out every 100 ms and passes each to WndProc.
+' messages to by its Hwnd. Messages posted to that Hwnd (PostMessageW in the CoreDll stand-in,
+' libcoredll.so) wait in the CoreDll stand-in's queue; a timer on the thread that made the window
+' takes them out every 100 ms and passes each to WndProc.
 Imports System.Runtime.InteropServices
 
 Public Class MessageWindow
@@ -23,8 +23,6 @@ Public Class MessageWindow
 
     <DllImport("coredll")> Private Shared Function PeekMessageW(ByRef lpMsg As MSG, ByVal hWnd As IntPtr, ByVal wMsgFilterMin As Integer, ByVal wMsgFilterMax As Integer, ByVal wRemoveMsg As Integer) As Boolean
     End Function
-    <DllImport("coredll")> Private Shared Function PostMessageW(ByVal hWnd As IntPtr, ByVal Msg As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As Boolean
-    End Function
 
     Public Sub New()
         SyncLock Windows
@@ -42,20 +40,6 @@ Public Class MessageWindow
     End Property
 
     Protected Overridable Sub WndProc(ByRef m As Message)
-    End Sub
-
-    ' Calls the WndProc of the window m.HWnd now.
-    Public Shared Sub SendMessage(ByRef m As Message)
-        Dim w As MessageWindow = Nothing
-        SyncLock Windows
-            Windows.TryGetValue(m.HWnd, w)
-        End SyncLock
-        If w IsNot Nothing Then w.WndProc(m)
-    End Sub
-
-    ' Queues m for the window m.HWnd; its timer delivers it.
-    Public Shared Sub PostMessage(ByRef m As Message)
-        PostMessageW(m.HWnd, m.Msg, m.WParam, m.LParam)
     End Sub
 
     Private Sub Poll_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Poll.Tick

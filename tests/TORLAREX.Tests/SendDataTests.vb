@@ -1,12 +1,20 @@
 Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
+Imports System.Reflection
 Imports System.Threading
 
 Public Class SendDataTests
     Public Sub New()
         TestSetup.Ready()
-        modTransServer.g_sActiveSKComIP = "127.0.0.1"
+        ' The PC's address is the option the login reads (FrmLogin.Edit_OS_Desin), OS type CE.
+        SetOptionValue("ActiveSKComIP", "127.0.0.1")
+        Using login As New FrmLogin
+            login.CmbPicel.SelectedIndex = 0
+            login.cmbOSType.Items.Add("CE")
+            login.cmbOSType.SelectedIndex = 0
+            GetType(FrmLogin).GetMethod("Edit_OS_Desin", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(login, Nothing)
+        End Using
     End Sub
 
     <Fact>
@@ -30,6 +38,7 @@ Public Class SendDataTests
             Assert.True(frm.SendData())
             pc.Join()
             Dim sReceived As String = File.ReadAllText(PcServer.Server.FilePath)
+            Assert.Contains(vbTab & "가나마트" & vbTab, sReceived)
             Assert.Contains(vbTab & "전송시험" & vbTab, sReceived)
             Assert.Contains("[receive]", sReceived)
 
