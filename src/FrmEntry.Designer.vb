@@ -472,7 +472,6 @@ Partial Class FrmEntry
 		Me.DGTrade.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular)
 		Me.DGTrade.Location = New System.Drawing.Point(4, 145)
 		Me.DGTrade.Name = "DGTrade"
-		Me.DGTrade.ReadOnly = True
 		Me.DGTrade.SelectionForeColor = System.Drawing.Color.Black
 		Me.DGTrade.Size = New System.Drawing.Size(231, 125)
 		Me.DGTrade.TabIndex = 95
@@ -1872,7 +1871,6 @@ Partial Class FrmEntry
 		Me.DGMultyPro.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular)
 		Me.DGMultyPro.Location = New System.Drawing.Point(2, 2)
 		Me.DGMultyPro.Name = "DGMultyPro"
-		Me.DGMultyPro.ReadOnly = True
 		Me.DGMultyPro.Size = New System.Drawing.Size(228, 215)
 		Me.DGMultyPro.TabIndex = 1
 		'

@@ -364,7 +364,6 @@ Partial Public Class FrmMove
                 oRow(COL_금액) = ""
                 oTable.Rows.Add(oRow)                                               'table에 행 추가
 
-                oTable.DefaultView.AllowNew = False                                 'no new-row line: VisibleRowCount - 1 is the 합계 row
                 DG1.DataSource = oTable                                             'datagrid에 data source          
                 DG_Design(DG1)
                 CreateStyleMove(DG1)

@@ -83,7 +83,7 @@ Partial Class FrmOptions
         Me.LblPrinter.Location = New System.Drawing.Point(4, 228)
         Me.LblPrinter.Name = "LblPrinter"
         Me.LblPrinter.Size = New System.Drawing.Size(232, 42)
-        Me.LblPrinter.Text = "Printer: 0,1,3,6,7,9,14,15 블루버드, 2,8 우심, 10,11 AT970, 12,13 STM7100, 16,17 MC-8800p, 18~23 STM7700 / CmbPda: 2 AT970, 3 MC-8800p"
+        Me.LblPrinter.Text = "Printer: 0,1,3,6,7,9,14,15 블루버드, 2,8 우심, 10,11 AT970, 5,12,13 STM7100, 16,17 MC-8800p, 18~23 STM7700 / CmbPda: 2 AT970, 3 MC-8800p"
         '
         'BtnSave
         '
