@@ -5,7 +5,6 @@
 Imports System.Runtime.InteropServices
 
 Public Class MessageWindow
-    Private Shared ReadOnly Windows As New Dictionary(Of IntPtr, MessageWindow)
     Private Shared LastHwnd As Integer = &H10000
     Private ReadOnly _Hwnd As IntPtr
     Private WithEvents Poll As New System.Windows.Forms.Timer With {.Interval = 100}
@@ -25,11 +24,7 @@ Public Class MessageWindow
     End Function
 
     Public Sub New()
-        SyncLock Windows
-            LastHwnd += 1
-            _Hwnd = New IntPtr(LastHwnd)
-            Windows.Add(_Hwnd, Me)
-        End SyncLock
+        _Hwnd = New IntPtr(System.Threading.Interlocked.Increment(LastHwnd))
         Poll.Start()
     End Sub
 
