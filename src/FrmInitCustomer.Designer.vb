@@ -258,7 +258,7 @@ Partial Class FrmInitCustomer
         Me.pnlCustomer.Controls.Add(Me.btnCclose)
         Me.pnlCustomer.Location = New System.Drawing.Point(0, 0)
         Me.pnlCustomer.Name = "pnlCustomer"
-        Me.pnlCustomer.Size = New System.Drawing.Size(240, 298)
+        Me.pnlCustomer.Size = New System.Drawing.Size(240, 296)
         '
         'Label73
         '

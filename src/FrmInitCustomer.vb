@@ -177,6 +177,7 @@ Public Class FrmInitCustomer
     End Sub
 
     Private Sub FrmInitCustomer_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+        FormInit(Me)
         'Resolution 사이즈에 따른 컨트롤 크기처리
         PnlChoSel.Location = New Point(CInt(Int(23 * g_dMulty)), CInt(Int(45 * g_dMulty)))
         ' The consonant popup opens on load, so a search can start at once. The strip buttons on

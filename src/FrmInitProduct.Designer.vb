@@ -70,7 +70,7 @@ Partial Class FrmInitProduct
             pnlProduct.Controls.Add(PnlChoSungPro)
             pnlProduct.Location = New System.Drawing.Point(0, 0)
             pnlProduct.Name = "pnlProduct"
-            pnlProduct.Size = New System.Drawing.Size(240, 298)
+            pnlProduct.Size = New System.Drawing.Size(240, 296)
             ' 
             ' Label74
             ' 

@@ -710,6 +710,7 @@ Public Class FrmInitProduct
       ''' at 2 it sits at (46, 90).
       ''' </summary>
       Private Sub FrmInitProduct_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+            FormInit(Me)
 
             PnlChoSel.Location = New Point(CInt(Int(23 * g_dMulty)), CInt(Int(45 * g_dMulty)))
             PnlChoSel.Visible = True

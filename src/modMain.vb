@@ -228,23 +228,11 @@ Module modMain
     ''' Application.Run still sets the disposed form's menu and throws; the program has ended.
     ''' </summary>
     Public Sub Main()
-        AddHandler Application.ThreadException, AddressOf OnThreadException
         Dim frm As Form = FrmLogin
         Try
             Application.Run(frm)
         Catch ex As NullReferenceException When frm.IsDisposed
         End Try
-    End Sub
-
-    ''' <summary>
-    ''' Mono's DataGrid.OnLeave ends the edit of its list even when no list is bound, so a grid
-    ''' left empty throws when it loses the focus: that fault of the runtime is passed over. Any
-    ''' other exception is shown as the runtime shows it.
-    ''' </summary>
-    Private Sub OnThreadException(ByVal sender As Object, ByVal e As System.Threading.ThreadExceptionEventArgs)
-        If TypeOf e.Exception Is NullReferenceException AndAlso e.Exception.TargetSite IsNot Nothing _
-            AndAlso e.Exception.TargetSite.DeclaringType Is GetType(DataGrid) Then Return
-        Call New ThreadExceptionDialog(e.Exception).ShowDialog()
     End Sub
 
     Public Function GetRegeditValue(ByVal sName As String, ByVal sDefault As String) As String
@@ -272,8 +260,20 @@ Module modMain
     Private Sub FitFonts(ByVal parent As Control)
         For Each c As Control In parent.Controls
             If c.Height <= 21 AndAlso c.Font.Size > 8 Then c.Font = New Font(c.Font.FontFamily, 8.0!, c.Font.Style)
+            If TypeOf c Is DataGrid Then AddHandler c.Enter, AddressOf Grid_EnterLeave : AddHandler c.Leave, AddressOf Grid_EnterLeave
             FitFonts(c)
         Next
+    End Sub
+
+    ''' <summary>
+    ''' After a DataGrid raises Enter or Leave, Mono's grid edits its current cell or ends the edit of
+    ''' its list, and throws when no list is bound (also after a screen unbinds its list): the click
+    ''' that moved the focus was lost. A grid with no list gets an empty table view first: Mono keeps
+    ''' the screen's column styles for a table, not for other lists.
+    ''' </summary>
+    Private Sub Grid_EnterLeave(ByVal sender As Object, ByVal e As EventArgs)
+        Dim DG As DataGrid = CType(sender, DataGrid)
+        If DG.DataSource Is Nothing Then DG.DataSource = New DataView(New DataTable) With {.AllowNew = False}
     End Sub
 
     Private ReadOnly m_PadClick As New PadClickFilter

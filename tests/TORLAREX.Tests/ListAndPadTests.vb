@@ -104,4 +104,27 @@ Public Class ListAndPadTests
             Option_Check()
         End Try
     End Sub
+
+    ''' <summary>
+    ''' 일계표 opens with its list empty and focused: the first tap on 조회 lists today's totals.
+    ''' 매입 clears the list; a tap on it, then on 조회, lists the purchases' total row in the
+    ''' screen's columns.
+    ''' </summary>
+    <Fact>
+    Public Sub TheFirstTapOnAScreenWithAnEmptyListIsTaken()
+        SqlExecute("INSERT INTO sale (ccode, cname, total, dealdate) VALUES ('3001', '사아상사', 3000, @p0)", Format(Now, "yyyy-MM-dd"))
+        Dim frm As New FrmMisu2
+        frm.Show()
+        Application.DoEvents()
+        Assert.True(frm.dgList.Focused)
+        Tap(frm.btnSearch, New Point(3, 3))
+        Assert.NotEqual(0, frm.dgList.VisibleRowCount)
+
+        frm.CmbSB.SelectedIndex = 0
+        Tap(frm.dgList, New Point(50, 50))
+        Tap(frm.btnSearch, New Point(3, 3))
+        Assert.Equal("합계", frm.dgList(0, 0))
+        Assert.Equal(6, frm.dgList.TableStyles(0).GridColumnStyles.Count)
+        frm.Close()
+    End Sub
 End Class
