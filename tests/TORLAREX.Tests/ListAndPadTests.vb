@@ -126,5 +126,7 @@ Public Class ListAndPadTests
         Assert.Equal("합계", frm.dgList(0, 0))
         Assert.Equal(6, frm.dgList.TableStyles(0).GridColumnStyles.Count)
         frm.Close()
+        ' 일계표's own test counts today's sales of 사아상사.
+        SqlExecute("DELETE FROM sale WHERE ccode = '3001' AND total = 3000 AND dealdate = @p0", Format(Now, "yyyy-MM-dd"))
     End Sub
 End Class
