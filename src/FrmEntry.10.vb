@@ -58,6 +58,7 @@ Partial Public Class FrmEntry
                     sSQLCmd &= " AND ccode = '' AND sdate <= '" & Replace(dtPDate.Text, "'", "''") & "'"
                     sSQLCmd &= " AND edate >= '" & Replace(dtPDate.Text, "'", "''") & "')"
 
+                    If Not logDR Is Nothing Then logDR.Close() : logDR = Nothing
                     GetSqlReader(sSQLCmd, logDR)
                 End If
 
@@ -503,6 +504,8 @@ Partial Public Class FrmEntry
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+        Finally
+            If Not readCust Is Nothing Then readCust.Close()
         End Try
 
     End Sub
@@ -582,6 +585,8 @@ Partial Public Class FrmEntry
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+        Finally
+            If Not readCust Is Nothing Then readCust.Close()
         End Try
 
     End Sub
