@@ -78,16 +78,22 @@ Partial Public Class FrmEntry
 
             GetSqlReader(SqlTxt, reader)
             If reader IsNot Nothing Then
-                reader.Read()
-                Cname = CStr(reader("compname"))
-                Ceo = CStr(reader("ceoname"))
-                Addr1 = CStr(reader("addr1"))
-                Addr2 = CStr(reader("addr2"))
-                Telno = CStr(reader("telno1"))
-                ' The opening balance is the sale balance minus the buy balance, rounded to
-                ' g_iWonDecNum places.
-                BfBaln = RoundArith(Val(reader("curn_baln_sale")) - Val(reader("curn_baln_buy")), g_iWonDecNum)
-                reader.Close()
+                Try
+                    If Not reader.Read() Then
+                        MessageBox.Show("로드할 데이터가 존재 하지 않습니다.")
+                        Exit Sub
+                    End If
+                    Cname = CStr(reader("compname"))
+                    Ceo = CStr(reader("ceoname"))
+                    Addr1 = reader("addr1").ToString
+                    Addr2 = reader("addr2").ToString
+                    Telno = reader("telno1").ToString
+                    ' The opening balance is the sale balance minus the buy balance, rounded to
+                    ' g_iWonDecNum places.
+                    BfBaln = RoundArith(Val(reader("curn_baln_sale")) - Val(reader("curn_baln_buy")), g_iWonDecNum)
+                Finally
+                    reader.Close()
+                End Try
             Else
                 MessageBox.Show("로드할 데이터가 존재 하지 않습니다.")
                 Exit Sub
