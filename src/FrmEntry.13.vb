@@ -9,7 +9,7 @@ Partial Public Class FrmEntry
 
   ''' <summary>
   ''' Prints the receipt line by line: each line is spooled and then printed at once. Any exception
-  ''' ends printing without a message, and lines already printed stay on paper.
+  ''' ends printing with a message, and lines already printed stay on paper.
   ''' </summary>
   Private Sub MC8800p_Print_Basic()
     Try
@@ -64,9 +64,13 @@ Partial Public Class FrmEntry
 
       Call GetSqlReader(sql, rd)
       If Not rd Is Nothing Then
-        ' Only the first row is read. A missing row makes rd(0) throw, which stops the whole
+        ' Only the first row is read. A missing row shows the no-data message and stops the
         ' receipt.
-        rd.Read()
+        If Not rd.Read() Then
+          rd.Close()
+          MessageBox.Show("로드할 데이터가 존재 하지 않습니다.")
+          Exit Sub
+        End If
         ' The contact printed is the logged-in user, not a customer column.
         PrinttrdNm = g_sUsernm
         ssCompname1 = CStr(rd(0))
@@ -91,16 +95,19 @@ Partial Public Class FrmEntry
       sql = sql & " AND part <> 9 "
       Call GetSqlReader(sql, rd)
       If Not rd Is Nothing Then
-        rd.Read()
-        ssCompgap = CStr(rd(0))
-        ssCeoname = CStr(rd(1))
-        ssAddr1 = CStr(rd(2))
-        ssAddr2 = CStr(rd(3))
-        ssTelno = CStr(rd(4))
-        ' Previous balance is curn_baln_sale minus curn_baln_buy. For example, 150,000 sold and
-        ' 20,000 bought gives 130,000. The "sale" seq branch later adjusts this same figure.
-        dbTotSum = CDbl(rd(6) - rd(5))
-        rd.Close()
+        Try
+          rd.Read()
+          ssCompgap = CStr(rd(0))
+          ssCeoname = CStr(rd(1))
+          ssAddr1 = CStr(rd(2))
+          ssAddr2 = CStr(rd(3))
+          ssTelno = CStr(rd(4))
+          ' Previous balance is curn_baln_sale minus curn_baln_buy. For example, 150,000 sold and
+          ' 20,000 bought gives 130,000. The "sale" seq branch later adjusts this same figure.
+          dbTotSum = CDbl(rd(6) - rd(5))
+        Finally
+          rd.Close()
+        End Try
       Else
         MessageBox.Show("로드할 데이터가 존재 하지 않습니다.")
         Exit Sub
@@ -121,7 +128,7 @@ Partial Public Class FrmEntry
         ' None of these strings holds a {0} placeholder, so String.Format's second argument
         ' changes nothing. The print size comes from Save_Spool_Printer's second argument. Text
         ' containing { or } makes String.Format throw, which ends the receipt.
-        dllPrinter.Save_Spool_Printer(String.Format(m_sPrintTitle & vbCrLf, 3), 3, bPrintBold)
+        dllPrinter.Save_Spool_Printer(m_sPrintTitle & vbCrLf, 3, bPrintBold)
         dllPrinter.Print_Spool_Printer(True)
         dllPrinter.Save_Spool_Printer(String.Format(vbCrLf, 0), 0, bPrintBold)
         dllPrinter.Print_Spool_Printer(True)
@@ -146,19 +153,19 @@ Partial Public Class FrmEntry
         dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0, bPrintBold)
         dllPrinter.Print_Spool_Printer(True)
 
-        dllPrinter.Save_Spool_Printer(String.Format("공  급  자: " & ssCompname1 & vbCrLf, 0), 0, bPrintBold)
+        dllPrinter.Save_Spool_Printer("공  급  자: " & ssCompname1 & vbCrLf, 0, bPrintBold)
         dllPrinter.Print_Spool_Printer(True)
-        dllPrinter.Save_Spool_Printer(String.Format("사업자  NO: " & ssCompsn1 & vbCrLf, 0), 0, bPrintBold)
+        dllPrinter.Save_Spool_Printer("사업자  NO: " & ssCompsn1 & vbCrLf, 0, bPrintBold)
         dllPrinter.Print_Spool_Printer(True)
-        dllPrinter.Save_Spool_Printer(String.Format("대  표  자: " & ssCeoname1 & vbCrLf, 0), 0, bPrintBold)
+        dllPrinter.Save_Spool_Printer("대  표  자: " & ssCeoname1 & vbCrLf, 0, bPrintBold)
         dllPrinter.Print_Spool_Printer(True)
-        dllPrinter.Save_Spool_Printer(String.Format("담  당  자: " & PrinttrdNm & vbCrLf, 0), 0, bPrintBold)
+        dllPrinter.Save_Spool_Printer("담  당  자: " & PrinttrdNm & vbCrLf, 0, bPrintBold)
         dllPrinter.Print_Spool_Printer(True)
-        dllPrinter.Save_Spool_Printer(String.Format("담당자  HP: " & g_sUserhp & vbCrLf, 0), 0, bPrintBold)
+        dllPrinter.Save_Spool_Printer("담당자  HP: " & g_sUserhp & vbCrLf, 0, bPrintBold)
         dllPrinter.Print_Spool_Printer(True)
-        dllPrinter.Save_Spool_Printer(String.Format("주      소: " & ssAddr3 & ssAddr4 & vbCrLf, 0), 0, bPrintBold)
+        dllPrinter.Save_Spool_Printer("주      소: " & ssAddr3 & ssAddr4 & vbCrLf, 0, bPrintBold)
         dllPrinter.Print_Spool_Printer(True)
-        dllPrinter.Save_Spool_Printer(String.Format("전화  번호: " & ssTelno1 & vbCrLf, 0), 0, bPrintBold)
+        dllPrinter.Save_Spool_Printer("전화  번호: " & ssTelno1 & vbCrLf, 0, bPrintBold)
         dllPrinter.Print_Spool_Printer(True)
       End If
 
@@ -167,18 +174,18 @@ Partial Public Class FrmEntry
         dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0, bPrintBold)
         dllPrinter.Print_Spool_Printer(True)
         dllPrinter.SetJustification_Printer(1)
-        dllPrinter.Save_Spool_Printer(String.Format("공  급  자" & vbCrLf, 2), 2, bPrintBold)
+        dllPrinter.Save_Spool_Printer(String.Format("공급받는자" & vbCrLf, 2), 2, bPrintBold)
         dllPrinter.Print_Spool_Printer(True)
         dllPrinter.SetJustification_Printer(0)
         dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0, bPrintBold)
         dllPrinter.Print_Spool_Printer(True)
-        dllPrinter.Save_Spool_Printer(String.Format("공급받는자: " & ssCompgap & vbCrLf, 0), 0, bPrintBold)
+        dllPrinter.Save_Spool_Printer("공급받는자: " & ssCompgap & vbCrLf, 0, bPrintBold)
         dllPrinter.Print_Spool_Printer(True)
-        dllPrinter.Save_Spool_Printer(String.Format("대  표  자: " & ssCeoname & vbCrLf, 0), 0, bPrintBold)
+        dllPrinter.Save_Spool_Printer("대  표  자: " & ssCeoname & vbCrLf, 0, bPrintBold)
         dllPrinter.Print_Spool_Printer(True)
-        dllPrinter.Save_Spool_Printer(String.Format("주      소: " & ssAddr1 & ssAddr2 & vbCrLf, 0), 0, bPrintBold)
+        dllPrinter.Save_Spool_Printer("주      소: " & ssAddr1 & ssAddr2 & vbCrLf, 0, bPrintBold)
         dllPrinter.Print_Spool_Printer(True)
-        dllPrinter.Save_Spool_Printer(String.Format("전화  번호: " & ssTelno & vbCrLf, 0), 0, bPrintBold)
+        dllPrinter.Save_Spool_Printer("전화  번호: " & ssTelno & vbCrLf, 0, bPrintBold)
         dllPrinter.Print_Spool_Printer(True)
       End If
 
@@ -305,25 +312,25 @@ Partial Public Class FrmEntry
               dllPrinter.SetJustification_Printer(0)
               ' The widths 29 + 3 + 10 make 42 characters, the width of the rule lines. A value
               ' longer than its field is not cut, so the line grows past 42.
-              dllPrinter.Save_Spool_Printer(String.Format(SaleNom & Format(dbBuyBox.ToString(), "").PadLeft(3) & Format(dbSaleUprice, "#,##0.###").PadLeft(10) & vbCrLf, 0), 0, bPrintBold)
+              dllPrinter.Save_Spool_Printer(SaleNom & Format(dbBuyBox.ToString(), "").PadLeft(3) & Format(dbSaleUprice, "#,##0.###").PadLeft(10) & vbCrLf, 0, bPrintBold)
               dllPrinter.Print_Spool_Printer(True)
             End If
 
             If ChkAT970Prt_Sale2_Opt = "True" Then
               dllPrinter.SetJustification_Printer(0)
-              dllPrinter.Save_Spool_Printer(String.Format(SaleBox & Format(dbBuyAmt.ToString(), "").PadLeft(3) & Format(dbSaleAmt, "#,##0.###").PadLeft(10) & vbCrLf, 0), 0, bPrintBold)
+              dllPrinter.Save_Spool_Printer(SaleBox & Format(dbBuyAmt.ToString(), "").PadLeft(3) & Format(dbSaleAmt, "#,##0.###").PadLeft(10) & vbCrLf, 0, bPrintBold)
               dllPrinter.Print_Spool_Printer(True)
             End If
 
             If ChkAT970Prt_Sale3_Opt = "True" Then
               dllPrinter.SetJustification_Printer(0)
-              dllPrinter.Save_Spool_Printer(String.Format(SaleBarcode & Format(dbBuyUprice.ToString(), "").PadLeft(3) & Format(dbBuyTotal, "#,##0.###").PadLeft(10) & vbCrLf, 0), 0, bPrintBold)
+              dllPrinter.Save_Spool_Printer(SaleBarcode & Format(dbBuyUprice.ToString(), "").PadLeft(3) & Format(dbBuyTotal, "#,##0.###").PadLeft(10) & vbCrLf, 0, bPrintBold)
               dllPrinter.Print_Spool_Printer(True)
             End If
 
             If ChkAT970Prt_Sale4_Opt = "True" Then
               dllPrinter.SetJustification_Printer(0)
-              dllPrinter.Save_Spool_Printer(String.Format(HLeft(Me.DGTrade(i, 1) & "/" & Me.DGTrade(i, 2), 29, False) & Format(dbBuyUprice.ToString(), "").PadLeft(3) & Format(dbBuyTotal, "#,##0.###").PadLeft(10) & vbCrLf, 0), 0, bPrintBold)
+              dllPrinter.Save_Spool_Printer(HLeft(Me.DGTrade(i, 1) & "/" & Me.DGTrade(i, 2), 29, False) & Format(dbBuyUprice.ToString(), "").PadLeft(3) & Format(dbBuyTotal, "#,##0.###").PadLeft(10) & vbCrLf, 0, bPrintBold)
               dllPrinter.Print_Spool_Printer(True)
             End If
 
@@ -379,25 +386,25 @@ Partial Public Class FrmEntry
 
             If ChkAT970Prt_Sale1_Opt = "True" Then
               dllPrinter.SetJustification_Printer(0)
-              dllPrinter.Save_Spool_Printer(String.Format(SaleNom & Format(dbBuyBox.ToString(), "").PadLeft(3) & Format(dbSaleUprice, "#,##0.###").PadLeft(10) & vbCrLf, 0), 0, bPrintBold)
+              dllPrinter.Save_Spool_Printer(SaleNom & Format(dbBuyBox.ToString(), "").PadLeft(3) & Format(dbSaleUprice, "#,##0.###").PadLeft(10) & vbCrLf, 0, bPrintBold)
               dllPrinter.Print_Spool_Printer(True)
             End If
 
             If ChkAT970Prt_Sale2_Opt = "True" Then
               dllPrinter.SetJustification_Printer(0)
-              dllPrinter.Save_Spool_Printer(String.Format(SaleBox & Format(dbBuyAmt.ToString(), "").PadLeft(3) & Format(dbSaleAmt, "#,##0.###").PadLeft(10) & vbCrLf, 0), 0, bPrintBold)
+              dllPrinter.Save_Spool_Printer(SaleBox & Format(dbBuyAmt.ToString(), "").PadLeft(3) & Format(dbSaleAmt, "#,##0.###").PadLeft(10) & vbCrLf, 0, bPrintBold)
               dllPrinter.Print_Spool_Printer(True)
             End If
 
             If ChkAT970Prt_Sale3_Opt = "True" Then
               dllPrinter.SetJustification_Printer(0)
-              dllPrinter.Save_Spool_Printer(String.Format(SaleBarcode & Format(dbBuyUprice.ToString(), "").PadLeft(3) & Format(dbBuyTotal, "#,##0.###").PadLeft(10) & vbCrLf, 0), 0, bPrintBold)
+              dllPrinter.Save_Spool_Printer(SaleBarcode & Format(dbBuyUprice.ToString(), "").PadLeft(3) & Format(dbBuyTotal, "#,##0.###").PadLeft(10) & vbCrLf, 0, bPrintBold)
               dllPrinter.Print_Spool_Printer(True)
             End If
 
             If ChkAT970Prt_Sale4_Opt = "True" Then
               dllPrinter.SetJustification_Printer(0)
-              dllPrinter.Save_Spool_Printer(String.Format(HLeft(Me.DGTrade(i, 2) & "/" & Me.DGTrade(i, 3), 29, False) & Format(dbBuyUprice.ToString(), "").PadLeft(3) & Format(dbBuyTotal, "#,##0.###").PadLeft(10) & vbCrLf, 0), 0, bPrintBold)
+              dllPrinter.Save_Spool_Printer(HLeft(Me.DGTrade(i, 2) & "/" & Me.DGTrade(i, 3), 29, False) & Format(dbBuyUprice.ToString(), "").PadLeft(3) & Format(dbBuyTotal, "#,##0.###").PadLeft(10) & vbCrLf, 0, bPrintBold)
               dllPrinter.Print_Spool_Printer(True)
             End If
 
@@ -431,7 +438,7 @@ Partial Public Class FrmEntry
       End If
 
       dllPrinter.SetJustification_Printer(0)
-      dllPrinter.Save_Spool_Printer(String.Format("소계(품목수량:" & nSaleTrade.ToString().PadLeft(2) & "건):" & Format(nowdbTotal, "#,##0.###").PadLeft(22) & vbCrLf, 0), 0, bPrintBold)
+      dllPrinter.Save_Spool_Printer("소계(품목수량:" & nSaleTrade.ToString().PadLeft(2) & "건):" & Format(nowdbTotal, "#,##0.###").PadLeft(22) & vbCrLf, 0, bPrintBold)
       dllPrinter.Print_Spool_Printer(True)
 
       dllPrinter.SetJustification_Printer(0)
@@ -464,16 +471,18 @@ Partial Public Class FrmEntry
 
       If Me.m_sTblnm = "sale" And g_DBver >= "002" Then
         ' These start values are kept if no row is checked, which leaves nMinSeq > nMaxSeq, so the
-        ' single-seq call below is used. A seq of 99 or more never lowers nMinSeq.
+        ' single-seq call below is used. The first checked row always sets nMinSeq.
         nMinSeq = 99
         nMaxSeq = 0
+        Dim bSeqFound As Boolean = False
         For i = 0 To m_RowCount - 2
           '출력 유무
           If Me.DGTrade(i, 0) = "√" Then
             ' Column 1 holds the seq in this layout. The checked rows give the seq range used for
             ' the balances.
-            If nMinSeq > Val(DGTrade(i, 1)) Then nMinSeq = Val(DGTrade(i, 1))
+            If Not bSeqFound OrElse nMinSeq > Val(DGTrade(i, 1)) Then nMinSeq = Val(DGTrade(i, 1))
             If nMaxSeq < Val(DGTrade(i, 1)) Then nMaxSeq = Val(DGTrade(i, 1))
+            bSeqFound = True
           End If
         Next
         Try
@@ -569,7 +578,7 @@ Partial Public Class FrmEntry
       If ChkAT970Prt_Bank_Opt = "True" Then
 
         dllPrinter.SetJustification_Printer(0)
-        dllPrinter.Save_Spool_Printer(String.Format("계좌  번호: " & strAccount & vbCrLf, 0), 0, bPrintBold)
+        dllPrinter.Save_Spool_Printer("계좌  번호: " & strAccount & vbCrLf, 0, bPrintBold)
         dllPrinter.Print_Spool_Printer(True)
 
       End If
@@ -582,7 +591,7 @@ Partial Public Class FrmEntry
           dllPrinter.Print_Spool_Printer(True)
 
           dllPrinter.SetJustification_Printer(0)
-          dllPrinter.Save_Spool_Printer(String.Format(PrintMemo_Opt & vbCrLf, 0), 0, bPrintBold)
+          dllPrinter.Save_Spool_Printer(PrintMemo_Opt & vbCrLf, 0, bPrintBold)
           dllPrinter.Print_Spool_Printer(True)
 
         End If
@@ -621,6 +630,7 @@ Partial Public Class FrmEntry
 
 
     Catch ex As Exception
+      MessageBox.Show(ex.Message)
     Finally
     End Try
   End Sub
