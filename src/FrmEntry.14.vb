@@ -371,10 +371,9 @@ Partial Public Class FrmEntry
             Printer.PrintText(" " & vbCrLf, nChg)
 
             If m_sTblnm = "sale" And g_DBver >= "002" Then
-                ' 99 and 0 are start values for a running min and max of the checked rows' seq.
-                ' With no checked row, start stays 99 and end stays 0. A seq above 99 never lowers
-                ' the start.
-                iSeqStart = 99              '// 금일의 가장 작은 값을 설정
+                ' Running min and max of the checked rows' seq. With no checked row, start is set
+                ' to 99 and end stays 0.
+                iSeqStart = Integer.MaxValue              '// 금일의 가장 작은 값을 설정
                 iSeqEnd = 0                 '// 금일의 가장 큰 값을 설정
                 For ii = 0 To m_RowCount - 2 Step 1
                     If DGTrade.Item(ii, 0) = "√" Then
@@ -386,6 +385,7 @@ Partial Public Class FrmEntry
                         End If
                     End If
                 Next
+                If iSeqStart = Integer.MaxValue Then iSeqStart = 99
                 Try
                     '/마지막 순번 이전차액미수 구하기
                     sTxt = ""
@@ -496,9 +496,11 @@ Partial Public Class FrmEntry
             Next ii
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         Finally
             ' Every Exit Sub inside the Try also reaches this Finally, so the wait and close run
             ' even when Open failed or data was missing.
+            If Not dbReader Is Nothing Then dbReader.Close()
             Printer.WaitUntilPrintEnd()                     '// 프린터 인쇄 종료 기다리기
             Printer.Close()                                 '// 프린터 종료
         End Try
