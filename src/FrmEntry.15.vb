@@ -290,7 +290,7 @@ Partial Public Class FrmEntry
                         ' 19 name columns plus 3 quantity columns plus 10 price columns give 32,
                         ' the width of the ruled lines. The line below uses 19 + 13 columns.
                         Call bip.PrintText(sCb & Format(sQty, "").PadLeft(3) & _
-                                           Format(sPrice * sQty, "#,##0.###").PadLeft(10) & vbCrLf, lbBold)
+                                           Format(sPrice, "#,##0.###").PadLeft(10) & vbCrLf, lbBold)
                         Call bip.PrintText(sCd & Format(sDsrate, "#,##0.###").PadLeft(13) & vbCrLf, lbBold)
                         Call bip.PrintText(sBarcode & Format(sAmount, "#,##0.###").PadLeft(13) & vbCrLf, lbBold)
 
@@ -345,7 +345,7 @@ Partial Public Class FrmEntry
                         End If
 
                         Call bip.PrintText(sCb & Format(sQty, "").PadLeft(3) & _
-                                           Format(sPrice * sQty, "#,##0.###").PadLeft(10) & vbCrLf, lbBold)
+                                           Format(sPrice, "#,##0.###").PadLeft(10) & vbCrLf, lbBold)
                         Call bip.PrintText(sCd & Format(sDsrate, "#,##0.###").PadLeft(13) & vbCrLf, lbBold)
                         Call bip.PrintText(sBarcode & Format(sAmount, "#,##0.###").PadLeft(13) & vbCrLf, lbBold)
 
@@ -377,14 +377,13 @@ Partial Public Class FrmEntry
             Call bip.PrintText(" " & vbCrLf, lbBold)
 
             If m_sTblnm = "sale" And g_DBver >= "002" Then
-                dSeq_Min = 99
+                dSeq_Min = Integer.MaxValue
                 dSeq_Max = 0
                 For iRow = 0 To m_RowCount - 2
                     If DGTrade.Item(iRow, 0) = "√" Then
                         ' This runs only when column 1 holds the slip sequence. For ticked seqs 3
-                        ' and 5, min is 3 and max is 5. The start value 99 means a seq of 99 or
-                        ' more never lowers the minimum, and with nothing ticked min stays 99 and
-                        ' max stays 0.
+                        ' and 5, min is 3 and max is 5. With nothing ticked min is set to 99
+                        ' and max stays 0.
                         If dSeq_Min > Val(DGTrade.Item(iRow, 1)) Then
                             dSeq_Min = Val(DGTrade.Item(iRow, 1))
                         End If
@@ -393,6 +392,7 @@ Partial Public Class FrmEntry
                         End If
                     End If
                 Next
+                If dSeq_Min = Integer.MaxValue Then dSeq_Min = 99
 
                 Try
                     sSql = ""
@@ -499,6 +499,7 @@ Partial Public Class FrmEntry
             Next
 
         Catch exWp As Exception
+            MessageBox.Show(exWp.Message)
 
         Finally
             ' This block runs on every exit from the Try. That includes the Exit Sub paths before

@@ -130,6 +130,18 @@ Public Class EntryTests
     End Sub
 
     <Fact>
+    Public Sub TheBluebirdOrderSlipPrintsTheUnitPrice()
+        SetOptionValue("Printer", 14)
+        SaveLine()
+        m_frm.BtnChk.PerformClick()
+
+        Dim sOut As String = TestSetup.Printed(Sub() m_frm.BtnPrint.PerformClick())
+
+        ' Two 생수 at 700: the quantity, then 700, not the line's 1,400.
+        Assert.Contains("  2" & "700".PadLeft(10), sOut)
+    End Sub
+
+    <Fact>
     Public Sub AQuantityChangedInTheGridStoresTheWholeDiscountItShows()
         m_frm.txtPName.Text = "생수"
         m_frm.BtnProduct.PerformClick()
