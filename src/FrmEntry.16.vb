@@ -12,6 +12,7 @@ Partial Public Class FrmEntry
     ''' </summary>
     Private Sub STM7100_Print_Another()
         Dim drPrint As SqlCeDataReader = Nothing
+        Dim bPrinterOpened As Boolean = False
         Try
 
             Dim MisuMsg As Double
@@ -137,6 +138,7 @@ Partial Public Class FrmEntry
 
             '프린트 오픈..
             ModSTM7100Prt.PrinterControl.PrinterOpen()
+            bPrinterOpened = True
             ModSTM7100Prt.PrinterControl.PrinterSetBarCodeHeight(50)
             ModSTM7100Prt.PrinterControl.PrinterSetBarCodeWidth(2211)
             ModSTM7100Prt.PrinterControl.PrinterSetBarcodeText(2222)
@@ -451,7 +453,7 @@ Partial Public Class FrmEntry
                             If PrintBarcodeNot_Opt = "True" Then
                                 PrintBarcode = ""
                             Else
-                                PrintBarcode = HLeft(PcodeToBcode(DGTrade(j, 12)), 29, False)
+                                PrintBarcode = HLeft(PcodeToBcode(DGTrade(j, 11)), 29, False)
                             End If
 
                             PrintPosName = HLeft(DGTrade(j, 1), 29, False) ' 상품명
@@ -554,7 +556,11 @@ Partial Public Class FrmEntry
             ' The returned-amount line prints only if at least one row has a negative bqty.
             If PrintCount2 > 0 Then
                 If ChkAT970Prt_BuyT2_Opt = "True" Then
-                    ModSTM7100Prt.PrinterControl.PrinterPrint("반품매출액(" & PrintCount2.ToString.PadLeft(2) & "건):" & Format(MinusTTSum, "#,##0.###").PadLeft(25) & vbCrLf)
+                    If m_sTblnm = "sale" Then
+                        ModSTM7100Prt.PrinterControl.PrinterPrint("반품매출액(" & PrintCount2.ToString.PadLeft(2) & "건):" & Format(MinusTTSum, "#,##0.###").PadLeft(25) & vbCrLf)
+                    Else
+                        ModSTM7100Prt.PrinterControl.PrinterPrint("반품매입액(" & PrintCount2.ToString.PadLeft(2) & "건):" & Format(MinusTTSum, "#,##0.###").PadLeft(25) & vbCrLf)
+                    End If
                     ModSTM7100Prt.PrinterControl.PrinterPrint("==========================================" & vbCrLf)
                 End If
             End If
@@ -575,7 +581,7 @@ Partial Public Class FrmEntry
             ' example, ticked seqs 3, 5 and 7 give MinSeq 3 and MaxSeq 7. With no ticked rows,
             ' MinSeq stays 99 and MaxSeq stays 0.
             If m_sTblnm = "sale" And g_DBver >= "002" Then
-                MinSeq = 99
+                MinSeq = Integer.MaxValue
                 MaxSeq = 0
 
                 For j = 0 To m_RowCount - 2
@@ -589,6 +595,7 @@ Partial Public Class FrmEntry
                         End If
                     End If
                 Next
+                If MinSeq = Integer.MaxValue Then MinSeq = 99
 
                 Try
                     sSql1 = ""
@@ -766,11 +773,17 @@ Partial Public Class FrmEntry
 
 
         Catch ex As Exception
-            ' Any failure above ends the print without a message.
+            ' Any failure above ends the print and shows its message.
+            If bPrinterOpened Then
+                ModSTM7100Prt.PrinterControl.PrinterClose()
+            End If
+            MessageBox.Show(ex.Message)
             Exit Sub
 
         Finally
-
+            If drPrint IsNot Nothing AndAlso Not drPrint.IsClosed Then
+                drPrint.Close()
+            End If
         End Try
 
     End Sub

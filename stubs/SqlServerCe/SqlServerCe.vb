@@ -145,6 +145,12 @@ Public Class SqlCeDataReader
     Public Sub Close()
         m_Rows = Nothing
     End Sub
+
+    Public ReadOnly Property IsClosed As Boolean
+        Get
+            Return m_Rows Is Nothing
+        End Get
+    End Property
 End Class
 
 Public Class SqlCeDataAdapter
