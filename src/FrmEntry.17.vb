@@ -38,6 +38,7 @@ Partial Public Class FrmEntry
         Dim fOmisu As Double
 
         Dim sPBarcode As String
+        Dim bPrinterOpen As Boolean = False
 
 
         Try
@@ -58,17 +59,20 @@ Partial Public Class FrmEntry
             Call GetSqlReader(sSql, MyDataReader)
 
             If Not MyDataReader Is Nothing Then
-                MyDataReader.Read()
+                If Not MyDataReader.Read() Then
+                    MessageBox.Show("로드할 데이터가 존재 하지 않습니다.")
+                    Exit Sub
+                End If
 
                 sUserNm = g_sUsernm
-                sMyCompName = CStr(MyDataReader.Item(0)) '나의 상호
-                sMyCeoname = CStr(MyDataReader.Item(1))
-                sMyAddr1 = CStr(MyDataReader.Item(2))
-                sMyAddr2 = CStr(MyDataReader.Item(3))
-                sMyTelno1 = CStr(MyDataReader.Item(4))
+                sMyCompName = MyDataReader.Item(0).ToString '나의 상호
+                sMyCeoname = MyDataReader.Item(1).ToString
+                sMyAddr1 = MyDataReader.Item(2).ToString
+                sMyAddr2 = MyDataReader.Item(3).ToString
+                sMyTelno1 = MyDataReader.Item(4).ToString
                 ' Despite its prefix, sCustCompsn comes from the own-company row and is printed as
                 ' the supplier's business number.
-                sCustCompsn = CStr(MyDataReader.Item(5))
+                sCustCompsn = MyDataReader.Item(5).ToString
 
                 MyDataReader.Close()
             Else
@@ -144,6 +148,7 @@ Partial Public Class FrmEntry
             ' Every print call below goes to this open session, and the status checks at the end
             ' close it.
             PrinterControl.PrinterOpen()
+            bPrinterOpen = True
 
             PrinterControl.PrinterSetBarCodeHeight(50)
 
@@ -457,10 +462,9 @@ Partial Public Class FrmEntry
             '=====================================================
 
             If m_sTblnm = "sale" And g_DBver >= "002" Then
-                ' These start values let the first checked seq win both comparisons. If no row is
-                ' checked, or every checked seq is 99 or more, seq_min stays 99; with no checked
-                ' row, seq_max stays 0.
-                seq_min = 99
+                ' These start values let the first checked seq win both comparisons. With no
+                ' checked row, seq_min is set to 99 and seq_max stays 0.
+                seq_min = Integer.MaxValue
                 seq_max = 0
 
                 For i = 0 To m_RowCount - 2
@@ -474,6 +478,7 @@ Partial Public Class FrmEntry
 
                     End If
                 Next
+                If seq_min = Integer.MaxValue Then seq_min = 99
                 '전미수
                 Try
                     ' This sums all earlier sales for this customer (seq below seq_min). With no
@@ -598,6 +603,7 @@ Partial Public Class FrmEntry
 
             ' Each listed status closes the printer, and 1017 and 1018 also show a message.
             lStatus = PrinterControl.PrinterWaitComplete()
+            bPrinterOpen = False
 
             If lStatus = 999 Then
                 PrinterControl.PrinterClose()
@@ -607,12 +613,20 @@ Partial Public Class FrmEntry
             ElseIf lStatus = 1018 Then
                 PrinterControl.PrinterClose()
                 MessageBox.Show("!!ERROR!! !!Overhead Printer!!")
+            Else
+                PrinterControl.PrinterClose()
             End If
 
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         Finally
+            If Not MyDataReader Is Nothing AndAlso Not MyDataReader.IsClosed Then
+                MyDataReader.Close()
+            End If
+            If bPrinterOpen Then
+                PrinterControl.PrinterClose()
+            End If
 
 
         End Try
