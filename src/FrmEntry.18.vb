@@ -19,7 +19,7 @@ Partial Public Class FrmEntry
 
         Dim sSeq_Min, sSeq_Max, sSeq_Now As Integer
 
-        ' The outer Catch is empty, so any exception ends printing at that point with no message.
+        ' The outer Catch shows the exception message, and any exception ends printing at that point.
         ' Lines already sent stay printed.
         Try
             Dim compname01, ceoname01, compno01, addr101, addr201, telno01, usernm01 As String
@@ -72,6 +72,7 @@ Partial Public Class FrmEntry
             GetSqlReader(strQuery, reader)
             If reader IsNot Nothing Then
 
+                Try
                 reader.Read()
                 compname02 = reader.Item(0)
                 ceoname02 = reader.Item(1)
@@ -82,7 +83,9 @@ Partial Public Class FrmEntry
                 ' and 20,000 bought leave 130,000.
                 mMisu = reader.Item(6) - reader.Item(5)
 
+                Finally
                 reader.Close()
+                End Try
             Else
 
                 MessageBox.Show("로드할 데이터가 존재 하지 않습니다.")
@@ -597,11 +600,11 @@ Partial Public Class FrmEntry
 
 
             ' sSeq_Now ends as the smallest and sSeq_Min as the largest seq among checked rows.
-            ' Example: seqs 3 and 5 give sSeq_Now = 3 and sSeq_Min = 5. sSeq_Now starts at 99, so
-            ' it stays 99 if every checked seq is higher or no row is checked.
+            ' Example: seqs 3 and 5 give sSeq_Now = 3 and sSeq_Min = 5. With no checked row
+            ' sSeq_Now is set to 99.
             If m_sTblnm = "sale" And g_DBver >= "002" Then
 
-                sSeq_Now = 99
+                sSeq_Now = Integer.MaxValue
                 sSeq_Min = 0
 
                 For iCmbBaecnt = 0 To m_RowCount - 2
@@ -610,6 +613,7 @@ Partial Public Class FrmEntry
                         If sSeq_Min < Val(Me.DGTrade.Item(iCmbBaecnt, 1)) Then sSeq_Min = Val(Me.DGTrade.Item(iCmbBaecnt, 1))
                     End If
                 Next
+                If sSeq_Now = Integer.MaxValue Then sSeq_Now = 99
 
 
                 Try
@@ -763,6 +767,7 @@ Partial Public Class FrmEntry
             End If
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         Finally
         End Try
 
