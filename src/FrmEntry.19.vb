@@ -11,8 +11,8 @@ Partial Public Class FrmEntry
     Private Sub AT970_Print_Basic()
         ' Prints the sales slip section by section: supplier, customer, ticked items, totals,
         ' payment, balances, account, memo and signature. Each section is switched by its own
-        ' option. Any exception in the body is caught by the empty Catch and does not reach the
-        ' caller.
+        ' option. Any exception in the body is caught and shown to the user, and does not reach
+        ' the caller.
         Dim i As Integer
         Dim bRtrn As Integer
         Dim iBuyCnt As String
@@ -398,7 +398,7 @@ Partial Public Class FrmEntry
                 ' ticked seq and iMin_seq_no is raised to the largest. For ticked seqs 3 and 5
                 ' this gives iMax_seq_no = 3 and iMin_seq_no = 5. With nothing ticked they stay at
                 ' 99 and 0.
-                iMax_seq_no = 99
+                iMax_seq_no = Integer.MaxValue
                 iMin_seq_no = 0
                 For i = 0 To m_RowCount - 2
                     If DGTrade(i, 0) = "√" Then
@@ -410,6 +410,7 @@ Partial Public Class FrmEntry
                         End If
                     End If
                 Next i
+                If iMax_seq_no = Integer.MaxValue Then iMax_seq_no = 99
                 Try
                     sSqlstr = ""
                     sSqlstr = sSqlstr & "SELECT sum(total) as total "
@@ -529,8 +530,10 @@ Partial Public Class FrmEntry
             End If
         Catch ex As System.Exception
             ' 예외가 발생한다.
+            MessageBox.Show(ex.Message)
         Finally
             ' 성공, 실패에 관계없이 종료시 수행한다.
+            If Not rs Is Nothing AndAlso Not rs.IsClosed Then rs.Close()
         End Try
     End Sub
 
