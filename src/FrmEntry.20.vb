@@ -50,7 +50,7 @@ Partial Public Class FrmEntry
             GetSqlReader(sSELECT, rdr)
             If Not rdr Is Nothing Then
                 ' Read's result is not checked. If no row matches, rdr(0) throws, and the outer
-                ' Catch ends the method with no message and nothing printed.
+                ' Catch shows the error and nothing is printed.
                 rdr.Read()
                 sUsernm = g_sUsernm
                 sSangho1 = rdr(0)
@@ -76,7 +76,7 @@ Partial Public Class FrmEntry
 
             GetSqlReader(sSELECT, rdr)
             If Not rdr Is Nothing Then
-                ' As above, a customer code with no row throws here and the method ends silently.
+                ' As above, a customer code with no row throws here and the method ends with the error shown.
                 rdr.Read()
                 sSangho2 = rdr(0)
                 sCeoname2 = rdr(1)
@@ -321,10 +321,10 @@ Partial Public Class FrmEntry
 
             ' 전미수액
             If m_sTblnm = "sale" And g_DBver >= "002" Then
-                ' The start values bound the result. A ticked seq of 99 or more leaves the minimum
-                ' at 99, and Val of non-numeric text gives 0. For example, ticked seqs 3, 5 and 7
+                ' The start values bound the result. With no ticked row the minimum stays at 99,
+                ' and Val of non-numeric text gives 0. For example, ticked seqs 3, 5 and 7
                 ' give min 3 and max 7.
-                iminValue = 99
+                iminValue = CInt(IIf(nTotSeq > 0, Integer.MaxValue, 99))
                 imaxValue = 0
 
                 For nRow = 0 To m_RowCount - 2 Step 1
@@ -460,6 +460,9 @@ Partial Public Class FrmEntry
 
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
+        Finally
+            If Not rdr Is Nothing AndAlso Not rdr.IsClosed Then rdr.Close()
         End Try
 
     End Sub
