@@ -585,9 +585,10 @@ Partial Public Class FrmEntry
 
             '전체년월일
             If m_sTblnm = "sale" And g_DBver >= "002" Then
-                ' The seeds 99 and 0 mean a checked sequence of 99 or more never lowers minSeq.
-                ' When no sequence is below 99, minSeq stays at 99.
-                minSeq = 99
+                ' The seeds Integer.MaxValue and 0 are replaced by the first checked sequence, so
+                ' minSeq and maxSeq hold the lowest and highest checked sequence. With none
+                ' checked they are 99 and 0.
+                minSeq = Integer.MaxValue
                 maxSeq = 0
 
                 For i = 0 To m_RowCount - 2 Step 1
@@ -601,6 +602,7 @@ Partial Public Class FrmEntry
                         End If
                     End If
                 Next
+                If minSeq = Integer.MaxValue Then minSeq = 99
 
                 Try
                     query = ""
@@ -732,9 +734,11 @@ Partial Public Class FrmEntry
             Next ii
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         Finally
             ' Waiting before Close keeps buffered lines from being cut off; an exception at any
             ' step above still reaches these calls.
+            If Not pRs Is Nothing Then pRs.Close()
             bp.WaitUntilPrintEnd()
             bp.Close()
         End Try
