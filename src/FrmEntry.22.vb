@@ -103,12 +103,12 @@ Partial Public Class FrmEntry
                 mySqlReader.Read()
 
                 sUsernm = g_sUsernm
-                sCompnm = mySqlReader.Item(0)
-                sCeonm = mySqlReader.Item(1)
-                sAddr1 = mySqlReader.Item(2)
-                sAddr2 = mySqlReader.Item(3)
-                sTelno1 = mySqlReader.Item(4)
-                sCompsn = mySqlReader.Item(5)
+                sCompnm = mySqlReader.Item(0).ToString
+                sCeonm = mySqlReader.Item(1).ToString
+                sAddr1 = mySqlReader.Item(2).ToString
+                sAddr2 = mySqlReader.Item(3).ToString
+                sTelno1 = mySqlReader.Item(4).ToString
+                sCompsn = mySqlReader.Item(5).ToString
 
                 mySqlReader.Close()
 
@@ -588,10 +588,10 @@ Partial Public Class FrmEntry
 
             If m_sTblnm = "sale" And g_DBver >= "002" Then
 
-                ' After this loop nNumFrSeq holds the smallest checked seq, but never more than
-                ' 99, because it starts at 99. With no checked rows it stays 99 and nNumToSeq
-                ' stays 0. For example, checked seqs 3 and 5 give 3 to 5.
-                nNumFrSeq = 99
+                ' After this loop nNumFrSeq holds the smallest checked seq. With no checked rows
+                ' it is set to 99 and nNumToSeq stays 0. For example, checked seqs 3 and 5 give
+                ' 3 to 5.
+                nNumFrSeq = Integer.MaxValue
                 nNumToSeq = 0
                 For i = 0 To m_RowCount - 2
 
@@ -605,6 +605,9 @@ Partial Public Class FrmEntry
                     End If
 
                 Next i
+                If nNumFrSeq = Integer.MaxValue Then
+                    nNumFrSeq = 99
+                End If
 
                 '==========================================================================================
                 '고객의 전체 매출금액 
@@ -741,7 +744,7 @@ Partial Public Class FrmEntry
             Next k
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         Finally
 
             ' CarriageControl 객체는 Prn.WaitUntilPrintBegin 에서 객체를 사용하지 않는다.
