@@ -558,7 +558,7 @@ Partial Public Class FrmEntry
             Printer.PrintText(" " & vbCrLf, BoldFlag)
 
             If m_sTblnm = "sale" And g_DBver >= "002" Then
-                nMinSeq = 99
+                nMinSeq = Integer.MaxValue
                 nMaxSeq = 0
                 For i = 0 To m_RowCount - 2
                     With DGTrade
@@ -570,6 +570,7 @@ Partial Public Class FrmEntry
                         End If
                     End With
                 Next
+                If nMinSeq = Integer.MaxValue Then nMinSeq = 99
 
 
                 Try
@@ -687,7 +688,9 @@ Partial Public Class FrmEntry
                 Printer.PrintText(vbCrLf, 0)
             Next
         Catch ex2 As Exception
+            MessageBox.Show(ex2.Message)
         Finally
+            If Not rdr Is Nothing Then rdr.Close()
             ' This waits for queued text to finish before Close, so the end of the receipt is not
             ' cut off.
             Printer.WaitUntilPrintEnd()
