@@ -25,8 +25,8 @@ Partial Public Class FrmEntry
 
         Dim sQry As String
 
-        ' The Catch at the end is empty, so any exception, including a missing row, stops printing
-        ' without a message.
+        ' The Catch at the end shows the message of any exception, including a missing row, and
+        ' stops printing.
         Try
             ' This closes any port left open by an earlier call. A failed PrintSpool exits without
             ' reaching the ClosePrinter below.
@@ -52,7 +52,7 @@ Partial Public Class FrmEntry
 
             If Not o_Recv1 Is Nothing Then
                 ' Only the first row is read. If no row matches, reading the columns raises and
-                ' the whole print stops silently.
+                ' the whole print stops with a message.
                 o_Recv1.Read()
 
                 sGiveUser = g_sUsernm
@@ -78,8 +78,7 @@ Partial Public Class FrmEntry
 
             GetSqlReader(sQry, o_Recv1)
 
-            If Not o_Recv1 Is Nothing Then
-                o_Recv1.Read()
+            If Not o_Recv1 Is Nothing AndAlso o_Recv1.Read() Then
                 sReciveComp = o_Recv1.Item(0)
                 sReciveCeo = o_Recv1.Item(1)
                 sReciveAddr1 = o_Recv1.Item(2)
@@ -91,6 +90,7 @@ Partial Public Class FrmEntry
 
                 o_Recv1.Close()
             Else
+                If Not o_Recv1 Is Nothing Then o_Recv1.Close()
                 MessageBox.Show("로드할 데이터가 존재 하지 않습니다.")
                 Exit Sub
             End If
@@ -308,9 +308,9 @@ Partial Public Class FrmEntry
 
             '전잔고
             If m_sTblnm = "sale" And g_DBver >= "002" Then
-                ' The minimum starts at 99 and the maximum at 0. A selection whose sequences are
-                ' all 99 or above leaves nMinSeq at 99, and Val of a non-numeric cell counts as 0.
-                nMinSeq = 99
+                ' With no checked row nMinSeq is set to 99 and nMaxSeq stays 0. Val of a
+                ' non-numeric cell counts as 0.
+                nMinSeq = Integer.MaxValue
                 nMaxSeq = 0
 
                 'Seq 번호로 SET
@@ -320,6 +320,7 @@ Partial Public Class FrmEntry
                         If nMaxSeq < Val(DGTrade(i, 1)) Then nMaxSeq = Val(DGTrade(i, 1))
                     End If
                 Next
+                If nMinSeq = Integer.MaxValue Then nMinSeq = 99
 
                 '전잔고 구하기
                 Try
@@ -343,7 +344,7 @@ Partial Public Class FrmEntry
                 Catch ex As Exception
                     MessageBox.Show(ex.Message)
                 Finally
-                    o_Recv1.Close()
+                    If Not o_Recv1 Is Nothing Then o_Recv1.Close()
                 End Try
             End If
 
@@ -427,7 +428,8 @@ Partial Public Class FrmEntry
             End If
 
         Catch ex As Exception
-
+            If Not o_Recv1 Is Nothing Then o_Recv1.Close()
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 End Class
