@@ -77,8 +77,8 @@ Partial Public Class FrmEntry
 
     ''' <summary>
     ''' Prints the receipt for the checked rows of DGTrade on printer port 0. It prints the header,
-    ''' the item lines, the tax totals, the balances and payments, and the memo. The outer Catch is
-    ''' empty, so an exception stops printing without a message.
+    ''' the item lines, the tax totals, the balances and payments, and the memo. An exception stops
+    ''' printing and shows its message.
     ''' </summary>
     Private Sub Blue_Print1300()
 
@@ -151,11 +151,11 @@ Partial Public Class FrmEntry
                 rs.Read()
 
                 strUserNm = g_sUsernm
-                strCompName = rs.Item(0)
-                strCeo = rs.Item(1)
-                strAddr1 = rs.Item(2)
-                strAddr2 = rs.Item(3)
-                strTelNo = rs.Item(4)
+                strCompName = rs.Item(0).ToString
+                strCeo = rs.Item(1).ToString
+                strAddr1 = rs.Item(2).ToString
+                strAddr2 = rs.Item(3).ToString
+                strTelNo = rs.Item(4).ToString
 
                 rs.Close()
 
@@ -426,10 +426,10 @@ Partial Public Class FrmEntry
                 End If
             Next JJ
 
-            ' Finds the lowest and highest seq among the checked rows. Temp3 starts at 99, so any
-            ' seq of 99 or more leaves it at 99.
+            ' Finds the lowest and highest seq among the checked rows. With no checked row
+            ' Temp3 is set to 99.
             If (m_sTblnm = "sale") = True And g_DBver >= "002" Then
-                Temp3 = 99
+                Temp3 = Integer.MaxValue
                 MaxTemp = 0
                 For JJ = 0 To m_RowCount - 2
                     If DGTrade.Item(JJ, 0) = "√" Then
@@ -439,6 +439,7 @@ Partial Public Class FrmEntry
                         If MaxTemp < Val(DGTrade.Item(JJ, 1)) Then MaxTemp = Val(DGTrade.Item(JJ, 1))
                     End If
                 Next JJ
+                If Temp3 = Integer.MaxValue Then Temp3 = 99
                 Try
                     sSql = ""
                     sSql = sSql & "SELECT sum(total) as total "
@@ -571,6 +572,7 @@ Partial Public Class FrmEntry
             Exit Sub
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         Finally
             ' Waits for buffered text to finish printing before the port is closed.
             bp.WaitUntilPrintEnd()
