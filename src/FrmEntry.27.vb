@@ -71,7 +71,7 @@ Partial Public Class FrmEntry
 
             If rcd IsNot Nothing Then
                 ' The result of Read is not checked. An empty result fails on the Item reads, and
-                ' the outer Catch then ends the preview with no message.
+                ' the outer Catch then shows the error and ends the preview.
                 rcd.Read()
                 str_p_Damdang = g_sUsernm
                 str_i_compname = CStr(rcd.Item(0))
@@ -95,8 +95,7 @@ Partial Public Class FrmEntry
 
             Call GetSqlReader(strSQL_Sub, rcd)
 
-            If rcd IsNot Nothing Then
-                rcd.Read()
+            If rcd IsNot Nothing AndAlso rcd.Read() Then
                 str_c_compname = CStr(rcd.Item(0))
                 str_c_Boss = CStr(rcd.Item(1))
                 str_c_addr1 = CStr(rcd.Item(2))
@@ -343,7 +342,7 @@ Partial Public Class FrmEntry
                 If m_sTblnm = "sale" Then
                     Call AddLog("반품매출액: " & Format(vtotalSumMinus, "#,##0.###"))
                 Else
-                    Call AddLog("반품매출액: " & Format(vtotalSumMinus, "#,##0.###"))
+                    Call AddLog("반품매입액: " & Format(vtotalSumMinus, "#,##0.###"))
                 End If
 
             End If
@@ -358,10 +357,9 @@ Partial Public Class FrmEntry
             Dim vckMiSuSeq As Integer
             Dim vckMiSuSeqMuilti As Integer
             ' This finds the lowest and highest seq among the checked rows, taken from column 1 of
-            ' the newer layout. Because the minimum starts at 99, seq values above 99 never lower
-            ' it.
+            ' the newer layout. When no row is checked, the minimum stays 99.
             If m_sTblnm = "sale" And g_DBver >= "002" Then
-                vckMiSuSeq = 99
+                vckMiSuSeq = Integer.MaxValue
                 vckMiSuSeqMuilti = 0
 
                 For RowIndex = 0 To m_RowCount - 2
@@ -374,6 +372,9 @@ Partial Public Class FrmEntry
                         End If
                     End If
                 Next
+                If vckMiSuSeq = Integer.MaxValue Then
+                    vckMiSuSeq = 99
+                End If
                 Try
 
                     strSQL_Sub = ""
@@ -397,7 +398,7 @@ Partial Public Class FrmEntry
                 Catch ey As Exception
                     MessageBox.Show(ey.Message)
                 Finally
-                    rcd.Close()
+                    If rcd IsNot Nothing Then rcd.Close()
                 End Try
             End If
 
@@ -494,8 +495,10 @@ Partial Public Class FrmEntry
 
             Exit Sub
         Catch Exx As Exception
+            MessageBox.Show(Exx.Message)
             Exit Sub
         Finally
+            If rcd IsNot Nothing AndAlso Not rcd.IsClosed Then rcd.Close()
         End Try
 
     End Sub
