@@ -39,7 +39,7 @@ Partial Public Class FrmEntry
         ccode = ""
         Dim sSql As String
         Dim sqlDR As SqlCeDataReader = Nothing
-        ' Any exception ends the preview silently and keeps whatever lines were already written.
+        ' Any exception ends the preview with a message and keeps whatever lines were already written.
         Try
             sSql = ""
             sSql = sSql & "SELECT compname, ceoname, addr1, addr2, telno1, compsn "
@@ -345,10 +345,9 @@ Partial Public Class FrmEntry
             Dim CurnQty As Double
             Dim irow_start As Integer : Dim irow_end As Integer
             If m_sTblnm = "sale" And g_DBver >= "002" Then
-                ' Start at 99 and 0 so the loop finds the lowest and highest sequence among
-                ' checked rows. With no checked rows the range stays 99 to 0, and sequences above
-                ' 99 never raise the start.
-                irow_start = 99 : irow_end = 0
+                ' The loop finds the lowest and highest sequence among checked rows. With no
+                ' checked rows the range is 99 to 0.
+                irow_start = Integer.MaxValue : irow_end = 0
 
                 For cnt = 0 To m_RowCount - 2
                     If DGTrade.Item(cnt, 0) = "√" Then
@@ -362,6 +361,7 @@ Partial Public Class FrmEntry
                         End If
                     End If
                 Next
+                If irow_start = Integer.MaxValue Then irow_start = 99
 
                 Try
                     sSql = ""
@@ -383,7 +383,7 @@ Partial Public Class FrmEntry
                 Catch sqlex As Exception
                     MessageBox.Show(sqlex.Message)
                 Finally
-                    sqlDR.Close()
+                    If sqlDR IsNot Nothing Then sqlDR.Close()
                 End Try
 
             End If
@@ -465,7 +465,9 @@ Partial Public Class FrmEntry
             AddLog("=======================" & vbCrLf)
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         Finally
+            If sqlDR IsNot Nothing Then sqlDR.Close()
         End Try
 
     End Sub
