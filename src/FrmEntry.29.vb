@@ -62,7 +62,7 @@ Partial Public Class FrmEntry
             GetSqlReader(read_sql, drread)
             If Not drread Is Nothing Then
                 ' The result of Read is not checked. If no row matches, reading the fields throws,
-                ' and the outer Catch ends the method with no message.
+                ' and the outer Catch ends the method with a message.
                 drread.Read()
                 wc_UserId = modMain.g_sUsernm
                 wc_compname = drread(0)
@@ -282,10 +282,9 @@ Partial Public Class FrmEntry
             Next
 
             If m_sTblnm = "sale" And g_DBver >= "002" Then
-                ' 99 is the starting value for the smallest seq. A checked row only lowers it when
-                ' its seq is below 99. With no checked rows it stays 99 and the largest seq stays
-                ' 0.
-                iSeqFirstInput = 99
+                ' The first checked row sets the smallest seq. With no checked rows it is set to 99
+                ' and the largest seq stays 0.
+                iSeqFirstInput = Integer.MaxValue
                 iMaxrowIndex = 0
                 For Rowindex = 0 To m_RowCount - 2
                     If DGTrade.Item(Rowindex, 0) = "√" Then  ' 출력할 상품인지 체크한다.
@@ -293,6 +292,7 @@ Partial Public Class FrmEntry
                         If iMaxrowIndex < Val(DGTrade.Item(Rowindex, 1)) Then iMaxrowIndex = Val(DGTrade.Item(Rowindex, 1))
                     End If
                 Next
+                If iSeqFirstInput = Integer.MaxValue Then iSeqFirstInput = 99
                 Try
                     read_sql = ""
                     read_sql = read_sql & "SELECT sum(total) as total "
@@ -401,6 +401,9 @@ Partial Public Class FrmEntry
             AddLog(" ")
             AddLog("=======================")
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
+        Finally
+            If Not drread Is Nothing AndAlso Not drread.IsClosed Then drread.Close()
         End Try
 
     End Sub
