@@ -93,9 +93,9 @@ Partial Public Class FrmEntry
 
         ' Options 0 and 1 both pick the first warehouse, and option n picks item n-1. A negative
         ' option keeps the index 0 set by Load_Storage.
-        If SelectMyStore_Opt = 0 Then
+        If cbStorage.Items.Count > 0 AndAlso SelectMyStore_Opt = 0 Then
             cbStorage.SelectedIndex = SelectMyStore_Opt
-        ElseIf SelectMyStore_Opt > 0 Then
+        ElseIf cbStorage.Items.Count > 0 AndAlso SelectMyStore_Opt > 0 Then
             cbStorage.SelectedIndex = SelectMyStore_Opt - 1
         End If
 
@@ -152,10 +152,10 @@ Partial Public Class FrmEntry
                     cbStorage.Items.Add(DR(0).ToString + " " + DR(1).ToString)
                 End While
             End If
-            ' With no storehouse rows this throws, and the empty Catch leaves the list empty.
+            ' With no storehouse rows this throws, and the Catch reports it.
             cbStorage.SelectedIndex = 0
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         Finally
             If Not DR Is Nothing Then
                 DR.Close()
