@@ -356,9 +356,8 @@ Partial Public Class FrmEntry
             '현재 거래처의 (거래시작 - 1)번째 레코드의 total 합산 금액
             If m_sTblnm = "sale" And g_DBver >= "002" Then
 
-                ' 99 is the starting minimum, so a checked seq of 99 or more never lowers it. With
-                ' no checked rows, start stays 99 and end stays 0.
-                nStartPo = 99
+                ' With no checked rows, start is set to 99 and end stays 0.
+                nStartPo = Integer.MaxValue
                 nEndPo = 0
 
                 For nRow = 0 To m_RowCount - 2
@@ -371,6 +370,7 @@ Partial Public Class FrmEntry
                         End If
                     End If
                 Next
+                If nStartPo = Integer.MaxValue Then nStartPo = 99
 
                 Try
                     sSql = ""
@@ -477,6 +477,10 @@ Partial Public Class FrmEntry
             AddLog("=======================")
 
         Catch oExcept As Exception
+            If Not dbReader Is Nothing Then
+                dbReader.Close()
+            End If
+            MessageBox.Show(oExcept.Message)
         End Try
 
     End Sub     ' '1300인조(UP)
