@@ -191,9 +191,9 @@ Partial Public Class FrmEntry
 
             If m_sTblnm = "sale" And g_DBver >= "002" Then
 
-                ' With no checked row, nMinSeq stays 99 and nMaxSeq stays 0. Seq values of 99
-                ' or more never lower nMinSeq, and Val gives 0 for non-numeric text.
-                nMinSeq = 99
+                ' With no checked row, nMinSeq stays 99 and nMaxSeq stays 0. Val gives 0 for
+                ' non-numeric text.
+                nMinSeq = IIf(nTChecked = 0, 99, Integer.MaxValue)
                 nMaxSeq = 0
                 For ii = 0 To m_RowCount - 2
                     If Me.DGTrade.Item(ii, 0) = "√" Then
@@ -289,6 +289,10 @@ Partial Public Class FrmEntry
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+        Finally
+            If Not Rs Is Nothing AndAlso Not Rs.IsClosed Then
+                Rs.Close()
+            End If
         End Try
 
     End Sub
