@@ -230,9 +230,8 @@ Partial Public Class FrmEntry
             Next
 
             If m_sTblnm = "sale" And g_DBver >= "002" Then
-                ' Start begins at 99 and end at 0, so the lowest seq found is capped at 99. With
-                ' no checked row, start stays above end.
-                iStartSeq1300 = 99
+                ' With no checked row, start is set to 99 and stays above end.
+                iStartSeq1300 = Integer.MaxValue
                 iEndSeq1300 = 0
 
                 For iCount = 0 To m_RowCount - 2
@@ -245,6 +244,7 @@ Partial Public Class FrmEntry
                         End If
                     End If
                 Next
+                If iStartSeq1300 = Integer.MaxValue Then iStartSeq1300 = 99
 
                 Try
                     sSql = ""
@@ -265,7 +265,7 @@ Partial Public Class FrmEntry
                 Catch ex As Exception
                     MessageBox.Show(ex.Message)
                 Finally
-                    rdr.Close()
+                    If Not rdr Is Nothing Then rdr.Close()
                 End Try
             End If
 
@@ -330,8 +330,9 @@ Partial Public Class FrmEntry
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         Finally
+            If Not rdr Is Nothing AndAlso Not rdr.IsClosed Then rdr.Close()
         End Try
 
     End Sub
@@ -459,9 +460,9 @@ Partial Public Class FrmEntry
         Dim temp As String
         InputPanel1.Enabled = False
 
-        If DdPrice.Text.Length > 0 Then
+        If DdPrice.Text.Length > 0 AndAlso IsNumeric(DdPrice.Text.Replace(",", "")) Then
             temp = DdPrice.Text.ToString.Replace(",", "")
-            DdPrice.Text = String.Format("{0:#,##0.###}", Convert.ToDouble(temp))
+            DdPrice.Text = String.Format("{0:#,##0.###}", CDbl(temp))
 
         End If
 
