@@ -92,7 +92,7 @@ Partial Public Class FrmEntry
     ''' <summary>
     ''' Saves each component of a set product as its own sale line. Returns True once at least one
     ''' component row is read. A False result makes the caller save the row as a plain product.
-    ''' Exceptions are swallowed and the result keeps the last value assigned.
+    ''' An exception is shown, and the result keeps the last value assigned.
     ''' </summary>
     Private Function SellBuy_SetSave(ByVal _dBoxQnt As Double, ByVal _dPiceQnt As Double, Optional ByVal iRow As Double = -1) As Boolean
         Dim reader As SqlCeDataReader = Nothing
@@ -178,7 +178,7 @@ Partial Public Class FrmEntry
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         Finally
             If reader IsNot Nothing Then reader.Close()
         End Try
@@ -395,7 +395,7 @@ Partial Public Class FrmEntry
                 ' gives 3.
                 iVal1 = InStr(CmbCard2.SelectedItem, " ")
                 iVal2 = Val(Strings.Left(CmbCard2.SelectedItem, iVal1))
-                iVal2_str = Mid(CmbCard2.SelectedItem, iVal1).ToString
+                iVal2_str = Mid(CmbCard2.SelectedItem, iVal1 + 1).ToString
                 sSql = sSql & ", " & Val(iVal2)
                 sSql = sSql & ", '" & Replace(iVal2_str, "'", "''") & "' "
                 ' The card fee is taken from crcard for the chosen card code.

@@ -96,6 +96,14 @@ Public Class EntryTests
         m_frm.DGPayment.CurrentRowIndex = CType(m_frm.DGPayment.DataSource, DataTable).Rows.Count - 1
         m_frm.BtnPayDel.PerformClick()
         Assert.Equal(nBefore, Num(sCount))
+
+        ' A card payment keeps the card's code and name, as a card receipt does.
+        m_frm.CmbCashType2.SelectedIndex = 1 '카드
+        m_frm.TxtPayPrice.Text = "1,000"
+        m_frm.BtnPaySave.PerformClick()
+        Assert.Equal("1|한빛카드", GetSqlValue("SELECT subcode || '|' || submemo FROM payment WHERE code = (SELECT MAX(code) FROM payment)"))
+        m_frm.DGPayment.CurrentRowIndex = CType(m_frm.DGPayment.DataSource, DataTable).Rows.Count - 1
+        m_frm.BtnPayDel.PerformClick()
     End Sub
 
     <Fact>
