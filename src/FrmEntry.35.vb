@@ -244,7 +244,7 @@ Partial Public Class FrmEntry
 
                         ' The note is saved in its own statement, so a change to the note alone
                         ' still reaches the database.
-                        If GetOptionValue_PC("폐기등록관리", "0") = "6342" And Me.DGTrade.Item(SubRowIdx, COL_비고2) <> g_sBigo Then
+                        If cbWhere.SelectedIndex = 2 And GetOptionValue_PC("폐기등록관리", "0") = "6342" And Me.DGTrade.Item(SubRowIdx, COL_비고2) <> g_sBigo Then
                             Trade_Bigo_Change(SumRowIdx, g_sBigo)
                         End If
 
@@ -258,7 +258,7 @@ Partial Public Class FrmEntry
 
                     Case 5 '>>포장수량
                         If g_bNumView Then
-                            g_sNum = Me.DGTrade.Item(SubRowIdx, 5).ToString
+                            g_sNum = Me.DGTrade.Item(SubRowIdx, 5).ToString.Replace(",", "")
                             If cbWhere.SelectedIndex = 2 And GetOptionValue_PC("폐기등록관리", "0") = "6342" Then
                                 g_sBigo = Me.DGTrade.Item(SubRowIdx, COL_비고2).ToString
                                 FrmNumInput.ShowDialog()
@@ -295,7 +295,7 @@ Partial Public Class FrmEntry
 
                         Me.DGTrade.Item(SubRowIdx, 5) = String.Format("{0:#,##0.###}", Val(g_sNum))
 
-                        If GetOptionValue_PC("폐기등록관리", "0") = "6342" And Me.DGTrade.Item(SubRowIdx, COL_비고2) <> g_sBigo Then
+                        If cbWhere.SelectedIndex = 2 And GetOptionValue_PC("폐기등록관리", "0") = "6342" And Me.DGTrade.Item(SubRowIdx, COL_비고2) <> g_sBigo Then
                             Trade_Bigo_Change(SumRowIdx, g_sBigo)
                         End If
 
@@ -341,7 +341,7 @@ Partial Public Class FrmEntry
                         End If
                         Me.DGTrade.Item(SubRowIdx, 7) = String.Format("{0:#,##0.###}", Val(g_sNum))
 
-                        If GetOptionValue_PC("폐기등록관리", "0") = "6342" And Me.DGTrade.Item(SubRowIdx, COL_비고2) <> g_sBigo Then
+                        If cbWhere.SelectedIndex = 2 And GetOptionValue_PC("폐기등록관리", "0") = "6342" And Me.DGTrade.Item(SubRowIdx, COL_비고2) <> g_sBigo Then
                             Trade_Bigo_Change(SumRowIdx, g_sBigo)
                         End If
 
@@ -364,7 +364,7 @@ Partial Public Class FrmEntry
 
                         Me.DGTrade.Item(SubRowIdx, 8) = String.Format("{0:#,##0.###}", Val(g_sNum))
 
-                        If GetOptionValue_PC("폐기등록관리", "0") = "6342" And Me.DGTrade.Item(SubRowIdx, COL_비고2) <> g_sBigo Then
+                        If cbWhere.SelectedIndex = 2 And GetOptionValue_PC("폐기등록관리", "0") = "6342" And Me.DGTrade.Item(SubRowIdx, COL_비고2) <> g_sBigo Then
                             Trade_Bigo_Change(SumRowIdx, g_sBigo)
                         End If
 
