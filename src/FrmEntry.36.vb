@@ -107,7 +107,7 @@ Partial Public Class FrmEntry
 
     ''' <summary>
     ''' Prints a payment receipt: supplier, customer, the rows of DGReceive, totals, balances,
-    ''' account number and memo. Any exception is caught without a message, so the paper can stop
+    ''' account number and memo. Any exception is shown in a message, though the paper can stop
     ''' partway.
     ''' </summary>
     Private Sub MC8800p_Rec()
@@ -191,14 +191,13 @@ Partial Public Class FrmEntry
             sSql = sSql & " WHERE code= '" & txtCcode.Text.Replace("'", "''") & "'"
 
             GetSqlReader(sSql, Reader)
-            If Reader IsNot Nothing Then
+            If Reader IsNot Nothing AndAlso Reader.Read() Then
 
-                Reader.Read()
-                Sao_BuyCompName2 = Reader.Item(0)
-                Sao_BuyCeoName2 = Reader.Item(1)
-                Sao_BuyAddress12 = Reader.Item(2)
-                Sao_BuyAddress22 = Reader.Item(3)
-                Sao_BuyTel2 = Reader.Item(4)
+                Sao_BuyCompName2 = Reader.Item(0).ToString()
+                Sao_BuyCeoName2 = Reader.Item(1).ToString()
+                Sao_BuyAddress12 = Reader.Item(2).ToString()
+                Sao_BuyAddress22 = Reader.Item(3).ToString()
+                Sao_BuyTel2 = Reader.Item(4).ToString()
                 ' Sale balance minus purchase balance: curn_baln_sale 500,000 and curn_baln_buy
                 ' 120,000 give 380,000.
                 D_Total_M = Reader.Item(6) - Reader.Item(5)
@@ -219,10 +218,8 @@ Partial Public Class FrmEntry
             End If
 
             dllPrinter.SetJustification_Printer(1)
-            ' Each text goes through String.Format with no placeholders, so the extra argument is
-            ' ignored. A { or } in the text throws FormatException, which matters for names from
-            ' the database and for the memo. Such a failure ends the receipt partway with no
-            ' message.
+            ' Fixed texts go through String.Format with no placeholders, so the extra argument is
+            ' ignored. Names from the database and the memo are passed as they are.
             dllPrinter.Save_Spool_Printer(String.Format("영 수 증" & vbCrLf, 3), 3, bold)
             dllPrinter.Print_Spool_Printer(True)
             ' A blank line separates the title from the issue time.
@@ -245,22 +242,22 @@ Partial Public Class FrmEntry
             dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0, bold)
             dllPrinter.Print_Spool_Printer(True)
 
-            dllPrinter.Save_Spool_Printer(String.Format("공  급  자: " & Sao_BuyCompName & vbCrLf, 0), 0, bold)
+            dllPrinter.Save_Spool_Printer("공  급  자: " & Sao_BuyCompName & vbCrLf, 0, bold)
             dllPrinter.Print_Spool_Printer(True)
 
-            dllPrinter.Save_Spool_Printer(String.Format("사업자  NO: " & Sao_BuySaupNumber & vbCrLf, 0), 0, bold)
+            dllPrinter.Save_Spool_Printer("사업자  NO: " & Sao_BuySaupNumber & vbCrLf, 0, bold)
             dllPrinter.Print_Spool_Printer(True)
 
-            dllPrinter.Save_Spool_Printer(String.Format("대  표  자: " & Sao_BuyCeoName & vbCrLf, 0), 0, bold)
+            dllPrinter.Save_Spool_Printer("대  표  자: " & Sao_BuyCeoName & vbCrLf, 0, bold)
             dllPrinter.Print_Spool_Printer(True)
 
-            dllPrinter.Save_Spool_Printer(String.Format("담  당  자: " & Sao_BuyUserName & vbCrLf, 0), 0, bold)
+            dllPrinter.Save_Spool_Printer("담  당  자: " & Sao_BuyUserName & vbCrLf, 0, bold)
             dllPrinter.Print_Spool_Printer(True)
 
-            dllPrinter.Save_Spool_Printer(String.Format("주      소: " & Sao_BuyAddress1 & Sao_BuyAddress2 & vbCrLf, 0), 0, bold)
+            dllPrinter.Save_Spool_Printer("주      소: " & Sao_BuyAddress1 & Sao_BuyAddress2 & vbCrLf, 0, bold)
             dllPrinter.Print_Spool_Printer(True)
 
-            dllPrinter.Save_Spool_Printer(String.Format("전화  번호: " & Sao_BuyTel & vbCrLf, 0), 0, bold)
+            dllPrinter.Save_Spool_Printer("전화  번호: " & Sao_BuyTel & vbCrLf, 0, bold)
             dllPrinter.Print_Spool_Printer(True)
 
             dllPrinter.SetJustification_Printer(0)
@@ -268,7 +265,7 @@ Partial Public Class FrmEntry
             dllPrinter.Print_Spool_Printer(True)
 
             dllPrinter.SetJustification_Printer(1)
-            dllPrinter.Save_Spool_Printer(String.Format("공  급  자" & vbCrLf, 2), 2, bold)
+            dllPrinter.Save_Spool_Printer(String.Format("공 급 받 는 자" & vbCrLf, 2), 2, bold)
             dllPrinter.Print_Spool_Printer(True)
 
 
@@ -276,16 +273,16 @@ Partial Public Class FrmEntry
             dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0, bold)
             dllPrinter.Print_Spool_Printer(True)
 
-            dllPrinter.Save_Spool_Printer(String.Format("공급받는자: " & Sao_BuyCompName2 & vbCrLf, 0), 0, bold)
+            dllPrinter.Save_Spool_Printer("공급받는자: " & Sao_BuyCompName2 & vbCrLf, 0, bold)
             dllPrinter.Print_Spool_Printer(True)
 
-            dllPrinter.Save_Spool_Printer(String.Format("대  표  자: " & Sao_BuyCeoName2 & vbCrLf, 0), 0, bold)
+            dllPrinter.Save_Spool_Printer("대  표  자: " & Sao_BuyCeoName2 & vbCrLf, 0, bold)
             dllPrinter.Print_Spool_Printer(True)
 
-            dllPrinter.Save_Spool_Printer(String.Format("주      소: " & Sao_BuyAddress12 & Sao_BuyAddress22 & vbCrLf, 0), 0, bold)
+            dllPrinter.Save_Spool_Printer("주      소: " & Sao_BuyAddress12 & Sao_BuyAddress22 & vbCrLf, 0, bold)
             dllPrinter.Print_Spool_Printer(True)
 
-            dllPrinter.Save_Spool_Printer(String.Format("전화  번호: " & Sao_BuyTel2 & vbCrLf, 0), 0, bold)
+            dllPrinter.Save_Spool_Printer("전화  번호: " & Sao_BuyTel2 & vbCrLf, 0, bold)
             dllPrinter.Print_Spool_Printer(True)
 
             dllPrinter.SetJustification_Printer(0)
@@ -326,7 +323,7 @@ Partial Public Class FrmEntry
                 ' Widths 16 and 13 line the amounts up under the header, and the 16 is COL_순번2.
                 ' PadLeft never cuts, so a longer date or amount pushes the rest of the line
                 ' right.
-                dllPrinter.Save_Spool_Printer(String.Format(" " & D_CourtDay & Format(D_input, "#,##0.###").PadLeft(COL_순번2) & Format(D_moneys, "#,##0.###").PadLeft(13) & vbCrLf, 0), 0, bold)
+                dllPrinter.Save_Spool_Printer(" " & D_CourtDay & Format(D_input, "#,##0.###").PadLeft(COL_순번2) & Format(D_moneys, "#,##0.###").PadLeft(13) & vbCrLf, 0, bold)
                 dllPrinter.Print_Spool_Printer(True)
 
 
@@ -376,7 +373,7 @@ Partial Public Class FrmEntry
                     MessageBox.Show(ex.Message)
 
                 Finally
-                    Reader.Close()
+                    If Reader IsNot Nothing Then Reader.Close()
                 End Try
 
             End If
@@ -420,7 +417,7 @@ Partial Public Class FrmEntry
 
             dllPrinter.SetJustification_Printer(0)
             ' The current balance is not computed here. It prints whatever text txtNowM holds.
-            dllPrinter.Save_Spool_Printer(String.Format("현  미수액: " & txtNowM.Text.PadLeft(30) & vbCrLf, 0), 0, bold)
+            dllPrinter.Save_Spool_Printer("현  미수액: " & txtNowM.Text.PadLeft(30) & vbCrLf, 0, bold)
             dllPrinter.Print_Spool_Printer(True)
 
             Dim sao_account As String
@@ -429,7 +426,7 @@ Partial Public Class FrmEntry
             sao_account = GetOptionValue("AccountNum", "")
 
             dllPrinter.SetJustification_Printer(0)
-            dllPrinter.Save_Spool_Printer(String.Format("계좌  번호: " & sao_account & vbCrLf, 0), 0, bold)
+            dllPrinter.Save_Spool_Printer("계좌  번호: " & sao_account & vbCrLf, 0, bold)
             dllPrinter.Print_Spool_Printer(True)
 
             ' The memo and its separator print only when a memo is set.
@@ -440,7 +437,7 @@ Partial Public Class FrmEntry
                 dllPrinter.Print_Spool_Printer(True)
 
                 dllPrinter.SetJustification_Printer(0)
-                dllPrinter.Save_Spool_Printer(String.Format(PrintMemo_Opt & vbCrLf, 0), 0, bold)
+                dllPrinter.Save_Spool_Printer(PrintMemo_Opt & vbCrLf, 0, bold)
                 dllPrinter.Print_Spool_Printer(True)
             End If
 
@@ -475,9 +472,9 @@ Partial Public Class FrmEntry
             Next
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         Finally
-
+            If Reader IsNot Nothing Then Reader.Close()
 
         End Try
     End Sub
