@@ -88,11 +88,11 @@ Partial Public Class FrmEntry
             GetSqlReader(strSQL, reader)
             If Not reader Is Nothing Then
                 reader.Read()
-                recvComp = reader(0)
-                recvCeo = reader(1)
-                recvAddr1 = reader(2)
-                recvAddr2 = reader(3)
-                recvTel = reader(4)
+                recvComp = reader(0).ToString
+                recvCeo = reader(1).ToString
+                recvAddr1 = reader(2).ToString
+                recvAddr2 = reader(3).ToString
+                recvTel = reader(4).ToString
                 ' The previous outstanding amount is the sale balance minus the buy balance. For
                 ' example, curn_baln_sale 500,000 and curn_baln_buy 120,000 give 380,000.
                 m = reader(6) - reader(5)
@@ -316,11 +316,14 @@ Partial Public Class FrmEntry
                     Return
                 End If
 
+                .PrinterClose()
+
             End With
 
             Return
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
 
         Finally
 
