@@ -46,6 +46,7 @@ Partial Public Class FrmEntry
         Dim sPrintData As String = ""
 
         Dim reader As SqlCeDataReader = Nothing
+        Dim bPrtOpen As Boolean = False
 
         Try
 
@@ -213,6 +214,7 @@ Partial Public Class FrmEntry
 
             '프린터 Open 
             PrinterControl.PrinterOpen()
+            bPrtOpen = True
 
             ' 바코드 높이 50 
             PrinterControl.PrinterSetBarCodeHeight(50)
@@ -634,10 +636,10 @@ Partial Public Class FrmEntry
             Dim iMaxSeq As Integer
 
             ' Sale slips on DB version "002" or later find the lowest and highest ticked sequence;
-            ' e.g. ticked sequences 3 and 5 give 3 and 5. With nothing ticked the start values 99
-            ' and 0 remain. A lowest sequence above 99 still leaves 99.
+            ' e.g. ticked sequences 3 and 5 give 3 and 5. With nothing ticked they are 99
+            ' and 0.
             If m_sTblnm = "sale" And g_DBver >= "002" Then
-                iBaseSeq = 99
+                iBaseSeq = Integer.MaxValue
                 iMaxSeq = 0
 
                 For i = 0 To m_RowCount - 2
@@ -646,6 +648,7 @@ Partial Public Class FrmEntry
                         If iMaxSeq < Val(DGTrade(i, 1)) Then iMaxSeq = Val(DGTrade(i, 1))
                     End If
                 Next
+                If iBaseSeq = Integer.MaxValue Then iBaseSeq = 99
 
                 ' Sums the totals of this customer's sale rows with a sequence below the first
                 ' ticked one. SUM yields NULL when none match, and Val turns its empty text into
@@ -670,7 +673,7 @@ Partial Public Class FrmEntry
                 Catch ex As Exception
                     MessageBox.Show(ex.Message)
                 Finally
-                    reader.Close()
+                    If Not reader Is Nothing Then reader.Close()
                 End Try
 
             End If
@@ -812,6 +815,8 @@ Partial Public Class FrmEntry
             End If
 
         Catch ex As Exception
+            If bPrtOpen Then PrinterControl.PrinterClose()
+            MessageBox.Show(ex.Message)
         Finally
 
         End Try
