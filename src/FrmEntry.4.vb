@@ -51,6 +51,7 @@ Partial Public Class FrmEntry
             End If
             Cursor.Current = Cursors.Default
         Catch ex As Exception
+            Cursor.Current = Cursors.Default
             MessageBox.Show(ex.Message)
         End Try
     End Sub
@@ -229,17 +230,17 @@ Partial Public Class FrmEntry
                     Sum2 = Sum2 + Val(reader.Item(3).ToString)
                     Sum3 = Sum3 + Val(reader.Item(4).ToString)
                     ' Adding the Format result converts the string back to a number, so each row
-                    ' is rounded to g_iPriDecNum decimals before summing. With 0 decimals, two
-                    ' rows of 1.4 total 2, not 2.8. Sum1 to Sum3 add the raw values unrounded.
+                    ' is rounded to g_iPriDecNum (price) or g_iWonDecNum (amounts) decimals before
+                    ' summing. With 0 decimals, two rows of 1.4 total 2, not 2.8. Sum1 to Sum3 add the raw values unrounded.
                     Sum4 = Sum4 + Format(Val(reader.Item(5).ToString), ConvertDataFormat(g_iPriDecNum))
                     ' For order_m the discount total stays 0, so the totals row shows 0 in that
                     ' column.
                     If Tblnm <> "order_m" Then
-                        Sum5 = Sum5 + Format(Val(reader.Item(6).ToString), ConvertDataFormat(g_iPriDecNum))
+                        Sum5 = Sum5 + Format(Val(reader.Item(6).ToString), ConvertDataFormat(g_iWonDecNum))
                     End If
-                    Sum6 = Sum6 + Format(Val(reader.Item(7).ToString), ConvertDataFormat(g_iPriDecNum))
-                    Sum7 = Sum7 + Format(Val(reader.Item(12).ToString), ConvertDataFormat(g_iPriDecNum))
-                    Sum8 = Sum8 + Format(Val(reader.Item(13).ToString), ConvertDataFormat(g_iPriDecNum))
+                    Sum6 = Sum6 + Format(Val(reader.Item(7).ToString), ConvertDataFormat(g_iWonDecNum))
+                    Sum7 = Sum7 + Format(Val(reader.Item(12).ToString), ConvertDataFormat(g_iWonDecNum))
+                    Sum8 = Sum8 + Format(Val(reader.Item(13).ToString), ConvertDataFormat(g_iWonDecNum))
 
                     tmpset.Rows.Add(tmpRow)
 
@@ -309,8 +310,8 @@ Partial Public Class FrmEntry
                 itmp = 0
             End If
         Catch ex As Exception
-            ' Any failure while querying or filling the grid returns 0 with no message. Only a
-            ' missing reader is reported to the user.
+            ' Any failure while querying or filling the grid is reported and returns 0.
+            MessageBox.Show(ex.Message)
             itmp = 0
         Finally
             ' The reader is closed on every path, including after an exception.
