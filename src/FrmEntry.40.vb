@@ -89,6 +89,7 @@ Partial Public Class FrmEntry
         Dim s_saupnum As String
 
         Dim iPrtResult As Integer
+        Dim bPrtOpen As Boolean = False
 
         Dim sBlank As String
         Dim sCurnCode As String
@@ -116,8 +117,7 @@ Partial Public Class FrmEntry
 
             GetSqlReader(sSql, rdr_gong)
 
-            If Not rdr_gong Is Nothing Then
-                rdr_gong.Read()
+            If Not rdr_gong Is Nothing AndAlso rdr_gong.Read() Then
                 ' The contact name comes from the logged-in user, not from the customer table.
                 sGongyangjaname2 = g_sUsernm
                 sGongyangjaname = CStr(rdr_gong(0))
@@ -141,8 +141,7 @@ Partial Public Class FrmEntry
 
             GetSqlReader(sSql, rdr_gong)
 
-            If Not rdr_gong Is Nothing Then
-                rdr_gong.Read()
+            If Not rdr_gong Is Nothing AndAlso rdr_gong.Read() Then
                 sGongupsaname = CStr(rdr_gong(0))
                 sGongupjaname = CStr(rdr_gong(1))
                 sGongupjaaddr1 = CStr(rdr_gong(2))
@@ -167,6 +166,7 @@ Partial Public Class FrmEntry
             End If
 
             PrinterControl.PrinterOpen()
+            bPrtOpen = True
             PrinterControl.PrinterSetBarCodeHeight(50)
             PrinterControl.PrinterSetBarCodeWidth(2211)
             PrinterControl.PrinterSetBarcodeText(2222)
@@ -572,17 +572,19 @@ Partial Public Class FrmEntry
 
             If m_sTblnm = "sale" And g_DBver >= "002" Then
 
-                ' iRowMin starts at 99, so it only takes a checked seq that is below 99. With no
+                ' iRowMin starts at 99 and takes the first checked seq, then any lower one. With no
                 ' checked rows it stays 99 and iRowMax stays 0.
                 iRowMin = 99
                 iRowMax = 0
+                Dim bFirstSeq As Boolean = True
 
                 For iRow = 0 To m_RowCount - 2 '해당 행
                     If DGTrade(iRow, 0) = "√" Then
                         ' The seq range of the checked rows bounds the balance and payment queries
                         ' below.
-                        If iRowMin > Val(DGTrade(iRow, 1)) Then
+                        If bFirstSeq OrElse iRowMin > Val(DGTrade(iRow, 1)) Then
                             iRowMin = Val(DGTrade(iRow, 1))
+                            bFirstSeq = False
                         End If
                         If iRowMax < Val(DGTrade(iRow, 1)) Then
                             iRowMax = Val(DGTrade(iRow, 1))
@@ -723,6 +725,7 @@ Partial Public Class FrmEntry
             ' The font language set before printing is switched back only after the job has
             ' completed.
             PrinterControl.PrinterSetFontLang(2012)
+            bPrtOpen = False
 
             'iPrtResult = 999(Nomal finished)
             'iPrtResult = 1017(No Paper)
@@ -735,13 +738,16 @@ Partial Public Class FrmEntry
             ElseIf iPrtResult = 1018 Then
                 PrinterControl.PrinterClose()
                 MessageBox.Show("!!ERROR!! !!Overhead Printer!!")
+            Else
+                PrinterControl.PrinterClose()
             End If
 
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         Finally
-
+            If bPrtOpen Then PrinterControl.PrinterClose()
+            If Not rdr_gong Is Nothing AndAlso Not rdr_gong.IsClosed Then rdr_gong.Close()
         End Try
 
     End Sub
