@@ -42,7 +42,8 @@ Partial Public Class FrmEntry
         Dim strCustAddr1 As String
         Dim strCustAddr2 As String
         Dim strQry As String
-        ' Any exception here is caught with no message, so the printout stops silently wherever it
+        Dim bPrtOpen As Boolean = False
+        ' Any exception here is caught and its message shown, and the printout stops wherever it
         ' failed.
         Try
             strQry = ""
@@ -117,6 +118,7 @@ Partial Public Class FrmEntry
             End If
 
             PrinterControl.PrinterOpen()
+            bPrtOpen = True
             PrinterControl.PrinterSetBarCodeHeight(50)
             PrinterControl.PrinterSetBarCodeWidth(2211)
             PrinterControl.PrinterSetBarcodeText(2222)
@@ -565,11 +567,10 @@ Partial Public Class FrmEntry
             Dim nStartSeq As Integer
             Dim nEndSeq As Integer
 
-            ' This finds the sequence range of the ticked rows from column 1. The start value 99
-            ' is a ceiling: with no ticked row, or only rows above 99, nStartSeq stays 99. With no
-            ' ticked row nEndSeq stays 0.
+            ' This finds the sequence range of the ticked rows from column 1. With no ticked row
+            ' nStartSeq is set to 99 and nEndSeq stays 0.
             If m_sTblnm = "sale" And g_DBver >= "002" Then
-                nStartSeq = 99
+                nStartSeq = Integer.MaxValue
                 nEndSeq = 0
                 For i = 0 To m_RowCount - 2
                     If DGTrade(i, 0) = "√" Then
@@ -581,6 +582,7 @@ Partial Public Class FrmEntry
                         End If
                     End If
                 Next i
+                If nStartSeq = Integer.MaxValue Then nStartSeq = 99
                 ' A failed lookup shows its message, and printing goes on with the earlier-sales
                 ' total left at 0.
                 Try
@@ -606,7 +608,7 @@ Partial Public Class FrmEntry
                 Catch ex As Exception
                     MessageBox.Show(ex.Message)
                 Finally
-                    DR.Close()
+                    If Not DR Is Nothing Then DR.Close()
                 End Try
             End If
 
@@ -705,8 +707,9 @@ Partial Public Class FrmEntry
             ' The language is restored before the result is checked, so every result path leaves
             ' it reset.
             PrinterControl.PrinterSetFontLang(2012)
+            bPrtOpen = False
 
-            ' Only these three results close the printer here. 999 closes silently, 1017 is
+            ' Every result closes the printer here. 999 and any other result close silently, 1017 is
             ' reported as out of paper, and 1018 as overheating.
             If result = 999 Then
                 PrinterControl.PrinterClose()
@@ -719,10 +722,16 @@ Partial Public Class FrmEntry
                 PrinterControl.PrinterClose()
                 MessageBox.Show("!!ERROR!! !!Overhead Printer!!")
                 Exit Sub
+            Else
+                PrinterControl.PrinterClose()
             End If
             ' 전체 끝
         Catch ex As Exception
-
+            If bPrtOpen Then
+                PrinterControl.PrinterSetFontLang(2012)
+                PrinterControl.PrinterClose()
+            End If
+            MessageBox.Show(ex.Message)
         Finally
 
         End Try
