@@ -22,6 +22,7 @@ Partial Public Class FrmEntry
         Dim nTqty, nTbae, nTamt As Double
         Dim StrBack(2) As Byte
         Dim nret As Integer
+        Dim bPrtOpen As Boolean = False
         Dim nBold As Long
 
         Dim myReader As SqlCeDataReader = Nothing
@@ -57,7 +58,7 @@ Partial Public Class FrmEntry
         '계좌번호(일지소제목)추가
         Dim sBankAcct As String
 
-        ' Any exception in the body ends the method without a message. Only the earlier-balance
+        ' Any exception in the body ends the method and shows its message. The earlier-balance
         ' query below reports its own error.
         Try
             'Loading sangho
@@ -139,6 +140,7 @@ Partial Public Class FrmEntry
             ' Barcode, font language and line spacing are set once, before anything prints. The
             ' font language is set again after the job completes.
             PrinterControl.PrinterOpen()
+            bPrtOpen = True
             PrinterControl.PrinterSetBarCodeHeight(50)
             PrinterControl.PrinterSetBarCodeWidth(2211)
             PrinterControl.PrinterSetBarcodeText(2222)
@@ -529,7 +531,7 @@ Partial Public Class FrmEntry
                         nSupplySum += Val(DGTrade.Item(nRow, 14).ToString().Replace(",", ""))
                         Rem2 += Val(DGTrade.Item(nRow, 15).ToString().Replace(",", ""))
 
-                        Select Case CStr(DGTrade.Item(nRow, 14))
+                        Select Case CStr(DGTrade.Item(nRow, 15))
                             Case "", "0"
                                 mContainReturnPrice = mContainReturnPrice + Val(DGTrade.Item(nRow, 14).ToString().Replace(",", ""))
                                 If GetOptionValue("ChkStarOpt", "True") = "True" Then
@@ -595,9 +597,8 @@ Partial Public Class FrmEntry
                 PrinterControl.PrinterPrint("--------------------------------" & vbCrLf)
                 If m_sTblnm = "sale" And g_DBver >= "002" Then '판매 DB 버전 002 이후시
                     ' FirstSeq and lastSeq become the lowest and highest seq among checked rows.
-                    ' With no checked rows they stay 99 and 0. A seq of 99 or more never lowers
-                    ' FirstSeq below 99.
-                    FirstSeq = 99
+                    ' With no checked rows they are 99 and 0.
+                    FirstSeq = Integer.MaxValue
                     lastSeq = 0
                     For nRow = 0 To m_RowCount - 2
                         If DGTrade.Item(nRow, 0) = "√" Then
@@ -609,6 +610,7 @@ Partial Public Class FrmEntry
                             End If
                         End If
                     Next
+                    If FirstSeq = Integer.MaxValue Then FirstSeq = 99
 
                     Try
                         SqlCmd = ""
@@ -731,8 +733,8 @@ Partial Public Class FrmEntry
             ' lines.
             PrinterControl.PrinterLineFeed(Val(OPT_PrtBlank))
 
-            ' Status is read only after the job completes. Only codes 999, 1017 and 1018 close the
-            ' printer, and 1017 and 1018 also show an error.
+            ' Status is read only after the job completes. Every code closes the printer, and
+            ' 1017 and 1018 also show an error.
             nret = PrinterControl.PrinterWaitComplete()
             PrinterControl.PrinterSetFontLang(&H7DC)
             If nret = 999 Then
@@ -743,9 +745,19 @@ Partial Public Class FrmEntry
             ElseIf nret = 1018 Then
                 PrinterControl.PrinterClose()
                 MessageBox.Show("!!ERROR!! !!Overhead Printer!!")
+            Else
+                PrinterControl.PrinterClose()
             End If
+            bPrtOpen = False
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         Finally
+            If bPrtOpen Then
+                PrinterControl.PrinterClose()
+            End If
+            If Not myReader Is Nothing AndAlso Not myReader.IsClosed Then
+                myReader.Close()
+            End If
         End Try
     End Sub
 
