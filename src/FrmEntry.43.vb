@@ -290,6 +290,7 @@ Partial Public Class FrmEntry
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            Exit Sub
         Finally
             ' Reader is closed on every path, including after an error.
             If SqlReader IsNot Nothing Then SqlReader.Close()
@@ -307,8 +308,8 @@ Partial Public Class FrmEntry
 
     Private Sub BtnSelMul_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSelMul.Click
 
-        ' Replaces m_RowCount with the multi-product grid count, which BtnChk_Click and
-        ' BtnNew_Click then rely on.
+        ' Replaces m_RowCount with the multi-product grid count, which BtnAllSale_Click walks.
+        ' BtnMultyClose_Click and the save reload the trade grid count.
         m_RowCount = Load_MultyProSell(Me.DGMultyPro, txtPName.Text, m_iPricenm)
 
     End Sub

@@ -90,6 +90,7 @@ Partial Public Class FrmEntry
 
     Private Sub BtnMultyClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnMultyClose.Click
         Me.PnlMultyPro.Visible = False
+        Refresh_Trader(txtCcode.Text)
         Me.txtPName.Focus()
     End Sub
 
