@@ -330,35 +330,35 @@ Partial Public Class FrmEntry
     Private Sub txtInprice_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtInprice.LostFocus
         ' Text of three characters or fewer needs no separator and is left as typed. "1234567.5"
         ' becomes "1,234,567.5" and "1234.000" becomes "1,234".
-        If txtInprice.Text.Length > 3 Then
+        If txtInprice.Text.Length > 3 AndAlso IsNumeric(txtInprice.Text.Replace(",", "")) Then
             ' Existing separators are stripped first, so formatting an already formatted value
             ' gives the same text.
             Dim var As String = txtInprice.Text.ToString().Replace(",", "")
-            txtInprice.Text = String.Format("{0:#,##0.###}", Convert.ToDouble(var))
+            txtInprice.Text = String.Format("{0:#,##0.###}", CDbl(var))
         End If
     End Sub
     Private Sub TxtPayPrice_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtPayPrice.LostFocus
-        If TxtPayPrice.Text.Length > 3 Then
+        If TxtPayPrice.Text.Length > 3 AndAlso IsNumeric(TxtPayPrice.Text.Replace(",", "")) Then
             Dim var As String = TxtPayPrice.Text.ToString().Replace(",", "")
-            TxtPayPrice.Text = String.Format("{0:#,##0.###}", Convert.ToDouble(var))
+            TxtPayPrice.Text = String.Format("{0:#,##0.###}", CDbl(var))
         End If
     End Sub
     Private Sub TxtIPDC_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtIPDC.LostFocus
-        If TxtIPDC.Text.Length > 3 Then
+        If TxtIPDC.Text.Length > 3 AndAlso IsNumeric(TxtIPDC.Text.Replace(",", "")) Then
             Dim var As String = TxtIPDC.Text.ToString().Replace(",", "")
-            TxtIPDC.Text = String.Format("{0:#,##0.###}", Convert.ToDouble(var))
+            TxtIPDC.Text = String.Format("{0:#,##0.###}", CDbl(var))
         End If
     End Sub
     Private Sub TxtPayDC_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtPayDC.LostFocus
-        If TxtPayDC.Text.Length > 3 Then
+        If TxtPayDC.Text.Length > 3 AndAlso IsNumeric(TxtPayDC.Text.Replace(",", "")) Then
             Dim var As String = TxtPayDC.Text.ToString().Replace(",", "")
-            TxtPayDC.Text = String.Format("{0:#,##0.###}", Convert.ToDouble(var))
+            TxtPayDC.Text = String.Format("{0:#,##0.###}", CDbl(var))
         End If
     End Sub
     Private Sub TxtDC_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtDC.LostFocus
-        If TxtDC.Text.Length > 3 Then
+        If TxtDC.Text.Length > 3 AndAlso IsNumeric(TxtDC.Text.Replace(",", "")) Then
             Dim var As String = TxtDC.Text.ToString().Replace(",", "")
-            TxtDC.Text = String.Format("{0:#,##0.###}", Convert.ToDouble(var))
+            TxtDC.Text = String.Format("{0:#,##0.###}", CDbl(var))
         End If
     End Sub
 End Class
