@@ -337,9 +337,10 @@ Partial Public Class FrmEntry
 
                                     Catch exSql As Exception
                                         MessageBox.Show(exSql.Message)
+                                        Exit Sub
                                     Finally
-                                        ' On a query error the message is shown, and the insert
-                                        ' still runs with Old_Seqno as it stands.
+                                        ' On a query error the message is shown, and the save
+                                        ' stops before the insert is built.
                                         If Not Dd Is Nothing Then Dd.Close()
                                     End Try
                                 End If
@@ -477,6 +478,7 @@ Partial Public Class FrmEntry
 
                                 Catch exSql As Exception
                                     MessageBox.Show(exSql.Message)
+                                    Exit Sub
                                 Finally
                                     If Not Dd Is Nothing Then Dd.Close()
                                 End Try
@@ -534,10 +536,12 @@ Partial Public Class FrmEntry
                     'sale
             End Select
 
-            ' The inventory update has already run by this point, and a failed statement does not
-            ' reverse it. On failure the input is kept, and the special price, trader refresh and
+            ' The inventory update has already run by this point, so a failed statement reverses
+            ' it here. On failure the input is kept, and the special price, trader refresh and
             ' clearing are all skipped.
             If Not SqlExecute(sSaveSql) Then
+                If m_sTblnm = "buy" Then Call UpdateCurnInvnQnt(txtPCode.Text, dQty * (-1), sscode)
+                If m_sTblnm = "sale" Then Call UpdateCurnInvnQnt(txtPCode.Text, dQty, sscode)
                 MessageBox.Show(g_sSaveErrorMsg)
                 Exit Sub
             End If
