@@ -470,7 +470,7 @@ Partial Public Class FrmEntry
                     If Val(GetSQLCount("product_m", "hidden = 0 AND bcode = '" & Replace(txtPName.Text, "'", "''") & "' ")) > 0 And GetOptionValue("ChkBoxFirst", "False") = "False" Then
                         TxtBoxQnt.Text = "0"
                         txtQty.Text = BasicNum_Opt.ToString
-                    ElseIf Val(GetSQLCount("product_m", "hidden = 0 AND bcode2 = '" & Replace(txtPName.Text, "'", "''") & "' OR bcode3 = '" & Replace(txtPName.Text, "'", "''") & "' ")) > 0 Then
+                    ElseIf Val(GetSQLCount("product_m", "hidden = 0 AND (bcode2 = '" & Replace(txtPName.Text, "'", "''") & "' OR bcode3 = '" & Replace(txtPName.Text, "'", "''") & "') ")) > 0 Then
                         TxtBoxQnt.Text = "1"
                         txtQty.Text = "0"
                     End If
