@@ -446,7 +446,10 @@ Partial Public Class FrmEntry
                 m_bCusDC = True
                 ' The flag is set only when the customer rate is positive and the
                 ' customer-discount option is on.
-                If SelectCusDC_Opt = "False" Then m_bCusDC = False
+                If SelectCusDC_Opt = "False" Then
+                    m_bCusDC = False
+                    dSaleDC = 0
+                End If
             End If
 
             '거래처에 상품의 분류에 대한 할인율 반영 추가
@@ -632,10 +635,10 @@ Partial Public Class FrmEntry
             End If
 
         Catch Exp As Exception
-
+            MessageBox.Show(Exp.Message)
         End Try
 
-        ' An exception jumps here without a message and returns pcheck as it stood.
+        ' An exception jumps here after its message and returns pcheck as it stood.
         Load_MultyPrice = pcheck
 
     End Function
