@@ -175,9 +175,9 @@ Public Class FrmInitProduct
                         SQL += ", custprodmatch as cp "
                         SQL += " WHERE cp.pcode = p.code "
                         SQL += " AND cp.ccode = '" & Replace(cCode, "'", "''") & "' "
-                        ' buysalegu is written into the query as given, so btype must be stored
-                        ' with the same numbers the caller passes.
-                        SQL += " AND cp.btype = " & buysalegu.ToString
+                        ' btype is 0 for buying and 1 for any other buysalegu value, as in the
+                        ' full query.
+                        SQL += " AND cp.btype = " & IIf(buysalegu = 0, "0", "1")
 
                         SQL += " AND p.hidden = 0 "
                   Else
@@ -495,7 +495,7 @@ Public Class FrmInitProduct
                               dr = ds.NewRow
                               i += 1
                               For n As Integer = 0 To oRead.FieldCount - 1
-                                    dr(n) = oRead.Item(n).ToString
+                                    If Not oRead.IsDBNull(n) Then dr(n) = oRead.Item(n).ToString
                               Next
                               ds.Rows.Add(dr)
                         End While

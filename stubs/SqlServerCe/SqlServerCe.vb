@@ -141,6 +141,10 @@ Public Class SqlCeDataReader
         End Get
     End Property
 
+    Public Function IsDBNull(ByVal index As Integer) As Boolean
+        Return Item(index) Is DBNull.Value
+    End Function
+
     ' Reading a closed reader fails, as in SQL CE.
     Public Sub Close()
         m_Rows = Nothing
