@@ -130,13 +130,12 @@ Public Class FrmInvnReal
         ' the all-categories entry and adds no filter.
         ClassCode = Strings.Left(CmbBunru.SelectedItem, 4).ToString
 
-        ' The store code is the text before the first space, matching the "code name" format built
-        ' in Load_Storage_Move.
-        iPos = InStr(CmbStore.SelectedItem, " ")
-        iStoreCode = Val(Strings.Left(CmbStore.SelectedItem, iPos))
-        sTempStore = Mid(CmbStore.SelectedItem, iPos).ToString
-
         Try
+            ' The store code is the text before the first space, matching the "code name" format built
+            ' in Load_Storage_Move.
+            iPos = InStr(CmbStore.SelectedItem, " ")
+            iStoreCode = Val(Strings.Left(CmbStore.SelectedItem, iPos))
+            sTempStore = Mid(CmbStore.SelectedItem, iPos).ToString
 
             Dim sSql As String = ""
             sSql &= "SELECT p.name, i.qnt, p.packqnt "
@@ -310,6 +309,7 @@ Public Class FrmInvnReal
                 MessageBox.Show("검색된 상품이 없습니다", g_sProjectName)
             End If
         End If
+        frmProduct.Dispose()
 
     End Sub
 #End Region
