@@ -18,9 +18,9 @@ Public Class FrmMain2
 
             Beep()
 
-            ' A blank read or one shorter than 16 characters after trimming is rejected, and the
-            ' user is asked to swipe again.
-            If Trim(SzStr) = "" Or Len(Trim(SzStr)) < 16 Then
+            ' A blank read, one shorter than 16 characters after trimming, or one with no "=" is
+            ' rejected, and the user is asked to swipe again.
+            If Trim(SzStr) = "" Or Len(Trim(SzStr)) < 16 Or InStr(SzStr, "=") = 0 Then
                 MessageBox.Show("신용카드가 정상적으로 읽히지 않았습니다. 다시한번 읽혀주세요")
             Else
                 ' Track 2 holds the card number before "=" and the rest after it. For example,
@@ -118,7 +118,7 @@ Public Class FrmMain2
 
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         Finally
             Cursor.Current = Cursors.Default
         End Try
@@ -227,7 +227,7 @@ Public Class FrmMain2
     '종료시에 환경설정 값을 텍스트로 저장
     Private Sub Options_back()
         Dim asRow As DataTable
-        Dim wStream As System.IO.StreamWriter
+        Dim wStream As System.IO.StreamWriter = Nothing
         Dim backfile As String
         Dim i As Integer, j As Integer
         Dim strData As String
@@ -259,6 +259,7 @@ Public Class FrmMain2
         Catch ex As Exception
             ' On any failure the file is deleted, so a partly written options file is not left
             ' behind.
+            If wStream IsNot Nothing Then wStream.Close()
             System.IO.File.Delete(APP_Path & "\Options\Options.txt")
             MessageBox.Show("환경설정 백업 오류")
         End Try
@@ -271,6 +272,7 @@ Public Class FrmMain2
             g_RowCount = Load_Options(DGOptions)
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            Throw
         End Try
     End Sub
 
@@ -290,8 +292,8 @@ Public Class FrmMain2
 
             Call GetSqlReader(sql, dr)
 
-            ' A null reader returns 0 rows. An error inside the inner block also leaves iRowCount
-            ' at 0.
+            ' A null reader returns 0 rows. An error inside the inner block is passed on to the
+            ' caller.
             If Not dr Is Nothing Then
                 Try
                     dt.Columns.Add(New DataColumn("code", GetType(String)))
@@ -303,6 +305,7 @@ Public Class FrmMain2
                     iRowCount = dt.Rows.Count
 
                 Catch ex As Exception
+                    Throw
                 End Try
             Else
                 MessageBox.Show("전송데이터에 문제가 발생했습니다.")
@@ -311,6 +314,7 @@ Public Class FrmMain2
 
         Catch ex As Exception
             iRowCount = 0
+            Throw
         Finally
             ' The reader is closed on every path, including after an exception.
             If dr IsNot Nothing Then dr.Close()
@@ -650,6 +654,7 @@ Public Class FrmMain2
 
         ' This needs the AT970 printer object created in Load. The current limits come from
         ' globals before text is queued.
+        If print Is Nothing Then Exit Sub
         print.PrnDef_CurrentMax421(g_iAT970Speed, g_iAT970Strobe1, g_iAT970Strobe2)
 
         print.PrnDef_TextPacketSetOptions(text_gothic_double)
