@@ -67,6 +67,8 @@ Public Class FrmMisu
         DTdate1.Value = Format(Now, "yyyy-MM-dd")
         DTdate2.Value = Format(Now, "yyyy-MM-dd")
 
+        Me.chkZeroView.Checked = GetOptionValue("미수금현황_잔액0포함", True)
+
         Me.Show()
         ' BtnOption is a form-level control inside the area PnlMain covers. Bringing it to the
         ' front keeps it clickable above the panel.
@@ -625,6 +627,7 @@ Public Class FrmMisu
 
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         Finally
 
         End Try
@@ -686,7 +689,7 @@ Public Class FrmMisu
                 dllPrinter.SetJustification_Printer(0)
                 ' 29 + 13 = 42, the width of this layout's rule lines.
                 dllPrinter.Save_Spool_Printer(
-                    String.Format(HLeft(GCName, 29, False) & Format(dtotal, "#,##0.###").PadLeft(13) & vbNewLine, 0),
+                    HLeft(GCName, 29, False) & Format(dtotal, "#,##0.###").PadLeft(13) & vbNewLine,
                     0,
                     bBold)
                 dllPrinter.Print_Spool_Printer(True)
@@ -1179,12 +1182,10 @@ Public Class FrmMisu
 
             dllPrinter.SetJustification_Printer(0)
             dllPrinter.Save_Spool_Printer(
-                String.Format(
-                    "기  간 : " & DTdate1.Text & " ~ " & DTdate2.Text & vbNewLine,
-                    0), 0, bBold)
+                "기  간 : " & DTdate1.Text & " ~ " & DTdate2.Text & vbNewLine, 0, bBold)
             dllPrinter.Print_Spool_Printer(True)
             dllPrinter.SetJustification_Printer(0)
-            dllPrinter.Save_Spool_Printer(String.Format("처리자 : " & g_sUsernm & vbNewLine, 0),
+            dllPrinter.Save_Spool_Printer("처리자 : " & g_sUsernm & vbNewLine,
                                           0, bBold)
             dllPrinter.Print_Spool_Printer(True)
             dllPrinter.SetJustification_Printer(0)
@@ -1205,26 +1206,22 @@ Public Class FrmMisu
 
             dllPrinter.SetJustification_Printer(0)
             dllPrinter.Save_Spool_Printer(
-                String.Format(
-                    " 총매출액 :" & DGMain((m_RowCount - 1), 1).ToString.PadLeft(30) & vbNewLine, 0),
+                " 총매출액 :" & DGMain((m_RowCount - 1), 1).ToString.PadLeft(30) & vbNewLine,
                 0, bBold)
             dllPrinter.Print_Spool_Printer(True)
             dllPrinter.SetJustification_Printer(0)
             dllPrinter.Save_Spool_Printer(
-                String.Format(
-                    " 총매입액 :" & DGMain((m_RowCount - 1), 2).ToString.PadLeft(30) & vbNewLine, 0),
+                " 총매입액 :" & DGMain((m_RowCount - 1), 2).ToString.PadLeft(30) & vbNewLine,
                 0, bBold)
             dllPrinter.Print_Spool_Printer(True)
             dllPrinter.SetJustification_Printer(0)
             dllPrinter.Save_Spool_Printer(
-                String.Format(
-                    " 총입금액 :" & DGMain((m_RowCount - 1), 3).ToString.PadLeft(30) & vbNewLine, 0),
+                " 총입금액 :" & DGMain((m_RowCount - 1), 3).ToString.PadLeft(30) & vbNewLine,
                 0, bBold)
             dllPrinter.Print_Spool_Printer(True)
             dllPrinter.SetJustification_Printer(0)
             dllPrinter.Save_Spool_Printer(
-                String.Format(
-                    " 총출금액 :" & DGMain((m_RowCount - 1), 4).ToString.PadLeft(30) & vbNewLine, 0),
+                " 총출금액 :" & DGMain((m_RowCount - 1), 4).ToString.PadLeft(30) & vbNewLine,
                 0, bBold)
             dllPrinter.Print_Spool_Printer(True)
             dllPrinter.SetJustification_Printer(0)
