@@ -243,6 +243,7 @@ Public Class FrmMisu2
         Dim sComp As String
         Dim sSum, sDc, sRecv As String
         Dim lBold As Long           '인쇄옵션에 따른 Bold설정 (2008.03.13)
+        Dim bOpened As Boolean = False
 
         '인쇄할 데이터 체크
         If dgList.VisibleRowCount < 1 Then
@@ -269,6 +270,7 @@ Public Class FrmMisu2
             End If
 
             PrinterControl.PrinterOpen()
+            bOpened = True
             PrinterControl.PrinterSetBarCodeHeight(50)
             PrinterControl.PrinterSetBarCodeWidth(2211)
             PrinterControl.PrinterSetBarcodeText(2222)
@@ -351,8 +353,12 @@ Public Class FrmMisu2
                 PrinterControl.PrinterClose()
                 MessageBox.Show("!!ERROR!! !!Overhead Printer!!")
                 Return
+            Else
+                bOpened = False
+                PrinterControl.PrinterClose()
             End If
         Catch ex As Exception
+            If bOpened Then PrinterControl.PrinterClose()
             MessageBox.Show(ex.Message, "일계표 인쇄")
         Finally
         End Try
