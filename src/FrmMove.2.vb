@@ -39,8 +39,9 @@ Partial Public Class FrmMove
 
         Catch ex As Exception
             ' Any failure, including an empty storehouse table making SelectedIndex = 0 throw,
-            ' ends the load silently; the lists may be left empty or unselected, and Finally still
+            ' ends the load with a message; the lists may be left empty or unselected, and Finally still
             ' closes the reader.
+            MessageBox.Show(ex.Message)
             Exit Sub
         Finally
             ' This runs even after Exit Sub in the Catch, so the reader is closed on every path.
