@@ -232,6 +232,7 @@ Partial Public Class FrmMove
 
             MesaageSave()                                                           '저장 메시지 출력
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
