@@ -63,7 +63,7 @@ Partial Public Class FrmMove
 
             dllPrinter.SetJustification_Printer(0)
             strNM3 = Format(Now(), "yyyy-MM-dd HH:mm")
-            dllPrinter.Save_Spool_Printer(String.Format("발행  일시: " & strNM3 & vbCrLf, 0), 0, boPrtBold)
+            dllPrinter.Save_Spool_Printer("발행  일시: " & strNM3 & vbCrLf, 0, boPrtBold)
             dllPrinter.Print_Spool_Printer(True)
 
             dllPrinter.SetJustification_Printer(0)
@@ -79,19 +79,19 @@ Partial Public Class FrmMove
             dllPrinter.Print_Spool_Printer(True)
 
             dllPrinter.SetJustification_Printer(0)
-            dllPrinter.Save_Spool_Printer(String.Format("출고창고: " & strGubun & vbCrLf, 0), 0, boPrtBold)
+            dllPrinter.Save_Spool_Printer("출고창고: " & strGubun & vbCrLf, 0, boPrtBold)
             dllPrinter.Print_Spool_Printer(True)
 
             dllPrinter.SetJustification_Printer(0)
-            dllPrinter.Save_Spool_Printer(String.Format("입고창고: " & strStd & vbCrLf, 0), 0, boPrtBold)
+            dllPrinter.Save_Spool_Printer("입고창고: " & strStd & vbCrLf, 0, boPrtBold)
             dllPrinter.Print_Spool_Printer(True)
 
             dllPrinter.SetJustification_Printer(0)
-            dllPrinter.Save_Spool_Printer(String.Format("처리일자:  " & strHuMu & vbCrLf, 0), 0, boPrtBold)
+            dllPrinter.Save_Spool_Printer("처리일자:  " & strHuMu & vbCrLf, 0, boPrtBold)
             dllPrinter.Print_Spool_Printer(True)
 
             dllPrinter.SetJustification_Printer(0)
-            dllPrinter.Save_Spool_Printer(String.Format("처 리 자:  " & g_sUsernm & vbCrLf, 0), 0, boPrtBold)
+            dllPrinter.Save_Spool_Printer("처 리 자:  " & g_sUsernm & vbCrLf, 0, boPrtBold)
             dllPrinter.Print_Spool_Printer(True)
 
             dllPrinter.SetJustification_Printer(0)
@@ -127,7 +127,7 @@ Partial Public Class FrmMove
                     ' The line is 28 + 7 + 7 = 42 characters. Format "#,##0.###" prints 1234.5 as
                     ' "1,234.5" and 3 as "3". PadLeft never truncates, so a value wider than 7
                     ' characters pushes the next column right.
-                    dllPrinter.Save_Spool_Printer(String.Format(HLeft(strName, 28, False) & Format(Val(strCode), "#,##0.###").PadLeft(7) & Format(Val(strZG), "#,##0.###").PadLeft(7) & vbCrLf, 0), 0, boPrtBold)
+                    dllPrinter.Save_Spool_Printer(HLeft(strName, 28, False) & Format(Val(strCode), "#,##0.###").PadLeft(7) & Format(Val(strZG), "#,##0.###").PadLeft(7) & vbCrLf, 0, boPrtBold)
                     dllPrinter.Print_Spool_Printer(True)
 
                     ' Val stops at the first character it cannot read. Val("1,200") is 1 and text
@@ -148,9 +148,9 @@ Partial Public Class FrmMove
             dllPrinter.SetJustification_Printer(0)
             ' The leading space plus 27 gives 28, which lines the totals up under the item
             ' columns.
-            dllPrinter.Save_Spool_Printer(String.Format(" " & _
+            dllPrinter.Save_Spool_Printer(" " & _
                              HLeft("합계", 27, False) & _
-                             Format(Zbuy, "#,##0.###").PadLeft(7) & Format(Val(ZBuyTotal), "#,##0.###").PadLeft(7) & vbCrLf, 0), 0, boPrtBold)
+                             Format(Zbuy, "#,##0.###").PadLeft(7) & Format(Val(ZBuyTotal), "#,##0.###").PadLeft(7) & vbCrLf, 0, boPrtBold)
             dllPrinter.Print_Spool_Printer(True)
 
             dllPrinter.SetJustification_Printer(0)
@@ -158,7 +158,7 @@ Partial Public Class FrmMove
             dllPrinter.Print_Spool_Printer(True)
 
             dllPrinter.SetJustification_Printer(0)
-            dllPrinter.Save_Spool_Printer(String.Format("품목수량 : " & intcnt & " 개" & vbCrLf, 0), 0, boPrtBold)
+            dllPrinter.Save_Spool_Printer("품목수량 : " & intcnt & " 개" & vbCrLf, 0, boPrtBold)
             dllPrinter.Print_Spool_Printer(True)
 
             ' This reuses intcnt, so it must stay after the item count is printed. The range is
@@ -168,6 +168,7 @@ Partial Public Class FrmMove
                 dllPrinter.Print_Spool_Printer(True)
             Next
         Catch exp As Exception
+            MessageBox.Show(exp.Message)
         Finally
 
         End Try
@@ -187,6 +188,7 @@ Partial Public Class FrmMove
         Dim strHuMu1 As String
         Dim strGubun As String
         Dim strFontPosition As String
+        Dim blnOpen As Boolean = False
         strStd = ""
         strGubun = ""
         strHuMu = ""
@@ -226,6 +228,7 @@ Partial Public Class FrmMove
             End If
 
             PrinterControl.PrinterOpen()
+            blnOpen = True
 
             'SCM7100 Font  Size
             '2003 : 0.42 ~ 1, 2004:1.15~2.15, 2005:2.5~3.5, 2000 : Default...
@@ -320,9 +323,14 @@ Partial Public Class FrmMove
             ElseIf ReturnValue = 1018 Then '// msgOverheadPrinter  =  1018
                 PrinterControl.PrinterClose()
                 MessageBox.Show("!!ERROR!! !!Overhead Printer!!")
+            Else
+                PrinterControl.PrinterClose()
             End If
+            blnOpen = False
 
         Catch exp As Exception
+            If blnOpen Then PrinterControl.PrinterClose()
+            MessageBox.Show(exp.Message)
         Finally
 
         End Try
@@ -528,6 +536,7 @@ Partial Public Class FrmMove
             End If
 
         Catch exp As Exception
+            MessageBox.Show(exp.Message)
         Finally
 
         End Try
@@ -653,6 +662,7 @@ Partial Public Class FrmMove
                 bipPrinter.PrintText(vbCrLf, 0)
             Next
         Catch exp As Exception
+            MessageBox.Show(exp.Message)
         Finally
             ' Exit Sub inside the Try still runs this Finally. So WaitUntilPrintEnd and Close also
             ' run when no row is checked and when Open fails.
