@@ -128,7 +128,7 @@ Public Class FrmSilsa
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         Finally
-            rs.Close()
+            If Not rs Is Nothing Then rs.Close()
         End Try
         Return Tlin
     End Function
@@ -211,7 +211,7 @@ Public Class FrmSilsa
             CmbStore.SelectedIndex = 0
         Catch ex As Exception
         Finally
-            rs.Close()
+            If Not rs Is Nothing Then rs.Close()
         End Try
 
     End Sub
@@ -251,7 +251,7 @@ Public Class FrmSilsa
                         TxtBoxQnt.Text = "0"
                         txtStoreNum.Text = "1"
                     End If
-                    If Val(GetSQLCount("product_m", "hidden = 0 AND bcode2 = '" & Replace(txtStorePro.Text, "'", "''") & "' OR bcode3 = '" & Replace(txtStorePro.Text, "'", "''") & "' ")) > 0 Then
+                    If Val(GetSQLCount("product_m", "hidden = 0 AND (bcode2 = '" & Replace(txtStorePro.Text, "'", "''") & "' OR bcode3 = '" & Replace(txtStorePro.Text, "'", "''") & "') ")) > 0 Then
                         TxtBoxQnt.Text = "1"
                         txtStoreNum.Text = "0"
                     End If
@@ -283,7 +283,7 @@ Public Class FrmSilsa
 
             strSql = ""
             strSql = strSql & " SELECT code, name, norm, " & ssql & " FROM product_m "
-            strSql += " WHERE 1 = 1 "
+            strSql += " WHERE (1 = 1 "
 
             If Trim(sproduct) <> "" Then
                 If SelectBarcode_Opt = "True" And SelectProd_Opt = "True" And SelectPcode_Opt = "True" Then
@@ -325,7 +325,7 @@ Public Class FrmSilsa
                     End If
                 End If
             End If
-            strSql += " AND hidden = 0 "
+            strSql += ") AND hidden = 0 "
 
             GetSqlReader(strSql, rs)
             If Not rs Is Nothing Then
@@ -345,7 +345,7 @@ Public Class FrmSilsa
             MessageBox.Show(ex.Message)
             Load_Product = 0
         Finally
-            rs.Close()
+            If Not rs Is Nothing Then rs.Close()
         End Try
     End Function
 
@@ -986,19 +986,19 @@ ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtStorePro.KeyPress
             modMain.dllPrinter.Print_Spool_Printer(True)
 
             modMain.dllPrinter.SetJustification_Printer(0)
-            modMain.dllPrinter.Save_Spool_Printer(String.Format("사업장명: " & g_sOname & vbCrLf, 0), (0), prt2_char) '사업장
+            modMain.dllPrinter.Save_Spool_Printer("사업장명: " & g_sOname & vbCrLf, (0), prt2_char) '사업장
             modMain.dllPrinter.Print_Spool_Printer(True)
 
             modMain.dllPrinter.SetJustification_Printer(0)
-            modMain.dllPrinter.Save_Spool_Printer(String.Format("창 고 명: " & schname & vbCrLf, 0), (0), prt2_char)  '창고명
+            modMain.dllPrinter.Save_Spool_Printer("창 고 명: " & schname & vbCrLf, (0), prt2_char)  '창고명
             modMain.dllPrinter.Print_Spool_Printer(True)
 
             modMain.dllPrinter.SetJustification_Printer(0)
-            modMain.dllPrinter.Save_Spool_Printer(String.Format("실사일자: " & DGStore.Item(i, COL_실사일자).ToString & vbCrLf, 0), (0), prt2_char) '실사일자
+            modMain.dllPrinter.Save_Spool_Printer("실사일자: " & DGStore.Item(i, COL_실사일자).ToString & vbCrLf, (0), prt2_char) '실사일자
             modMain.dllPrinter.Print_Spool_Printer(True)
 
             modMain.dllPrinter.SetJustification_Printer(0)
-            modMain.dllPrinter.Save_Spool_Printer(String.Format("담 당 자: " & g_sUsernm & vbCrLf, 0), (0), prt2_char) '담당자
+            modMain.dllPrinter.Save_Spool_Printer("담 당 자: " & g_sUsernm & vbCrLf, (0), prt2_char) '담당자
             modMain.dllPrinter.Print_Spool_Printer(True)
 
             modMain.dllPrinter.SetJustification_Printer(0)
@@ -1028,8 +1028,8 @@ ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtStorePro.KeyPress
                 dddd = DGStore.Item(i, COL_실사수량).ToString
 
                 modMain.dllPrinter.SetJustification_Printer(0)
-                modMain.dllPrinter.Save_Spool_Printer(String.Format(HLeft(bbbb, 28, False) & _
-                             Format(Val(cccc), "#,##0.###").PadLeft(7) & Format(Val(dddd), "#,##0.###").PadLeft(7) & vbCrLf, 0), (0), prt2_char)
+                modMain.dllPrinter.Save_Spool_Printer(HLeft(bbbb, 28, False) & _
+                             Format(Val(cccc), "#,##0.###").PadLeft(7) & Format(Val(dddd), "#,##0.###").PadLeft(7) & vbCrLf, (0), prt2_char)
                 modMain.dllPrinter.Print_Spool_Printer(True)
                 dQutAll = dQutAll + Val(dddd)
                 dQutOne = dQutOne + Val(cccc)
