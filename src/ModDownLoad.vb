@@ -56,6 +56,10 @@ Module ModDownLoad
         Catch ex As Exception
             MessageBox.Show("인터넷 연결을 확인 후 재시도 하세요.", "인터넷 연결오류")
             modMain.g_bInternet = False
+        Finally
+            If DownWriteFileStream IsNot Nothing Then DownWriteFileStream.Close()
+            If DownReadStream IsNot Nothing Then DownReadStream.Close()
+            If HTTPDownLoadWebResponse IsNot Nothing Then HTTPDownLoadWebResponse.Close()
         End Try
 
     End Function
