@@ -42,11 +42,15 @@ Public Class XmlConfig
 
     ''' <summary>
     ''' Loads and rewrites the whole file for one key. The key becomes an element name and part of
-    ''' an XPath, so it must be a valid XML name. Errors are shown rather than rethrown, so SetData
-    ''' still returns True.
+    ''' an XPath, so it must be a valid XML name. Errors are shown and then rethrown, so SetData
+    ''' returns False.
     ''' </summary>
     Private Sub SaveConfig(ByVal strElementName As String, ByVal strElementValue As String)
         Dim xmlDoc As New XmlDocument
+        If Not File.Exists(XmlFilePath) Then
+            WriteXml()
+            Return
+        End If
         Try
             xmlDoc.Load(XmlFilePath)
             Dim xmlNodeList As XmlNodeList = xmlDoc.SelectNodes("/env/" & strElementName)
@@ -66,6 +70,7 @@ Public Class XmlConfig
             xmlDoc.Save(XmlFilePath)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "SaveConfig")
+            Throw
         End Try
     End Sub
 
@@ -76,7 +81,7 @@ Public Class XmlConfig
             sresult = sDefault
             ' The default is cached in memory only and reaches the file only through WriteXml. A
             ' later SetData with the same value saves nothing.
-            ht.Add(strKey, sDefault)
+            ht.Item(strKey) = sDefault
         Else
             sresult = objValue.ToString()
         End If
@@ -116,15 +121,18 @@ Public Class XmlConfig
 
         Dim xwriter As System.Xml.XmlTextWriter = New System.Xml.XmlTextWriter(XmlFilePath, Nothing)
         xwriter.Formatting = System.Xml.Formatting.Indented
-        xwriter.WriteStartDocument()
-        xwriter.WriteStartElement("env")
-        While e.MoveNext 'Write each key and value!
-            xwriter.WriteElementString(e.Key.ToString(), e.Value.ToString())
-        End While
-        xwriter.WriteEndElement()
-        xwriter.WriteEndDocument()
-        xwriter.Flush()
-        xwriter.Close()
+        Try
+            xwriter.WriteStartDocument()
+            xwriter.WriteStartElement("env")
+            While e.MoveNext 'Write each key and value!
+                xwriter.WriteElementString(e.Key.ToString(), e.Value.ToString())
+            End While
+            xwriter.WriteEndElement()
+            xwriter.WriteEndDocument()
+            xwriter.Flush()
+        Finally
+            xwriter.Close()
+        End Try
         ' After writing ht2, ht is reloaded from the file so both hold the same pairs.
         If Not ht2 Is Nothing Then
             ht.Clear()
