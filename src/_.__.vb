@@ -30,6 +30,7 @@ Partial Public Class FrmEntry
         Dim srAmnt As Double '반품액 합
 
         Dim rsData As SqlCeDataReader = Nothing
+        Dim bPrtOpen As Boolean = False
         Dim sSql As String
         Dim prtnote As String
         Dim prtDanBarcode As String  '구분자 바코드
@@ -135,6 +136,7 @@ Partial Public Class FrmEntry
             End If
 
             PrinterControl.PrinterOpen()
+            bPrtOpen = True
             PrinterControl.PrinterSetBarCodeHeight(50)
             PrinterControl.PrinterSetBarCodeWidth(2211)
             PrinterControl.PrinterSetBarcodeText(2222)
@@ -425,10 +427,9 @@ Partial Public Class FrmEntry
             PrinterControl.PrinterPrint(" " + vbCrLf)
 
             If m_sTblnm = "sale" And g_DBver >= "002" Then
-                ' seqMin starts at 99, so only sequence numbers below 99 can lower it. With no
-                ' checked row, seqMin stays 99 and seqMax stays 0. Non-numeric cells count as 0
+                ' With no checked row, seqMin is set to 99 and seqMax stays 0. Non-numeric cells count as 0
                 ' through Val.
-                seqMin = 99
+                seqMin = Integer.MaxValue
                 seqMax = 0
                 For iRow = 0 To (m_RowCount - 2)
                     If DGTrade.Item(iRow, 0) = "√" Then
@@ -441,6 +442,7 @@ Partial Public Class FrmEntry
                         End If
                     End If
                 Next
+                If seqMin = Integer.MaxValue Then seqMin = 99
 
                 Try
                     sSql = ""
@@ -536,6 +538,7 @@ Partial Public Class FrmEntry
             ' Every line above is only queued; this call returns the printer's final status code,
             ' which is checked below.
             Dim RCval As Integer = PrinterControl.PrinterWaitComplete()
+            bPrtOpen = Not (RCval = 999 Or RCval = 1017 Or RCval = 1018)
 
 
             ' 999 closes the printer silently. 1017 and 1018 close it and report out of paper or
@@ -556,6 +559,9 @@ Partial Public Class FrmEntry
 
         Catch exp As Exception
             MessageBox.Show("STM-7100 출력 오류")
+        Finally
+            If Not rsData Is Nothing AndAlso Not rsData.IsClosed Then rsData.Close()
+            If bPrtOpen Then PrinterControl.PrinterClose()
         End Try
     End Sub
 End Class
