@@ -126,10 +126,7 @@ Partial Public Class FrmEntry
             '///////////////////////////////////////
             If ChkAT970Prt_Title_Opt = "True" Then
                 dllPrinter.SetJustification_Printer(1)
-                ' The printed text itself is passed as the format string. A brace in a title, name
-                ' or address raises FormatException, which the outer Catch turns into a silent
-                ' stop.
-                dllPrinter.Save_Spool_Printer(String.Format(m_sPrintTitle & vbCrLf, 3), 3, iBold)
+                dllPrinter.Save_Spool_Printer(m_sPrintTitle & vbCrLf, 3, iBold)
                 dllPrinter.Print_Spool_Printer(True)
                 dllPrinter.Save_Spool_Printer(String.Format(vbCrLf, 0), 0, iBold)
                 dllPrinter.Print_Spool_Printer(True)
@@ -160,19 +157,19 @@ Partial Public Class FrmEntry
 
                 ' The handler name and phone come from g_sUserhp and the current user name, not
                 ' from the supplier row.
-                dllPrinter.Save_Spool_Printer(String.Format("공  급  자: " & BSangho & vbCrLf, 0), 0, iBold)
+                dllPrinter.Save_Spool_Printer("공  급  자: " & BSangho & vbCrLf, 0, iBold)
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("사업자  NO: " & BCompsn & vbCrLf, 0), 0, iBold)
+                dllPrinter.Save_Spool_Printer("사업자  NO: " & BCompsn & vbCrLf, 0, iBold)
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("대  표  자: " & BCeo & vbCrLf, 0), 0, iBold)
+                dllPrinter.Save_Spool_Printer("대  표  자: " & BCeo & vbCrLf, 0, iBold)
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("담  당  자: " & sBUsernmloop & vbCrLf, 0), 0, iBold)
+                dllPrinter.Save_Spool_Printer("담  당  자: " & sBUsernmloop & vbCrLf, 0, iBold)
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("담당자  HP: " & g_sUserhp & vbCrLf, 0), 0, iBold)
+                dllPrinter.Save_Spool_Printer("담당자  HP: " & g_sUserhp & vbCrLf, 0, iBold)
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("주      소: " & BAddr & BAddr2 & vbCrLf, 0), 0, iBold)
+                dllPrinter.Save_Spool_Printer("주      소: " & BAddr & BAddr2 & vbCrLf, 0, iBold)
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("전화  번호: " & BTelno & vbCrLf, 0), 0, iBold)
+                dllPrinter.Save_Spool_Printer("전화  번호: " & BTelno & vbCrLf, 0, iBold)
                 dllPrinter.Print_Spool_Printer(True)
             End If
 
@@ -184,18 +181,18 @@ Partial Public Class FrmEntry
                 dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0, iBold)
                 dllPrinter.Print_Spool_Printer(True)
                 dllPrinter.SetJustification_Printer(1)
-                dllPrinter.Save_Spool_Printer(String.Format("공  급  자" & vbCrLf, 2), 2, iBold)
+                dllPrinter.Save_Spool_Printer(String.Format("공급받는자" & vbCrLf, 2), 2, iBold)
                 dllPrinter.Print_Spool_Printer(True)
                 dllPrinter.SetJustification_Printer(0)
                 dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0, iBold)
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("공급받는자: " & sRUsercopen & vbCrLf, 0), 0, iBold)
+                dllPrinter.Save_Spool_Printer("공급받는자: " & sRUsercopen & vbCrLf, 0, iBold)
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("대  표  자: " & sRUsernm & vbCrLf, 0), 0, iBold)
+                dllPrinter.Save_Spool_Printer("대  표  자: " & sRUsernm & vbCrLf, 0, iBold)
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("주      소: " & sRUseraddr & sRUseraddr2 & vbCrLf, 0), 0, iBold)
+                dllPrinter.Save_Spool_Printer("주      소: " & sRUseraddr & sRUseraddr2 & vbCrLf, 0, iBold)
                 dllPrinter.Print_Spool_Printer(True)
-                dllPrinter.Save_Spool_Printer(String.Format("전화  번호: " & sRTelno & vbCrLf, 0), 0, iBold)
+                dllPrinter.Save_Spool_Printer("전화  번호: " & sRTelno & vbCrLf, 0, iBold)
                 dllPrinter.Print_Spool_Printer(True)
             End If
 
@@ -217,7 +214,7 @@ Partial Public Class FrmEntry
             '///////////////////////////////////////
             If ChkAT970Prt_Sale1_Opt = "True" Then
                 dllPrinter.SetJustification_Printer(0)
-                dllPrinter.Save_Spool_Printer(String.Format("상품명" & Space(23) & "낱개     단가" & vbCrLf, 0), 0, iBold)
+                dllPrinter.Save_Spool_Printer("상품명" & Space(23) & "낱개     단가" & vbCrLf, 0, iBold)
                 dllPrinter.Print_Spool_Printer(True)
             End If
 
@@ -226,7 +223,7 @@ Partial Public Class FrmEntry
             '///////////////////////////////////////
             If ChkAT970Prt_Sale2_Opt = "True" Then
                 dllPrinter.SetJustification_Printer(0)
-                dllPrinter.Save_Spool_Printer(String.Format("규격" & Space(25) & "박스     할인" & vbCrLf, 0), 0, iBold)
+                dllPrinter.Save_Spool_Printer("규격" & Space(25) & "박스     할인" & vbCrLf, 0, iBold)
                 dllPrinter.Print_Spool_Printer(True)
             End If
 
@@ -235,7 +232,7 @@ Partial Public Class FrmEntry
             '///////////////////////////////////////
             If ChkAT970Prt_Sale3_Opt = "True" Then
                 dllPrinter.SetJustification_Printer(0)
-                dllPrinter.Save_Spool_Printer(String.Format("바코드" & Space(21) & "총수량   합계액" & vbCrLf, 0), 0, iBold)
+                dllPrinter.Save_Spool_Printer("바코드" & Space(21) & "총수량   합계액" & vbCrLf, 0, iBold)
                 dllPrinter.Print_Spool_Printer(True)
             End If
 
@@ -244,7 +241,7 @@ Partial Public Class FrmEntry
             '///////////////////////////////////////
             If ChkAT970Prt_Sale4_Opt = "True" Then
                 dllPrinter.SetJustification_Printer(0)
-                dllPrinter.Save_Spool_Printer(String.Format("상품명/규격" & Space(16) & "총수량   합계액" & vbCrLf, 0), 0, iBold)
+                dllPrinter.Save_Spool_Printer("상품명/규격" & Space(16) & "총수량   합계액" & vbCrLf, 0, iBold)
                 dllPrinter.Print_Spool_Printer(True)
             End If
 
@@ -325,19 +322,19 @@ Partial Public Class FrmEntry
                                 ' The widths are 29 + 3 + 10, giving 42 columns per row. PadLeft
                                 ' never truncates, so a quantity above 999 or an amount longer
                                 ' than 10 characters widens the row instead.
-                                dllPrinter.Save_Spool_Printer(String.Format(prdnmD + Format(sQty1.ToString, "").PadLeft(3) + Format(dDanga1, "#,##0.###").PadLeft(10) + vbCrLf, 0), 0, iBold)
+                                dllPrinter.Save_Spool_Printer(prdnmD + Format(sQty1.ToString, "").PadLeft(3) + Format(dDanga1, "#,##0.###").PadLeft(10) + vbCrLf, 0, iBold)
                                 dllPrinter.Print_Spool_Printer(True)
                             End If
                             '규격 인쇄
                             If ChkAT970Prt_Sale2_Opt = "True" Then
                                 dllPrinter.SetJustification_Printer(0)
-                                dllPrinter.Save_Spool_Printer(String.Format(sBCompsnD1 + Format(sDanga.ToString, "").PadLeft(3) + Format(dDanga2, "#,##0.###").PadLeft(10) + vbCrLf, 0), 0, iBold)
+                                dllPrinter.Save_Spool_Printer(sBCompsnD1 + Format(sDanga.ToString, "").PadLeft(3) + Format(dDanga2, "#,##0.###").PadLeft(10) + vbCrLf, 0, iBold)
                                 dllPrinter.Print_Spool_Printer(True)
                             End If
                             '바코드
                             If ChkAT970Prt_Sale3_Opt = "True" Then
                                 dllPrinter.SetJustification_Printer(0)
-                                dllPrinter.Save_Spool_Printer(String.Format(sBarcode + Format(sCountNot.ToString, "").PadLeft(3) + Format(SngTotal, "#,##0.###").PadLeft(10) + vbCrLf, 0), 0, iBold)
+                                dllPrinter.Save_Spool_Printer(sBarcode + Format(sCountNot.ToString, "").PadLeft(3) + Format(SngTotal, "#,##0.###").PadLeft(10) + vbCrLf, 0, iBold)
                                 dllPrinter.Print_Spool_Printer(True)
                             End If
                             '상품/규격
@@ -346,7 +343,7 @@ Partial Public Class FrmEntry
                                 ' The name and spec are joined first and then cut to 29 as one
                                 ' string. The spec is printed here even when PrintNormNot_Opt
                                 ' hides it on the Sale2 row.
-                                dllPrinter.Save_Spool_Printer(String.Format(HLeft(CStr(DGTrade.Item(iRow, 1) & "/" & DGTrade.Item(iRow, 2)), 29, False) + Format(sCountNot.ToString, "").PadLeft(3) + Format(SngTotal, "#,##0.###").PadLeft(10) + vbCrLf, 0), 0, iBold)
+                                dllPrinter.Save_Spool_Printer(HLeft(CStr(DGTrade.Item(iRow, 1) & "/" & DGTrade.Item(iRow, 2)), 29, False) + Format(sCountNot.ToString, "").PadLeft(3) + Format(SngTotal, "#,##0.###").PadLeft(10) + vbCrLf, 0, iBold)
                                 dllPrinter.Print_Spool_Printer(True)
                             End If
 
@@ -413,25 +410,25 @@ Partial Public Class FrmEntry
                             '상품명 인쇄
                             If ChkAT970Prt_Sale1_Opt = "True" Then
                                 dllPrinter.SetJustification_Printer(0)
-                                dllPrinter.Save_Spool_Printer(String.Format(prdnmD + Format(sQty1.ToString, "").PadLeft(3) + Format(dDanga1, "#,##0.###").PadLeft(10) + vbCrLf, 0), 0, iBold)
+                                dllPrinter.Save_Spool_Printer(prdnmD + Format(sQty1.ToString, "").PadLeft(3) + Format(dDanga1, "#,##0.###").PadLeft(10) + vbCrLf, 0, iBold)
                                 dllPrinter.Print_Spool_Printer(True)
                             End If
                             '규격 인쇄
                             If ChkAT970Prt_Sale2_Opt = "True" Then
                                 dllPrinter.SetJustification_Printer(0)
-                                dllPrinter.Save_Spool_Printer(String.Format(sBCompsnD1 + Format(sDanga.ToString, "").PadLeft(3) + Format(dDanga2, "#,##0.###").PadLeft(10) + vbCrLf, 0), 0, iBold)
+                                dllPrinter.Save_Spool_Printer(sBCompsnD1 + Format(sDanga.ToString, "").PadLeft(3) + Format(dDanga2, "#,##0.###").PadLeft(10) + vbCrLf, 0, iBold)
                                 dllPrinter.Print_Spool_Printer(True)
                             End If
                             '바코드
                             If ChkAT970Prt_Sale3_Opt = "True" Then
                                 dllPrinter.SetJustification_Printer(0)
-                                dllPrinter.Save_Spool_Printer(String.Format(sBarcode + Format(sCountNot.ToString, "").PadLeft(3) + Format(SngTotal, "#,##0.###").PadLeft(10) + vbCrLf, 0), 0, iBold)
+                                dllPrinter.Save_Spool_Printer(sBarcode + Format(sCountNot.ToString, "").PadLeft(3) + Format(SngTotal, "#,##0.###").PadLeft(10) + vbCrLf, 0, iBold)
                                 dllPrinter.Print_Spool_Printer(True)
                             End If
                             '상품/규격
                             If ChkAT970Prt_Sale4_Opt = "True" Then
                                 dllPrinter.SetJustification_Printer(0)
-                                dllPrinter.Save_Spool_Printer(String.Format(HLeft(CStr(DGTrade.Item(iRow, 2) & "/" & DGTrade.Item(iRow, 3)), 29, False) + Format(sCountNot.ToString, "").PadLeft(3) + Format(SngTotal, "#,##0.###").PadLeft(10) + vbCrLf, 0), 0, iBold)
+                                dllPrinter.Save_Spool_Printer(HLeft(CStr(DGTrade.Item(iRow, 2) & "/" & DGTrade.Item(iRow, 3)), 29, False) + Format(sCountNot.ToString, "").PadLeft(3) + Format(SngTotal, "#,##0.###").PadLeft(10) + vbCrLf, 0, iBold)
                                 dllPrinter.Print_Spool_Printer(True)
                             End If
 
@@ -468,7 +465,7 @@ Partial Public Class FrmEntry
             If saleCount > 0 Then
                 If ChkAT970Prt_BuyT1_Opt = "True" Then
                     dllPrinter.SetJustification_Printer(0)
-                    dllPrinter.Save_Spool_Printer(String.Format("정상매출액(" & saleCount.ToString.PadLeft(2) & "건):" & Format(saleSum, "#,##0.###").PadLeft(25) & vbCrLf, 0), 0, iBold)
+                    dllPrinter.Save_Spool_Printer("정상매출액(" & saleCount.ToString.PadLeft(2) & "건):" & Format(saleSum, "#,##0.###").PadLeft(25) & vbCrLf, 0, iBold)
                     dllPrinter.Print_Spool_Printer(True)
                     dllPrinter.SetJustification_Printer(0)
                     dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0, iBold)
@@ -507,7 +504,7 @@ Partial Public Class FrmEntry
                             If PrintBarcodeNot_Opt = "True" Then
                                 sBarcode = "" '바코드미포함
                             Else
-                                sBarcode = HLeft(CStr(DGTrade.Item(iRow, 11)), 29, False)
+                                sBarcode = HLeft(PcodeToBcode(CStr(DGTrade.Item(iRow, 11))), 29, False)
                             End If
                             prdnmD = HLeft(CStr(DGTrade.Item(iRow, 1)), 29, False)
 
@@ -521,25 +518,25 @@ Partial Public Class FrmEntry
                             '상품명 인쇄
                             If ChkAT970Prt_Sale1_Opt = "True" Then
                                 dllPrinter.SetJustification_Printer(0)
-                                dllPrinter.Save_Spool_Printer(String.Format(prdnmD + Format(sQty1.ToString, "").PadLeft(3) + Format(dDanga1, "#,##0.###").PadLeft(10) + vbCrLf, 0), 0, iBold)
+                                dllPrinter.Save_Spool_Printer(prdnmD + Format(sQty1.ToString, "").PadLeft(3) + Format(dDanga1, "#,##0.###").PadLeft(10) + vbCrLf, 0, iBold)
                                 dllPrinter.Print_Spool_Printer(True)
                             End If
                             '규격 인쇄
                             If ChkAT970Prt_Sale2_Opt = "True" Then
                                 dllPrinter.SetJustification_Printer(0)
-                                dllPrinter.Save_Spool_Printer(String.Format(sBCompsnD1 + Format(sDanga.ToString, "").PadLeft(3) + Format(dDanga2, "#,##0.###").PadLeft(10) + vbCrLf, 0), 0, iBold)
+                                dllPrinter.Save_Spool_Printer(sBCompsnD1 + Format(sDanga.ToString, "").PadLeft(3) + Format(dDanga2, "#,##0.###").PadLeft(10) + vbCrLf, 0, iBold)
                                 dllPrinter.Print_Spool_Printer(True)
                             End If
                             '바코드
                             If ChkAT970Prt_Sale3_Opt = "True" Then
                                 dllPrinter.SetJustification_Printer(0)
-                                dllPrinter.Save_Spool_Printer(String.Format(sBarcode + Format(sCountNot.ToString, "").PadLeft(3) + Format(SngTotal, "#,##0.###").PadLeft(10) + vbCrLf, 0), 0, iBold)
+                                dllPrinter.Save_Spool_Printer(sBarcode + Format(sCountNot.ToString, "").PadLeft(3) + Format(SngTotal, "#,##0.###").PadLeft(10) + vbCrLf, 0, iBold)
                                 dllPrinter.Print_Spool_Printer(True)
                             End If
                             '상품/규격
                             If ChkAT970Prt_Sale4_Opt = "True" Then
                                 dllPrinter.SetJustification_Printer(0)
-                                dllPrinter.Save_Spool_Printer(String.Format(HLeft(CStr(DGTrade.Item(iRow, 1) & "/" & DGTrade.Item(iRow, 2)), 29, False) + Format(sCountNot.ToString, "").PadLeft(3) + Format(SngTotal, "#,##0.###").PadLeft(10) + vbCrLf, 0), 0, iBold)
+                                dllPrinter.Save_Spool_Printer(HLeft(CStr(DGTrade.Item(iRow, 1) & "/" & DGTrade.Item(iRow, 2)), 29, False) + Format(sCountNot.ToString, "").PadLeft(3) + Format(SngTotal, "#,##0.###").PadLeft(10) + vbCrLf, 0, iBold)
                                 dllPrinter.Print_Spool_Printer(True)
                             End If
 
@@ -590,7 +587,7 @@ Partial Public Class FrmEntry
                             If PrintBarcodeNot_Opt = "True" Then
                                 sBarcode = "" '바코드미포함
                             Else
-                                sBarcode = HLeft(CStr(DGTrade.Item(iRow, 12)), 29, False)
+                                sBarcode = HLeft(PcodeToBcode(CStr(DGTrade.Item(iRow, 12))), 29, False)
                             End If
                             prdnmD = HLeft(CStr(DGTrade.Item(iRow, 2)), 29, False)
 
@@ -604,25 +601,25 @@ Partial Public Class FrmEntry
                             '상품명 인쇄
                             If ChkAT970Prt_Sale1_Opt = "True" Then
                                 dllPrinter.SetJustification_Printer(0)
-                                dllPrinter.Save_Spool_Printer(String.Format(prdnmD + Format(sQty1.ToString, "").PadLeft(3) + Format(dDanga1, "#,##0.###").PadLeft(10) + vbCrLf, 0), 0, iBold)
+                                dllPrinter.Save_Spool_Printer(prdnmD + Format(sQty1.ToString, "").PadLeft(3) + Format(dDanga1, "#,##0.###").PadLeft(10) + vbCrLf, 0, iBold)
                                 dllPrinter.Print_Spool_Printer(True)
                             End If
                             '규격 인쇄
                             If ChkAT970Prt_Sale2_Opt = "True" Then
                                 dllPrinter.SetJustification_Printer(0)
-                                dllPrinter.Save_Spool_Printer(String.Format(sBCompsnD1 + Format(sDanga.ToString, "").PadLeft(3) + Format(dDanga2, "#,##0.###").PadLeft(10) + vbCrLf, 0), 0, iBold)
+                                dllPrinter.Save_Spool_Printer(sBCompsnD1 + Format(sDanga.ToString, "").PadLeft(3) + Format(dDanga2, "#,##0.###").PadLeft(10) + vbCrLf, 0, iBold)
                                 dllPrinter.Print_Spool_Printer(True)
                             End If
                             '바코드
                             If ChkAT970Prt_Sale3_Opt = "True" Then
                                 dllPrinter.SetJustification_Printer(0)
-                                dllPrinter.Save_Spool_Printer(String.Format(sBarcode + Format(sCountNot.ToString, "").PadLeft(3) + Format(SngTotal, "#,##0.###").PadLeft(10) + vbCrLf, 0), 0, iBold)
+                                dllPrinter.Save_Spool_Printer(sBarcode + Format(sCountNot.ToString, "").PadLeft(3) + Format(SngTotal, "#,##0.###").PadLeft(10) + vbCrLf, 0, iBold)
                                 dllPrinter.Print_Spool_Printer(True)
                             End If
                             '상품/규격
                             If ChkAT970Prt_Sale4_Opt = "True" Then
                                 dllPrinter.SetJustification_Printer(0)
-                                dllPrinter.Save_Spool_Printer(String.Format(HLeft(CStr(DGTrade.Item(iRow, 2) & "/" & DGTrade.Item(iRow, 3)), 29, False) + Format(sCountNot.ToString, "").PadLeft(3) + Format(SngTotal, "#,##0.###").PadLeft(10) + vbCrLf, 0), 0, iBold)
+                                dllPrinter.Save_Spool_Printer(HLeft(CStr(DGTrade.Item(iRow, 2) & "/" & DGTrade.Item(iRow, 3)), 29, False) + Format(sCountNot.ToString, "").PadLeft(3) + Format(SngTotal, "#,##0.###").PadLeft(10) + vbCrLf, 0, iBold)
                                 dllPrinter.Print_Spool_Printer(True)
                             End If
 
@@ -657,7 +654,7 @@ Partial Public Class FrmEntry
             If saleCount > 0 Then
                 If ChkAT970Prt_BuyT2_Opt = "True" Then
                     dllPrinter.SetJustification_Printer(0)
-                    dllPrinter.Save_Spool_Printer(String.Format("반품매출액(" & saleCount.ToString.PadLeft(2) & "건):" & Format(buySum, "#,##0.###").PadLeft(25) & vbCrLf, 0), 0, iBold)
+                    dllPrinter.Save_Spool_Printer("반품매출액(" & saleCount.ToString.PadLeft(2) & "건):" & Format(buySum, "#,##0.###").PadLeft(25) & vbCrLf, 0, iBold)
                     dllPrinter.Print_Spool_Printer(True)
                     dllPrinter.SetJustification_Printer(0)
                     dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0, iBold)
@@ -668,7 +665,7 @@ Partial Public Class FrmEntry
 
             ' The subtotal shows the net SngSumTotal of sales plus returns, not saleSum.
             dllPrinter.SetJustification_Printer(0)
-            dllPrinter.Save_Spool_Printer(String.Format("소계(품목수량:" & iCountBuy.ToString.PadLeft(2) & "건):" & Format(SngSumTotal, "#,##0.###").PadLeft(22) & vbCrLf, 0), 0, iBold)
+            dllPrinter.Save_Spool_Printer("소계(품목수량:" & iCountBuy.ToString.PadLeft(2) & "건):" & Format(SngSumTotal, "#,##0.###").PadLeft(22) & vbCrLf, 0, iBold)
             dllPrinter.Print_Spool_Printer(True)
 
             dllPrinter.SetJustification_Printer(0)
@@ -695,12 +692,12 @@ Partial Public Class FrmEntry
             ' the seq used as the sale date. The versions are compared as text, character by
             ' character, so "0010" would sort below "002".
             If m_sTblnm = "sale" And g_DBver >= "002" Then
-                iSaleDate = 99
+                iSaleDate = Integer.MaxValue
                 iSaleDate2 = 0
 
-                ' iSaleDate starts at 99 and iSaleDate2 at 0, so this loop leaves the smallest and
+                ' This loop leaves in iSaleDate and iSaleDate2 the smallest and
                 ' largest column 1 value among the checked rows. For example, seqs 3, 5 and 4 give
-                ' 3 and 5. If no row is checked, they stay 99 and 0.
+                ' 3 and 5. If no row is checked, they are 99 and 0.
                 For iRow = 0 To m_RowCount - 2
                     If DGTrade.Item(iRow, 0) = "√" Then
                         If iSaleDate > Val(DGTrade.Item(iRow, 1)) Then
@@ -711,6 +708,7 @@ Partial Public Class FrmEntry
                         End If
                     End If
                 Next
+                If iSaleDate = Integer.MaxValue Then iSaleDate = 99
 
                 Try
 
@@ -818,7 +816,7 @@ Partial Public Class FrmEntry
             sBankNum = GetOptionValue("AccountNum", "")
             If ChkAT970Prt_Bank_Opt = "True" Then
                 dllPrinter.SetJustification_Printer(0)
-                dllPrinter.Save_Spool_Printer(String.Format("계좌  번호: " + sBankNum & vbCrLf, 0), 0, iBold)
+                dllPrinter.Save_Spool_Printer("계좌  번호: " + sBankNum & vbCrLf, 0, iBold)
                 dllPrinter.Print_Spool_Printer(True)
             End If
 
@@ -830,7 +828,7 @@ Partial Public Class FrmEntry
                     dllPrinter.Save_Spool_Printer(String.Format("==========================================" & vbCrLf, 0), 0, iBold)
                     dllPrinter.Print_Spool_Printer(True)
                     dllPrinter.SetJustification_Printer(0)
-                    dllPrinter.Save_Spool_Printer(String.Format(PrintMemo_Opt & vbCrLf, 0), 0, iBold)
+                    dllPrinter.Save_Spool_Printer(PrintMemo_Opt & vbCrLf, 0, iBold)
                     dllPrinter.Print_Spool_Printer(True)
                 End If
             End If
@@ -869,9 +867,12 @@ Partial Public Class FrmEntry
             Exit Sub
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
             Exit Sub
         Finally
-
+            If Not reader Is Nothing AndAlso Not reader.IsClosed Then
+                reader.Close()
+            End If
         End Try
     End Sub
 End Class
