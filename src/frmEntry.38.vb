@@ -291,7 +291,7 @@ Partial Public Class FrmEntry
                 Catch ex As Exception
                     MessageBox.Show(ex.Message)
                 Finally
-                    oRs.Close()
+                    If Not oRs Is Nothing Then oRs.Close()
 
                 End Try
             End If
@@ -376,7 +376,7 @@ Partial Public Class FrmEntry
             End If
 
         Catch ee As Exception
-
+            MessageBox.Show(ee.Message)
         Finally
 
         End Try
@@ -595,7 +595,7 @@ Partial Public Class FrmEntry
                 Catch ex As Exception
                     MessageBox.Show(ex.Message)
                 Finally
-                    oRs.Close()
+                    If Not oRs Is Nothing Then oRs.Close()
 
                 End Try
             End If
@@ -663,7 +663,7 @@ Partial Public Class FrmEntry
 
 
         Catch ee As Exception
-
+            MessageBox.Show(ee.Message)
         Finally
             ' This runs on every exit path: it waits for printing to finish, then closes the
             ' printer.
