@@ -132,8 +132,10 @@ Module modDBFunc
     End Function
 
     Public Function GetDataTable(ByVal sSQL As String) As DataTable
-        ' m_Conn is used without DBConnect, so an earlier helper call must have opened it. A
-        ' separate command leaves the shared m_cmd untouched and is disposed afterwards.
+        ' DBConnect opens m_Conn if no earlier helper call has. A separate command leaves the
+        ' shared m_cmd untouched and is disposed afterwards.
+        If Not DBConnect() Then Return Nothing
+
         Dim cmd As SqlCeCommand = m_Conn.CreateCommand()
         cmd.CommandText = sSQL
 
