@@ -65,9 +65,13 @@ Module modDBGrid
                             End If
                         Next
                     Else
-                        ' DBNull.ToString gives "", so null database values arrive in the grid as
-                        ' empty strings rather than nulls.
-                        dr(i) = sdr(i).ToString()
+                        ' DBNull.ToString gives "", so null database values arrive in text columns
+                        ' as empty strings rather than nulls. Other column types keep the null.
+                        If sdr.IsDBNull(i) AndAlso dt.Columns(i).DataType IsNot GetType(String) Then
+                            dr(i) = DBNull.Value
+                        Else
+                            dr(i) = sdr(i).ToString()
+                        End If
                     End If
 
                 Next
@@ -391,7 +395,7 @@ Module modDBGrid
                 Dim sKey As String = sproduct.Replace("'", "''")
 
                 If SelectBarcode_Opt = "True" And SelectProd_Opt = "True" And SelectPcode_Opt = "True" Then
-                    sqlstr &= " AND name like '%" & sKey & "%' "
+                    sqlstr &= " AND (name like '%" & sKey & "%' "
                     sqlstr &= " OR bcode = '" & sKey & "' "
                     If g_bUseBCode6 Then
                         sqlstr &= " OR bcode2 = '" & sKey & "' "
@@ -406,11 +410,11 @@ Module modDBGrid
                     End If
 
                     sqlstr &= " OR code2 like '%" & sKey & "%' "
-                    sqlstr &= " OR code like '%" & sKey & "%'"
+                    sqlstr &= " OR code like '%" & sKey & "%')"
                 Else
                     ' The false start means only the enabled OR terms can match. With none of the
                     ' options on, search text matches no rows.
-                    sqlstr &= " AND 1<>1"
+                    sqlstr &= " AND (1<>1"
                     If SelectProd_Opt = "True" Then sqlstr &= " OR name like '%" & sKey & "%' "
                     If SelectBarcode_Opt = "True" Then
                         sqlstr &= " OR bcode = '" & sKey & "' "
@@ -429,6 +433,7 @@ Module modDBGrid
                         sqlstr &= " OR code2 like '%" & sKey & "%' "
                         sqlstr &= " OR code like '%" & sKey & "%'"
                     End If
+                    sqlstr &= ")"
                 End If
             End If
 

@@ -23,6 +23,13 @@ Public Class BasicTests
         rows = CType(frm.DGMain.DataSource, DataTable)
         Assert.Equal({"참깨라면 800", "매운라면 900"}, rows.Rows.Cast(Of DataRow).Select(Function(r) r(1) & " " & r(3)))
 
+        ' A hidden product is not listed, whichever search term it matches.
+        SqlExecute("UPDATE product_m SET hidden = 1 WHERE name = '참깨라면'")
+        frm.BtnSelect.PerformClick()
+        SqlExecute("UPDATE product_m SET hidden = 0 WHERE name = '참깨라면'")
+        rows = CType(frm.DGMain.DataSource, DataTable)
+        Assert.Equal({"매운라면 900"}, rows.Rows.Cast(Of DataRow).Select(Function(r) r(1) & " " & r(3)))
+
         frm.TxtFind.Text = "없는상품"
         Assert.True(TestSetup.ClosingMessageBoxes(Sub() frm.BtnSelect.PerformClick()))
         frm.Close()
