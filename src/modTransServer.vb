@@ -58,12 +58,15 @@ Module modTransServer
 
     Dim ReturnInt As Integer
 
+    Dim ReadDecoder As System.Text.Decoder
+
     'GetTransDate2
     Public Function GetTransDate2(ByVal sendMsg As String) As String
         Try
             GetTransDate2 = ""
             ReturnData = ""
             ReturnInt = 0
+            ReadDecoder = System.Text.Encoding.Default.GetDecoder()
 
             Dim ServerEP As IPEndPoint = New IPEndPoint(IPAddress.Parse(g_sActiveSKComIP), PORT_NUM2)
             Client = New TcpClient()
@@ -71,7 +74,7 @@ Module modTransServer
             Client.Connect(ServerEP)
             ' This version returns "" right after sending without waiting; any reply builds up in
             ' ReturnData through DoRead.
-            Client.GetStream().BeginRead(readBuffer, 0, READ_BUFFER_SIZE, AddressOf DoRead, Nothing)
+            Client.GetStream().BeginRead(readBuffer, 0, READ_BUFFER_SIZE, AddressOf DoRead, Client)
 
             SendData(sendMsg)
 
@@ -79,6 +82,7 @@ Module modTransServer
             ' On any failure, such as an unparsable g_sActiveSKComIP or a refused connection, the
             ' result is the text "True" or "False" from the comparison, not reply data.
             GetTransDate2 = CStr(ReturnData = "")
+            If Client IsNot Nothing Then Client.Close()
         Finally
         End Try
 
@@ -89,12 +93,13 @@ Module modTransServer
         Try
             ReturnData = ""
             ReturnInt = 0
+            ReadDecoder = System.Text.Encoding.Default.GetDecoder()
 
             Dim ServerEP As IPEndPoint = New IPEndPoint(IPAddress.Parse(g_sActiveSKComIP), PORT_NUM)
             Client = New TcpClient()
 
             Client.Connect(ServerEP)
-            Client.GetStream().BeginRead(readBuffer, 0, READ_BUFFER_SIZE, AddressOf DoRead, Nothing)
+            Client.GetStream().BeginRead(readBuffer, 0, READ_BUFFER_SIZE, AddressOf DoRead, Client)
 
             SendData(sendMsg)
 
@@ -108,6 +113,7 @@ Module modTransServer
         Catch ex As Exception
             GetTransDate = CStr(ReturnData = "")
         Finally
+            If Client IsNot Nothing Then Client.Close()
         End Try
 
     End Function
@@ -125,28 +131,36 @@ Module modTransServer
 
             ns.Write(sendBuf, 0, sendBuf.Length)
         Catch ex As Exception
+            ReturnInt = 1
         End Try
     End Sub
 
     'DoRead
     Private Sub DoRead(ByVal Result As IAsyncResult)
+        Dim ReadClient As TcpClient = CType(Result.AsyncState, TcpClient)
 
         Try
-            Dim numberOfBytesRead As Integer = Client.GetStream().EndRead(Result)
+            Dim numberOfBytesRead As Integer = ReadClient.GetStream().EndRead(Result)
             If (numberOfBytesRead < 1) Then
                 ReturnInt = 1
+                ReadClient.Close()
                 Exit Sub
             End If
 
-            ReturnData += System.Text.Encoding.Default.GetString(readBuffer, 0, numberOfBytesRead)
+            Dim chars(numberOfBytesRead) As Char
+            Dim charCount As Integer = ReadDecoder.GetChars(readBuffer, 0, numberOfBytesRead, chars, 0)
+            ReturnData += New String(chars, 0, charCount)
 
-            Client.GetStream().BeginRead(readBuffer, 0, READ_BUFFER_SIZE, AddressOf DoRead, Nothing)
+            ReadClient.GetStream().BeginRead(readBuffer, 0, READ_BUFFER_SIZE, AddressOf DoRead, ReadClient)
 
             ' Every received chunk is answered with "000" on the same connection.
             SendData("000")
 
+        Catch ex As ObjectDisposedException
+            ' The connection was already closed by its own exchange.
         Catch ex As Exception
-            ' Any read error ends the whole application, not just this exchange.
+            ' Any other read error ends the whole application, not just this exchange.
+            ReturnInt = 1
             System.Windows.Forms.Application.Exit()
         End Try
 
