@@ -353,9 +353,8 @@ Partial Public Class FrmEntry
             ' The balance lookup is based on the range of sequence numbers found in the checked
             ' rows.
             If (m_sTblnm = "sale") And (g_DBver >= "002") Then
-                ' Because seqMin starts at 99, it is never above 99. If no row is checked, it
-                ' stays 99 and seqMax stays 0.
-                seqMin = 99
+                ' If no row is checked, seqMin is set to 99 and seqMax stays 0.
+                seqMin = Integer.MaxValue
                 seqMax = 0
 
                 For i As Integer = 0 To m_RowCount - 2
@@ -364,6 +363,7 @@ Partial Public Class FrmEntry
                         If seqMax < Val(DGTrade.Item(i, 1)) Then seqMax = Val(DGTrade.Item(i, 1))
                     End If
                 Next
+                If seqMin = Integer.MaxValue Then seqMin = 99
 
                 Try
                     strSql = ""
