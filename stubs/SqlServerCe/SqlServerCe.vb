@@ -141,10 +141,20 @@ Public Class SqlCeDataReader
         End Get
     End Property
 
+    Public Function IsDBNull(ByVal index As Integer) As Boolean
+        Return Item(index) Is DBNull.Value
+    End Function
+
     ' Reading a closed reader fails, as in SQL CE.
     Public Sub Close()
         m_Rows = Nothing
     End Sub
+
+    Public ReadOnly Property IsClosed As Boolean
+        Get
+            Return m_Rows Is Nothing
+        End Get
+    End Property
 End Class
 
 Public Class SqlCeDataAdapter

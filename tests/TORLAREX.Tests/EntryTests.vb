@@ -96,6 +96,14 @@ Public Class EntryTests
         m_frm.DGPayment.CurrentRowIndex = CType(m_frm.DGPayment.DataSource, DataTable).Rows.Count - 1
         m_frm.BtnPayDel.PerformClick()
         Assert.Equal(nBefore, Num(sCount))
+
+        ' A card payment keeps the card's code and name, as a card receipt does.
+        m_frm.CmbCashType2.SelectedIndex = 1 '카드
+        m_frm.TxtPayPrice.Text = "1,000"
+        m_frm.BtnPaySave.PerformClick()
+        Assert.Equal("1|한빛카드", GetSqlValue("SELECT subcode || '|' || submemo FROM payment WHERE code = (SELECT MAX(code) FROM payment)"))
+        m_frm.DGPayment.CurrentRowIndex = CType(m_frm.DGPayment.DataSource, DataTable).Rows.Count - 1
+        m_frm.BtnPayDel.PerformClick()
     End Sub
 
     <Fact>
@@ -127,6 +135,18 @@ Public Class EntryTests
         Assert.Contains("다라슈퍼", sOut)
         Assert.Contains("생수", sOut)
         If main IsNot Nothing Then TestSetup.CloseMainMenu(main)
+    End Sub
+
+    <Fact>
+    Public Sub TheBluebirdOrderSlipPrintsTheUnitPrice()
+        SetOptionValue("Printer", 14)
+        SaveLine()
+        m_frm.BtnChk.PerformClick()
+
+        Dim sOut As String = TestSetup.Printed(Sub() m_frm.BtnPrint.PerformClick())
+
+        ' Two 생수 at 700: the quantity, then 700, not the line's 1,400.
+        Assert.Contains("  2" & "700".PadLeft(10), sOut)
     End Sub
 
     <Fact>
