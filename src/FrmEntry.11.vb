@@ -246,15 +246,15 @@ Partial Public Class FrmEntry
             For IDX = 1 To IDX
                 BIP1300_JUMUN02()
             Next
-        ElseIf Index2 = COL_순번2 Then
+        ElseIf Index2 = 16 Then
             For IDX = 1 To IDX
                 MC8800p_Print_Basic()
             Next
-        ElseIf Index2 = COL_비고2 Then
+        ElseIf Index2 = 17 Then
             For IDX = 1 To IDX
                 MC8800p_Print_Another()
             Next
-        ElseIf Index2 = COL_할인율2 Then
+        ElseIf Index2 = 18 Then
             For IDX = 1 To IDX
                 STM7100_Print_Another()
             Next

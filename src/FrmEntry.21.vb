@@ -571,9 +571,9 @@ Partial Public Class FrmEntry
 
             ' The taxable, tax and tax-free breakdown is printed only when ChkHideAmt is "True".
             If GetOptionValue("ChkHideAmt", "False") = "True" Then
-                bp.PrintText("과세  공급가액: " & Format(gTotalBuyCost + gTotalSaleCost, "#,##0.###").PadLeft(COL_순번2) & vbCrLf, PrtBold)
-                bp.PrintText("부    가    세: " & Format(gTotalHwan + billWatt, "#,##0.###").PadLeft(COL_순번2) & vbCrLf, PrtBold)
-                bp.PrintText("면세  공급가액: " & Format(gTotalBuy + gTotalSale, "#,##0.###").PadLeft(COL_순번2) & vbCrLf, PrtBold)
+                bp.PrintText("과세  공급가액: " & Format(gTotalBuyCost + gTotalSaleCost, "#,##0.###").PadLeft(16) & vbCrLf, PrtBold)
+                bp.PrintText("부    가    세: " & Format(gTotalHwan + billWatt, "#,##0.###").PadLeft(16) & vbCrLf, PrtBold)
+                bp.PrintText("면세  공급가액: " & Format(gTotalBuy + gTotalSale, "#,##0.###").PadLeft(16) & vbCrLf, PrtBold)
             End If
 
             If ChkAT970Prt_Total_Opt = "True" Then  'Opt20130205

@@ -327,7 +327,7 @@ Partial Public Class FrmEntry
                             End If
                             ' The star marks tax-free items, and the option defaults to "True". In
                             ' this layout the star is added before HLeft, so it uses one of the
-                            ' COL_비고2 columns. In the other layout it is added after truncation
+                            ' 17 columns. In the other layout it is added after truncation
                             ' and lengthens the line by one.
                             If GetOptionValue("ChkStarOpt", "True") = "True" Then
                                 sSubul = "*" & DGTrade.Item(i, 1).ToString
@@ -335,7 +335,7 @@ Partial Public Class FrmEntry
                                 sSubul = DGTrade.Item(i, 1).ToString
                             End If
 
-                            sSubul = HLeft(sSubul, COL_비고2, False)
+                            sSubul = HLeft(sSubul, 17, False)
                         Else
 
                             If dQty_T >= 0 Then
@@ -343,7 +343,7 @@ Partial Public Class FrmEntry
                             Else
                                 dEmptyVat3 = dEmptyVat3 + Val(DGTrade.Item(i, 13).ToString.Replace(",", ""))
                             End If
-                            sSubul = HLeft(DGTrade.Item(i, 1).ToString, COL_비고2, False)
+                            sSubul = HLeft(DGTrade.Item(i, 1).ToString, 17, False)
 
                         End If
 
@@ -360,7 +360,7 @@ Partial Public Class FrmEntry
 
                             If strQut_Print = "False" Then
 
-                                ' The name is cut to COL_비고2 columns, then quantity padded to 4
+                                ' The name is cut to 17 columns, then quantity padded to 4
                                 ' and price to 10, so these must fit the 32-character rule lines.
                                 Prn.PrintText(sSubul + Format(dQty_T, "").PadLeft(4) + Format(dDan_T, "#,##0.###").PadLeft(10) + vbCrLf, nRes)
 
@@ -457,9 +457,9 @@ Partial Public Class FrmEntry
                                 dEmpty3 = dEmpty3 + Val(DGTrade.Item(i, 14).ToString.Replace(",", ""))
                             End If
                             If GetOptionValue("ChkStarOpt", "True") = "True" Then
-                                sSubul = "*" & HLeft(DGTrade.Item(i, 2).ToString, COL_비고2, False)
+                                sSubul = "*" & HLeft(DGTrade.Item(i, 2).ToString, 17, False)
                             Else
-                                sSubul = HLeft(DGTrade.Item(i, 2).ToString, COL_비고2, False)
+                                sSubul = HLeft(DGTrade.Item(i, 2).ToString, 17, False)
                             End If
                         Else
 
@@ -468,7 +468,7 @@ Partial Public Class FrmEntry
                             Else
                                 dEmptyVat3 = dEmptyVat3 + Val(DGTrade.Item(i, 14).ToString.Replace(",", ""))
                             End If
-                            sSubul = HLeft(DGTrade.Item(i, 2).ToString, COL_비고2, False)
+                            sSubul = HLeft(DGTrade.Item(i, 2).ToString, 17, False)
 
                         End If
 
@@ -567,9 +567,9 @@ Partial Public Class FrmEntry
 
             ' The tax breakdown prints only when ChkHideAmt is "True".
             If GetOptionValue("ChkHideAmt", "False") = "True" Then
-                Prn.PrintText("과세  공급가액: " + Format(dEmptyVat2 + dEmptyVat3, "#,##0.###").PadLeft(COL_순번2) + vbCrLf, nRes)
-                Prn.PrintText("부    가    세: " + Format(mtVatSum + mtVatSum2, "#,##0.###").PadLeft(COL_순번2) + vbCrLf, nRes)
-                Prn.PrintText("면세  공급가액: " + Format(dEmpty2 + dEmpty3, "#,##0.###").PadLeft(COL_순번2) + vbCrLf, nRes)
+                Prn.PrintText("과세  공급가액: " + Format(dEmptyVat2 + dEmptyVat3, "#,##0.###").PadLeft(16) + vbCrLf, nRes)
+                Prn.PrintText("부    가    세: " + Format(mtVatSum + mtVatSum2, "#,##0.###").PadLeft(16) + vbCrLf, nRes)
+                Prn.PrintText("면세  공급가액: " + Format(dEmpty2 + dEmpty3, "#,##0.###").PadLeft(16) + vbCrLf, nRes)
             End If
 
             If ChkAT970Prt_Total_Opt = "True" Then

@@ -333,7 +333,7 @@ Partial Public Class FrmEntry
                                     If Not Standard = "" Then
                                         Supply_Name = Supply_Name & "/" & Standard
                                     End If
-                                    Supply_Name = ModString.HLeft(Supply_Name, COL_비고2, False)
+                                    Supply_Name = ModString.HLeft(Supply_Name, 17, False)
 
 
                                     ' These are exact string tests. With sDangaNot "False", the
@@ -459,7 +459,7 @@ Partial Public Class FrmEntry
                                     If Not Standard = "" Then
                                         Supply_Name = Supply_Name & "/" & Standard
                                     End If
-                                    Supply_Name = ModString.HLeft(Supply_Name, COL_비고2, False)
+                                    Supply_Name = ModString.HLeft(Supply_Name, 17, False)
 
                                     If sDangaNot = "False" Then
                                         If sQutNot = "False" Then
@@ -545,9 +545,9 @@ Partial Public Class FrmEntry
             ' Only one of nSumIpaoComm and nSumIpaoComm2 can be non-zero in a call, because the
             ' column layout is fixed for the whole receipt.
             If GetOptionValue("ChkHideAmt", "False") = "True" Then
-                Printer.PrintText("과세  공급가액: " + Format$(nSumTotalMe + nSumIpaoVay, "#,##0.###").PadLeft(COL_순번2) + vbCrLf, BoldFlag)
-                Printer.PrintText("부    가    세: " + Format$(nSumIpaoComm + nSumIpaoComm2, "#,##0.###").PadLeft(COL_순번2) + vbCrLf, BoldFlag)
-                Printer.PrintText("면세  공급가액: " + Format$(nSumJungsangMe + nSumBanpumComm, "#,##0.###").PadLeft(COL_순번2) + vbCrLf, BoldFlag)
+                Printer.PrintText("과세  공급가액: " + Format$(nSumTotalMe + nSumIpaoVay, "#,##0.###").PadLeft(16) + vbCrLf, BoldFlag)
+                Printer.PrintText("부    가    세: " + Format$(nSumIpaoComm + nSumIpaoComm2, "#,##0.###").PadLeft(16) + vbCrLf, BoldFlag)
+                Printer.PrintText("면세  공급가액: " + Format$(nSumJungsangMe + nSumBanpumComm, "#,##0.###").PadLeft(16) + vbCrLf, BoldFlag)
             End If
             If ChkAT970Prt_Total_Opt = "True" Then
                 ' The total is printed with &H8 alone, so it ignores the bold option.

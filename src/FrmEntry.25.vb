@@ -495,12 +495,12 @@ Partial Public Class FrmEntry
             ' The taxable supply, VAT and exempt supply lines print only when ChkHideAmt is
             ' "True".
             If GetOptionValue("ChkHideAmt", "False") = "True" Then
-                bp.PrintText("과세  공급가액: " & Format(nPrePrice, "#,##0.###").PadLeft(COL_순번2) & vbCrLf, sBoldFromOpt)
-                bp.PrintText("부    가    세: " & Format(dSumVat, "#,##0.###").PadLeft(COL_순번2) & vbCrLf, sBoldFromOpt)
-                bp.PrintText("면세  공급가액: " & Format(dSumExemption, "#,##0.###").PadLeft(COL_순번2) & vbCrLf, sBoldFromOpt)
+                bp.PrintText("과세  공급가액: " & Format(nPrePrice, "#,##0.###").PadLeft(16) & vbCrLf, sBoldFromOpt)
+                bp.PrintText("부    가    세: " & Format(dSumVat, "#,##0.###").PadLeft(16) & vbCrLf, sBoldFromOpt)
+                bp.PrintText("면세  공급가액: " & Format(dSumExemption, "#,##0.###").PadLeft(16) & vbCrLf, sBoldFromOpt)
             End If
             If ChkAT970Prt_Total_Opt = "True" Then
-                bp.PrintText("총  합  금  액: " & Format(nTotPrice, "#,##0.###").PadLeft(COL_순번2) & vbCrLf, sBoldFromOpt)
+                bp.PrintText("총  합  금  액: " & Format(nTotPrice, "#,##0.###").PadLeft(16) & vbCrLf, sBoldFromOpt)
             End If
             ' The balance and payment block prints for the sale table, or when ChkMibulUse is on.
             If (m_sTblnm = "sale") = True Or GetOptionValue("ChkMibulUse", "False") = "True" Then

@@ -221,14 +221,14 @@ Partial Public Class FrmEntry
                         vtotalSum = vtotalSum + Total
 
                         If PrintBarcodeNot_Opt = "True" Then
-                            vBarcord = HLeft(" ", COL_순번2)
+                            vBarcord = HLeft(" ", 16)
                         Else
-                            vBarcord = HLeft(PcodeToBcode(DGTrade.Item(RowIndex, 11)), COL_순번2)
+                            vBarcord = HLeft(PcodeToBcode(DGTrade.Item(RowIndex, 11)), 16)
                         End If
 
-                        CCSheetPrintStr1 = HLeft(DGTrade.Item(RowIndex, 1), COL_순번2)
+                        CCSheetPrintStr1 = HLeft(DGTrade.Item(RowIndex, 1), 16)
                         If PrintNormNot_Opt = False Then
-                            CCSheetPrintStr2 = HLeft(DGTrade.Item(RowIndex, 2), COL_순번2)
+                            CCSheetPrintStr2 = HLeft(DGTrade.Item(RowIndex, 2), 16)
                         Else
                             CCSheetPrintStr2 = ""
                         End If
@@ -280,14 +280,14 @@ Partial Public Class FrmEntry
 
 
                         If PrintBarcodeNot_Opt = "True" Then
-                            vBarcord = HLeft(" ", COL_순번2)
+                            vBarcord = HLeft(" ", 16)
                         Else
-                            vBarcord = HLeft(PcodeToBcode(DGTrade.Item(RowIndex, 12)), COL_순번2)
+                            vBarcord = HLeft(PcodeToBcode(DGTrade.Item(RowIndex, 12)), 16)
                         End If
 
-                        CCSheetPrintStr1 = HLeft(DGTrade.Item(RowIndex, 2), COL_순번2)
+                        CCSheetPrintStr1 = HLeft(DGTrade.Item(RowIndex, 2), 16)
                         If PrintNormNot_Opt = False Then
-                            CCSheetPrintStr2 = HLeft(DGTrade.Item(RowIndex, 3), COL_순번2)
+                            CCSheetPrintStr2 = HLeft(DGTrade.Item(RowIndex, 3), 16)
                         Else
                             CCSheetPrintStr2 = ""
                         End If

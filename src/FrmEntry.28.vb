@@ -190,9 +190,9 @@ Partial Public Class FrmEntry
                             sItemCode = PcodeToBcode(DGTrade.Item(cnt, 11).ToString)
                         End If
                         sItemCode = RPadi(sItemCode, 14)
-                        ' Box, each and total quantities are padded to COL_할인율2 characters so the
+                        ' Box, each and total quantities are padded to 18 characters so the
                         ' amount lines up. Longer text is not cut and pushes the amount right.
-                        sItemData = (DGTrade.Item(cnt, 3).ToString.Replace(",", "") & "/" & DGTrade.Item(cnt, 4).ToString.Replace(",", "") & "/" & DGTrade.Item(cnt, 5).ToString.Replace(",", "")).PadRight(COL_할인율2)
+                        sItemData = (DGTrade.Item(cnt, 3).ToString.Replace(",", "") & "/" & DGTrade.Item(cnt, 4).ToString.Replace(",", "") & "/" & DGTrade.Item(cnt, 5).ToString.Replace(",", "")).PadRight(18)
 
                         ' A blank or non-numeric cell fails the conversion to Double. The outer
                         ' Catch then ends the preview with only the lines already added.
@@ -270,7 +270,7 @@ Partial Public Class FrmEntry
                             sItemCode = PcodeToBcode(DGTrade.Item(cnt, 12).ToString)
                         End If
                         sItemCode = RPadi(sItemCode, 14)
-                        sItemData = (DGTrade.Item(cnt, 4).ToString.Replace(",", "") & "/" & DGTrade.Item(cnt, 5).ToString.Replace(",", "") & "/" & DGTrade.Item(cnt, 6).ToString.Replace(",", "")).PadRight(COL_할인율2)
+                        sItemData = (DGTrade.Item(cnt, 4).ToString.Replace(",", "") & "/" & DGTrade.Item(cnt, 5).ToString.Replace(",", "") & "/" & DGTrade.Item(cnt, 6).ToString.Replace(",", "")).PadRight(18)
 
                         cPrice = Trim(DGTrade.Item(cnt, 7).ToString.Replace(",", ""))
                         cQty = Trim(DGTrade.Item(cnt, 8).ToString.Replace(",", ""))

@@ -276,10 +276,10 @@ Partial Public Class FrmEntry
                 AddLog("-----------------------------------------")
                 AddLog("총수량합계:" & chongsu_qty.ToString.PadLeft(21))
                 If m_sTblnm = "sale" Then
-                    ' COL_비고2 sets the width the total is right-aligned in.
-                    AddLog("판매합계(" & ssang_amt.ToString.PadLeft(2) & "건):" & Format(sale_gum, "#,##0.###").PadLeft(COL_비고2))
+                    ' 17 is the width the total is right-aligned in.
+                    AddLog("판매합계(" & ssang_amt.ToString.PadLeft(2) & "건):" & Format(sale_gum, "#,##0.###").PadLeft(17))
                 Else
-                    AddLog("구매합계(" & ssang_amt.ToString.PadLeft(2) & "건):" & Format(sale_gum, "#,##0.###").PadLeft(COL_비고2))
+                    AddLog("구매합계(" & ssang_amt.ToString.PadLeft(2) & "건):" & Format(sale_gum, "#,##0.###").PadLeft(17))
                 End If
                 Call AddLog("=======================")
             End If
@@ -346,7 +346,7 @@ Partial Public Class FrmEntry
 
             If ssang_amt > 0 Then
                 AddLog("-----------------------------------------")
-                AddLog("반품합계(" & ssang_amt.ToString.PadLeft(2) & "건):" & Format(ban_gum, "#,##0.###").PadLeft(COL_비고2))
+                AddLog("반품합계(" & ssang_amt.ToString.PadLeft(2) & "건):" & Format(ban_gum, "#,##0.###").PadLeft(17))
                 Call AddLog("=======================")
             End If
 

@@ -479,9 +479,8 @@ Partial Public Class FrmEntry
 
         If txtCcode.Text = "" Then Exit Sub
 
-        ' COL_할인율2 is used here as a pixel height. Clicks that close to the top of the grid are
-        ' ignored.
-        If m_y < COL_할인율2 Then Exit Sub '동적으로 바낌
+        ' Clicks within 18 pixels of the top of the grid are ignored.
+        If m_y < 18 Then Exit Sub '동적으로 바낌
 
         i = DGTrade.CurrentCell.RowNumber
         j = DGTrade.CurrentCell.ColumnNumber

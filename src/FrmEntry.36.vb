@@ -80,11 +80,11 @@ Partial Public Class FrmEntry
 
         ElseIf nSelOpt = 15 Then
             Blue_Print1300_Big_Rec()
-        ElseIf nSelOpt = COL_순번2 Then
+        ElseIf nSelOpt = 16 Then
             MC8800p_Rec()
-        ElseIf nSelOpt = COL_비고2 Then
+        ElseIf nSelOpt = 17 Then
             MC8800p_Rec()
-        ElseIf nSelOpt = COL_할인율2 Then
+        ElseIf nSelOpt = 18 Then
             STM7100_Rec()
         ElseIf nSelOpt = 19 Then
             STM7100_Rec()
@@ -320,10 +320,10 @@ Partial Public Class FrmEntry
                 D_TotalSum = D_TotalSum + D_input + D_moneys
 
                 dllPrinter.SetJustification_Printer(0)
-                ' Widths 16 and 13 line the amounts up under the header, and the 16 is COL_순번2.
+                ' Widths 16 and 13 line the amounts up under the header.
                 ' PadLeft never cuts, so a longer date or amount pushes the rest of the line
                 ' right.
-                dllPrinter.Save_Spool_Printer(" " & D_CourtDay & Format(D_input, "#,##0.###").PadLeft(COL_순번2) & Format(D_moneys, "#,##0.###").PadLeft(13) & vbCrLf, 0, bold)
+                dllPrinter.Save_Spool_Printer(" " & D_CourtDay & Format(D_input, "#,##0.###").PadLeft(16) & Format(D_moneys, "#,##0.###").PadLeft(13) & vbCrLf, 0, bold)
                 dllPrinter.Print_Spool_Printer(True)
 
 

@@ -183,10 +183,10 @@ Partial Public Class FrmEntry
                 gm = gm + g + h '20180920
 
                 With New PrinterControl
-                    ' The date is followed by the payment right-aligned in COL_순번2 (16) characters
+                    ' The date is followed by the payment right-aligned in 16 characters
                     ' and the discount in 13. Changing either width shifts the columns against the
                     ' heading line above.
-                    .PrinterPrint(" " & tmpNum2 & Format(g, "#,##0.###").PadLeft(COL_순번2) + Format(h, "#,##0.###").PadLeft(13) + vbCrLf)
+                    .PrinterPrint(" " & tmpNum2 & Format(g, "#,##0.###").PadLeft(16) + Format(h, "#,##0.###").PadLeft(13) + vbCrLf)
 
                 End With
 

@@ -445,7 +445,7 @@ Partial Public Class FrmEntry
 
                             Item1 = HLeft(DGTrade(i7, 11), 29, False)
 
-                            sPrintData = HLeft(DGTrade(i7, 1) & "/" & DGTrade(i7, 2), COL_순번2, False)
+                            sPrintData = HLeft(DGTrade(i7, 1) & "/" & DGTrade(i7, 2), 16, False)
 
                             '--------------------------''''''''''''''''''''''''''''
                             '40 COLUMS
@@ -455,7 +455,7 @@ Partial Public Class FrmEntry
                             '--------------------------'''''''''''''''''''''''''''
 
                             If ChkAT970Prt_Sale1_Opt = "True" Then
-                                ' The label is cut to COL_순번2, then the quantity is right-aligned
+                                ' The label is cut to 16, then the quantity is right-aligned
                                 ' in 5 characters and the amount in 11. PadLeft never truncates,
                                 ' so a wider number lengthens the line.
                                 PrinterControl.PrinterPrint(sPrintData & Format(str_col5, "").PadLeft(5) & Format(dTotAmount, "#,##0.###").PadLeft(11) & vbCrLf)
@@ -493,7 +493,7 @@ Partial Public Class FrmEntry
                             '-----------------
                             Item1 = HLeft(DGTrade(i7, 12), 29, False)
 
-                            sPrintData = HLeft(DGTrade(i7, 2) & "/" & DGTrade(i7, 3), COL_순번2, False)
+                            sPrintData = HLeft(DGTrade(i7, 2) & "/" & DGTrade(i7, 3), 16, False)
                             '--------------------------''''''''''''''''''''''''''''
                             '40 COLUMS
                             'Memo&& qty,price1,amount 
@@ -546,7 +546,7 @@ Partial Public Class FrmEntry
                             '-----------------
                             Item1 = HLeft(DGTrade(i7, 11), 29, False)
 
-                            sTotal_Y1 = HLeft(DGTrade(i7, 1) & "/" & DGTrade(i7, 2), COL_순번2, False)
+                            sTotal_Y1 = HLeft(DGTrade(i7, 1) & "/" & DGTrade(i7, 2), 16, False)
 
                             '--------------------------''''''''''''''''''''''''''''
                             '40 COLUMS
@@ -588,7 +588,7 @@ Partial Public Class FrmEntry
                             '-----------------
                             Item1 = HLeft(DGTrade(i7, 12), 29, False)
 
-                            sTotal_Y1 = HLeft(DGTrade(i7, 2) & "/" & DGTrade(i7, 3), COL_순번2, False)
+                            sTotal_Y1 = HLeft(DGTrade(i7, 2) & "/" & DGTrade(i7, 3), 16, False)
 
                             '--------------------------''''''''''''''''''''''''''''
                             '40 COLUMS

@@ -384,9 +384,9 @@ Partial Public Class FrmEntry
                             aUiJangbuSum = Format(CDbl(aUiSuryang) * CDbl(lhalin) - CDbl(aUiSpecial), "#,##0.###")
                             aUiNowinput3 = aUiNowinput3 + aUiJangbuSum
                             ' Each printed line fills the 32-column separator width. The name is
-                            ' cut to COL_비고2 and followed by 4 + 11 columns. The barcode takes 22
+                            ' cut to 17 and followed by 4 + 11 columns. The barcode takes 22
                             ' + 10 and the standard 21 + 11.
-                            sName = HLeft(DGTrade(iRow, 1), COL_비고2, False)
+                            sName = HLeft(DGTrade(iRow, 1), 17, False)
                             sStandard = HLeft(DGTrade(iRow, 2), 21, False)
 
                             If PrintBarcodeNot_Opt = "True" Then
@@ -427,7 +427,7 @@ Partial Public Class FrmEntry
 
                         aUiJangbuSum = Format(CDbl(aUiSuryang) * CDbl(lhalin) - CDbl(aUiSpecial), "#,##0.###")
                         aUiNowinput3 = aUiNowinput3 + aUiJangbuSum
-                        sName = HLeft(DGTrade(iRow, 2), COL_비고2, False)
+                        sName = HLeft(DGTrade(iRow, 2), 17, False)
                         sStandard = HLeft(DGTrade(iRow, 3), 21, False)
 
                         If PrintBarcodeNot_Opt = "True" Then
@@ -459,9 +459,9 @@ Partial Public Class FrmEntry
 
                 PrinterControl.PrinterSetFont(2001, 2002, 2000, 2000, 2000)
                 If m_sTblnm = "sale" Then
-                    PrinterControl.PrinterPrint("판매합계(" & aUiStatus.ToString.PadLeft(2) & "건):" & Format(aUiNowinput3, "#,##0.###").PadLeft(COL_비고2) & vbCrLf)
+                    PrinterControl.PrinterPrint("판매합계(" & aUiStatus.ToString.PadLeft(2) & "건):" & Format(aUiNowinput3, "#,##0.###").PadLeft(17) & vbCrLf)
                 Else
-                    PrinterControl.PrinterPrint("구매합계(" & aUiStatus.ToString.PadLeft(2) & "건):" & Format(aUiNowinput3, "#,##0.###").PadLeft(COL_비고2) & vbCrLf)
+                    PrinterControl.PrinterPrint("구매합계(" & aUiStatus.ToString.PadLeft(2) & "건):" & Format(aUiNowinput3, "#,##0.###").PadLeft(17) & vbCrLf)
                 End If
 
                 PrinterControl.PrinterSetFont(2001, 2000, 2000, 2000, 2000)
@@ -495,7 +495,7 @@ Partial Public Class FrmEntry
                             ' Returns accumulate separately from sales so that each gets its own
                             ' total line.
                             aUiJangbuTotal = aUiJangbuTotal + aUiJangbuSum
-                            sName = HLeft(DGTrade(iRow, 1), COL_비고2, False)
+                            sName = HLeft(DGTrade(iRow, 1), 17, False)
                             sStandard = HLeft(DGTrade(iRow, 2), 21, False)
 
                             If PrintBarcodeNot_Opt = "True" Then
@@ -533,7 +533,7 @@ Partial Public Class FrmEntry
 
                         aUiJangbuSum = Format(CDbl(aUiSuryang) * CDbl(lhalin) - CDbl(aUiSpecial), "#,##0.###")
                         aUiJangbuTotal = aUiJangbuTotal + aUiJangbuSum
-                        sName = HLeft(DGTrade(iRow, 2), COL_비고2, False)
+                        sName = HLeft(DGTrade(iRow, 2), 17, False)
                         sStandard = HLeft(DGTrade(iRow, 3), 21, False)
 
                         If PrintBarcodeNot_Opt = "True" Then
@@ -564,7 +564,7 @@ Partial Public Class FrmEntry
 
                 PrinterControl.PrinterSetFont(2001, 2002, 2000, 2000, 2000)
 
-                PrinterControl.PrinterPrint("반품합계(" & aUiStatus.ToString.PadLeft(2) & "건):" & Format(aUiJangbuTotal, "#,##0.###").PadLeft(COL_비고2) & vbCrLf)
+                PrinterControl.PrinterPrint("반품합계(" & aUiStatus.ToString.PadLeft(2) & "건):" & Format(aUiJangbuTotal, "#,##0.###").PadLeft(17) & vbCrLf)
 
                 PrinterControl.PrinterSetFont(2001, 2000, 2000, 2000, 2000)
                 PrinterControl.PrinterPrint("================================" & vbCrLf)

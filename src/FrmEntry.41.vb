@@ -299,14 +299,14 @@ Partial Public Class FrmEntry
                                     ' 면세
                                     sp_summ1_a += Val(DGTrade(i, 13).ToString.Replace(",", ""))
                                     If GetOptionValue("ChkStarOpt", "True") = "True" Then
-                                        sp_Name = "*" & HLeft(DGTrade(i, 1), COL_비고2)
+                                        sp_Name = "*" & HLeft(DGTrade(i, 1), 17)
                                     Else
-                                        sp_Name = HLeft(DGTrade(i, 1), COL_비고2)
+                                        sp_Name = HLeft(DGTrade(i, 1), 17)
                                     End If
                                 Case Else
                                     ' 과세
                                     sp_summ2_a += Val(DGTrade(i, 13).ToString.Replace(",", ""))
-                                    sp_Name = HLeft(DGTrade(i, 1), COL_비고2)
+                                    sp_Name = HLeft(DGTrade(i, 1), 17)
                             End Select
 
                             sp_sub1 = HLeft(DGTrade(i, 2), 21)    ' 상품명: 제품명
@@ -362,14 +362,14 @@ Partial Public Class FrmEntry
                                     ' 면세
                                     sp_summ1_a += Val(DGTrade(i, 14).ToString.Replace(",", ""))
                                     If GetOptionValue("ChkStarOpt", "True") = "True" Then
-                                        sp_Name = "*" & HLeft(DGTrade(i, 2), COL_순번2)
+                                        sp_Name = "*" & HLeft(DGTrade(i, 2), 16)
                                     Else
-                                        sp_Name = HLeft(DGTrade(i, 2), COL_순번2)
+                                        sp_Name = HLeft(DGTrade(i, 2), 16)
                                     End If
                                 Case Else
                                     ' 과세
                                     sp_summ2_a += Val(DGTrade(i, 14).ToString.Replace(",", ""))
-                                    sp_Name = HLeft(DGTrade(i, 2), COL_순번2)
+                                    sp_Name = HLeft(DGTrade(i, 2), 16)
                             End Select
 
                             sp_sub1 = HLeft(DGTrade(i, 3), 21)    ' 상품명: 제품명
@@ -430,14 +430,14 @@ Partial Public Class FrmEntry
                                     ' 면세
                                     sp_sum2_a += Val(DGTrade(i, 13).ToString.Replace(",", ""))
                                     If GetOptionValue("ChkStarOpt", "True") = "True" Then
-                                        sp_Name = "*" & HLeft(DGTrade(i, 1), COL_순번2)
+                                        sp_Name = "*" & HLeft(DGTrade(i, 1), 16)
                                     Else
-                                        sp_Name = HLeft(DGTrade(i, 1), COL_순번2)
+                                        sp_Name = HLeft(DGTrade(i, 1), 16)
                                     End If
                                 Case Else
                                     ' 과세
                                     sp_sum1_e += Val(DGTrade(i, 13).ToString.Replace(",", ""))
-                                    sp_Name = HLeft(DGTrade(i, 1), COL_순번2)
+                                    sp_Name = HLeft(DGTrade(i, 1), 16)
                             End Select
 
                             sp_sub1 = HLeft(DGTrade(i, 2), 21)    ' 상품명: 제품명
@@ -489,14 +489,14 @@ Partial Public Class FrmEntry
                                     ' 면세
                                     sp_sum2_a += Val(DGTrade(i, 14).ToString.Replace(",", ""))
                                     If GetOptionValue("ChkStarOpt", "True") = "True" Then
-                                        sp_Name = "*" & HLeft(DGTrade(i, 2), COL_순번2)
+                                        sp_Name = "*" & HLeft(DGTrade(i, 2), 16)
                                     Else
-                                        sp_Name = HLeft(DGTrade(i, 2), COL_순번2)
+                                        sp_Name = HLeft(DGTrade(i, 2), 16)
                                     End If
                                 Case Else
                                     ' 과세
                                     sp_sum1_e += Val(DGTrade(i, 14).ToString.Replace(",", ""))
-                                    sp_Name = HLeft(DGTrade(i, 2), COL_순번2)
+                                    sp_Name = HLeft(DGTrade(i, 2), 16)
                             End Select
 
                             sp_sub1 = HLeft(DGTrade(i, 3), 21)    ' 상품명: 제품명
@@ -549,9 +549,9 @@ Partial Public Class FrmEntry
                     ' Taxable supply adds normal taxable (sp_summ2_a) and returned taxable
                     ' (sp_sum1_e). Exempt supply adds sp_summ1_a and sp_sum2_a. The accumulator
                     ' names cross over, so keep these pairings when editing.
-                    PrinterControl.PrinterPrint("과세  공급가액: " & Format(sp_summ2_a + sp_sum1_e, "#,##0.###").PadLeft(COL_순번2) & vbCrLf)
-                    PrinterControl.PrinterPrint("부    가    세: " & Format(sp_vat_e, "#,##0.###").PadLeft(COL_순번2) & vbCrLf)
-                    PrinterControl.PrinterPrint("면세  공급가액: " & Format(sp_summ1_a + sp_sum2_a, "#,##0.###").PadLeft(COL_순번2) & vbCrLf)
+                    PrinterControl.PrinterPrint("과세  공급가액: " & Format(sp_summ2_a + sp_sum1_e, "#,##0.###").PadLeft(16) & vbCrLf)
+                    PrinterControl.PrinterPrint("부    가    세: " & Format(sp_vat_e, "#,##0.###").PadLeft(16) & vbCrLf)
+                    PrinterControl.PrinterPrint("면세  공급가액: " & Format(sp_summ1_a + sp_sum2_a, "#,##0.###").PadLeft(16) & vbCrLf)
                 End If
             End If
 

@@ -346,14 +346,14 @@ Partial Public Class FrmEntry
                                     ' With ChkStarOpt on (the default), tax-exempt items are
                                     ' marked with a leading "*".
                                     If GetOptionValue("ChkStarOpt", "True") = "True" Then
-                                        sPcode = "*" & HLeft(DGTrade.Item(nRow, 1), COL_순번2, False)
+                                        sPcode = "*" & HLeft(DGTrade.Item(nRow, 1), 16, False)
                                     Else
-                                        sPcode = HLeft(DGTrade.Item(nRow, 1), COL_순번2, False)
+                                        sPcode = HLeft(DGTrade.Item(nRow, 1), 16, False)
                                     End If
 
                                 Case Else
                                     mNonContainSellingPrice = mNonContainSellingPrice + Val(DGTrade.Item(nRow, 13).ToString().Replace(",", ""))
-                                    sPcode = HLeft(DGTrade.Item(nRow, 1), COL_순번2, False)
+                                    sPcode = HLeft(DGTrade.Item(nRow, 1), 16, False)
                             End Select
 
                             sPname = HLeft(DGTrade.Item(nRow, 2), 21, False)
@@ -404,15 +404,15 @@ Partial Public Class FrmEntry
                                 mContainSellingPrice = mContainSellingPrice + Val(DGTrade.Item(nRow, 14).ToString().Replace(",", ""))
 
                                 If GetOptionValue("ChkStarOpt", "True") = "True" Then
-                                    sPcode = "*" & HLeft(DGTrade.Item(nRow, 2), COL_순번2, False)
+                                    sPcode = "*" & HLeft(DGTrade.Item(nRow, 2), 16, False)
                                 Else
-                                    sPcode = HLeft(DGTrade.Item(nRow, 2), COL_순번2, False)
+                                    sPcode = HLeft(DGTrade.Item(nRow, 2), 16, False)
                                 End If
 
                             Case Else
 
                                 mNonContainSellingPrice = mNonContainSellingPrice + Val(DGTrade.Item(nRow, 14).ToString().Replace(",", ""))
-                                sPcode = HLeft(DGTrade.Item(nRow, 2), COL_순번2, False)
+                                sPcode = HLeft(DGTrade.Item(nRow, 2), 16, False)
                         End Select
 
                         sPname = HLeft(DGTrade.Item(nRow, 3), 21, False)
@@ -445,9 +445,9 @@ Partial Public Class FrmEntry
                 PrinterControl.PrinterSetFont(&H7D1, &H7D2, &H7D0, &H7D0, &H7D0)
 
                 If m_sTblnm = "sale" Then
-                    PrinterControl.PrinterPrint("판매합계(" & nCnt.ToString().PadLeft(2) & "건):" & Format(tmpAmt, "#,##0.###").PadLeft(COL_비고2) & vbCrLf)
+                    PrinterControl.PrinterPrint("판매합계(" & nCnt.ToString().PadLeft(2) & "건):" & Format(tmpAmt, "#,##0.###").PadLeft(17) & vbCrLf)
                 Else
-                    PrinterControl.PrinterPrint("구매합계(" & nCnt.ToString().PadLeft(2) & "건):" & Format(tmpAmt, "#,##0.###").PadLeft(COL_비고2) & vbCrLf)
+                    PrinterControl.PrinterPrint("구매합계(" & nCnt.ToString().PadLeft(2) & "건):" & Format(tmpAmt, "#,##0.###").PadLeft(17) & vbCrLf)
                 End If
 
                 PrinterControl.PrinterSetFont(&H7D1, &H7D0, &H7D0, &H7D0, &H7D0)
@@ -489,13 +489,13 @@ Partial Public Class FrmEntry
                                 Case "", "0"
                                     mContainReturnPrice = mContainReturnPrice + Val(DGTrade.Item(nRow, 13).ToString().Replace(",", ""))
                                     If GetOptionValue("ChkStarOpt", "True") = "True" Then
-                                        sPcode = "*" & HLeft(DGTrade.Item(nRow, 1), COL_순번2, False)
+                                        sPcode = "*" & HLeft(DGTrade.Item(nRow, 1), 16, False)
                                     Else
-                                        sPcode = HLeft(DGTrade.Item(nRow, 1), COL_순번2, False)
+                                        sPcode = HLeft(DGTrade.Item(nRow, 1), 16, False)
                                     End If
                                 Case Else
                                     mNonContainReturnPrice = mNonContainReturnPrice + Val(DGTrade.Item(nRow, 13).ToString().Replace(",", ""))
-                                    sPcode = HLeft(DGTrade.Item(nRow, 1), COL_순번2, False)
+                                    sPcode = HLeft(DGTrade.Item(nRow, 1), 16, False)
                             End Select
                             sPname = HLeft(DGTrade.Item(nRow, 2), 21, False)
                             If PrintBarcodeNot_Opt = "True" Then
@@ -535,13 +535,13 @@ Partial Public Class FrmEntry
                             Case "", "0"
                                 mContainReturnPrice = mContainReturnPrice + Val(DGTrade.Item(nRow, 14).ToString().Replace(",", ""))
                                 If GetOptionValue("ChkStarOpt", "True") = "True" Then
-                                    sPcode = "*" & HLeft(DGTrade.Item(nRow, 2), COL_순번2, False)
+                                    sPcode = "*" & HLeft(DGTrade.Item(nRow, 2), 16, False)
                                 Else
-                                    sPcode = HLeft(DGTrade.Item(nRow, 2), COL_순번2, False)
+                                    sPcode = HLeft(DGTrade.Item(nRow, 2), 16, False)
                                 End If
                             Case Else
                                 mNonContainReturnPrice = mNonContainReturnPrice + Val(DGTrade.Item(nRow, 14).ToString().Replace(",", ""))
-                                sPcode = HLeft(DGTrade.Item(nRow, 2), COL_순번2, False)
+                                sPcode = HLeft(DGTrade.Item(nRow, 2), 16, False)
                         End Select
                         sPname = HLeft(DGTrade.Item(nRow, 3), 21, False)
                         If PrintBarcodeNot_Opt = "True" Then
@@ -567,7 +567,7 @@ Partial Public Class FrmEntry
 
                 PrinterControl.PrinterSetFont(&H7D1, &H7D2, &H7D0, &H7D0, &H7D0)
 
-                PrinterControl.PrinterPrint("반품합계(" & nCntbae.ToString().PadLeft(2) & "건):" & Format(mTotalSellingPrice, "#,##0.###").PadLeft(COL_비고2) & vbCrLf)
+                PrinterControl.PrinterPrint("반품합계(" & nCntbae.ToString().PadLeft(2) & "건):" & Format(mTotalSellingPrice, "#,##0.###").PadLeft(17) & vbCrLf)
 
                 PrinterControl.PrinterSetFont(&H7D1, &H7D0, &H7D0, &H7D0, &H7D0)
                 PrinterControl.PrinterPrint("================================" & vbCrLf)
@@ -577,9 +577,9 @@ Partial Public Class FrmEntry
             ' printed. Return sums are negative, so each figure is net of returns.
             If (nCnt + nCntbae) > 0 _
             AndAlso GetOptionValue("ChkHideAmt", "False") = "True" Then
-                PrinterControl.PrinterPrint("과세  공급가액: " & Format(mNonContainSellingPrice + mNonContainReturnPrice, "#,##0.###").PadLeft(COL_순번2) & vbCrLf)
-                PrinterControl.PrinterPrint("부    가    세: " & Format(nSeqAmt + Rem2, "#,##0.###").PadLeft(COL_순번2) & vbCrLf)
-                PrinterControl.PrinterPrint("면세  공급가액: " & Format(mContainSellingPrice + mContainReturnPrice, "#,##0.###").PadLeft(COL_순번2) & vbCrLf)
+                PrinterControl.PrinterPrint("과세  공급가액: " & Format(mNonContainSellingPrice + mNonContainReturnPrice, "#,##0.###").PadLeft(16) & vbCrLf)
+                PrinterControl.PrinterPrint("부    가    세: " & Format(nSeqAmt + Rem2, "#,##0.###").PadLeft(16) & vbCrLf)
+                PrinterControl.PrinterPrint("면세  공급가액: " & Format(mContainSellingPrice + mContainReturnPrice, "#,##0.###").PadLeft(16) & vbCrLf)
             End If
 
             If ChkAT970Prt_Total_Opt = "True" Then

@@ -137,9 +137,8 @@ Partial Public Class FrmEntry
 
                     If String.CompareOrdinal(g_DBver, "003") > 0 Then
                         ' Reader ordinal 16 is sale_dc, which only the "004"-and-later SELECT
-                        ' returns. COL_순번2 is reused here as that ordinal, so changing the
-                        ' constant also changes which reader field fills 할인율.
-                        aDR(COL_할인율2) = rs(COL_순번2).ToString
+                        ' returns.
+                        aDR(COL_할인율2) = rs(16).ToString
                     End If
 
                     ' Sums use the same Val results as the displayed cells, so a null field adds

@@ -454,7 +454,7 @@ Partial Class FrmEntry
 		'
 		Me.BtnChk.Location = New System.Drawing.Point(27, 145)
 		Me.BtnChk.Name = "BtnChk"
-		Me.BtnChk.Size = New System.Drawing.Size(13, COL_할인율2)
+		Me.BtnChk.Size = New System.Drawing.Size(13, 18)
 		Me.BtnChk.TabIndex = 162
 		Me.BtnChk.Text = "C"
 		'
@@ -462,7 +462,7 @@ Partial Class FrmEntry
 		'
 		Me.BtnBig.Location = New System.Drawing.Point(5, 145)
 		Me.BtnBig.Name = "BtnBig"
-		Me.BtnBig.Size = New System.Drawing.Size(22, COL_할인율2)
+		Me.BtnBig.Size = New System.Drawing.Size(22, 18)
 		Me.BtnBig.TabIndex = 103
 		Me.BtnBig.Text = "B"
 		'
@@ -586,7 +586,7 @@ Partial Class FrmEntry
 		Me.lblWhere.ForeColor = System.Drawing.Color.Black
 		Me.lblWhere.Location = New System.Drawing.Point(4, 34)
 		Me.lblWhere.Name = "lblWhere"
-		Me.lblWhere.Size = New System.Drawing.Size(32, COL_순번2)
+		Me.lblWhere.Size = New System.Drawing.Size(32, 16)
 		Me.lblWhere.Text = "구분"
 		'
 		'txtCcode
@@ -614,7 +614,7 @@ Partial Class FrmEntry
 		Me.lblCname.ForeColor = System.Drawing.Color.Black
 		Me.lblCname.Location = New System.Drawing.Point(4, 56)
 		Me.lblCname.Name = "lblCname"
-		Me.lblCname.Size = New System.Drawing.Size(32, COL_순번2)
+		Me.lblCname.Size = New System.Drawing.Size(32, 16)
 		Me.lblCname.Text = "상호"
 		'
 		'txtPCode
@@ -644,7 +644,7 @@ Partial Class FrmEntry
 		Me.Label4.ForeColor = System.Drawing.Color.Black
 		Me.Label4.Location = New System.Drawing.Point(62, 100)
 		Me.Label4.Name = "Label4"
-		Me.Label4.Size = New System.Drawing.Size(34, COL_할인율2)
+		Me.Label4.Size = New System.Drawing.Size(34, 18)
 		Me.Label4.Text = "낱개"
 		'
 		'txtPNorm
@@ -672,7 +672,7 @@ Partial Class FrmEntry
 		Me.lblPname.ForeColor = System.Drawing.Color.Black
 		Me.lblPname.Location = New System.Drawing.Point(4, 77)
 		Me.lblPname.Name = "lblPname"
-		Me.lblPname.Size = New System.Drawing.Size(32, COL_순번2)
+		Me.lblPname.Size = New System.Drawing.Size(32, 16)
 		Me.lblPname.Text = "상품"
 		'
 		'DdPrice
@@ -703,7 +703,7 @@ Partial Class FrmEntry
 		Me.LabDan.ForeColor = System.Drawing.Color.Blue
 		Me.LabDan.Location = New System.Drawing.Point(97, 119)
 		Me.LabDan.Name = "LabDan"
-		Me.LabDan.Size = New System.Drawing.Size(COL_순번2, 26)
+		Me.LabDan.Size = New System.Drawing.Size(16, 26)
 		Me.LabDan.Text = "기본"
 		'
 		'BtnTxtClear5
@@ -732,7 +732,7 @@ Partial Class FrmEntry
 		Me.Label5.ForeColor = System.Drawing.Color.Black
 		Me.Label5.Location = New System.Drawing.Point(4, 125)
 		Me.Label5.Name = "Label5"
-		Me.Label5.Size = New System.Drawing.Size(32, COL_순번2)
+		Me.Label5.Size = New System.Drawing.Size(32, 16)
 		Me.Label5.Text = "단가"
 		'
 		'BtnMinus
@@ -781,7 +781,7 @@ Partial Class FrmEntry
 		Me.Label3.ForeColor = System.Drawing.Color.Black
 		Me.Label3.Location = New System.Drawing.Point(135, 95)
 		Me.Label3.Name = "Label3"
-		Me.Label3.Size = New System.Drawing.Size(COL_순번2, 25)
+		Me.Label3.Size = New System.Drawing.Size(16, 25)
 		Me.Label3.Text = "규격"
 		'
 		'TxtBoxQnt
@@ -801,7 +801,7 @@ Partial Class FrmEntry
 		Me.Label22.ForeColor = System.Drawing.Color.Black
 		Me.Label22.Location = New System.Drawing.Point(4, 101)
 		Me.Label22.Name = "Label22"
-		Me.Label22.Size = New System.Drawing.Size(32, COL_순번2)
+		Me.Label22.Size = New System.Drawing.Size(32, 16)
 		Me.Label22.Text = "박스"
 		'
 		'LabDCGubun
@@ -810,7 +810,7 @@ Partial Class FrmEntry
 		Me.LabDCGubun.ForeColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
 		Me.LabDCGubun.Location = New System.Drawing.Point(175, 124)
 		Me.LabDCGubun.Name = "LabDCGubun"
-		Me.LabDCGubun.Size = New System.Drawing.Size(COL_순번2, COL_순번2)
+		Me.LabDCGubun.Size = New System.Drawing.Size(16, 16)
 		Me.LabDCGubun.Text = "원"
 		'
 		'BtnChoSel02
@@ -1009,7 +1009,7 @@ Partial Class FrmEntry
 		Me.Label2.ForeColor = System.Drawing.Color.Black
 		Me.Label2.Location = New System.Drawing.Point(185, 98)
 		Me.Label2.Name = "Label2"
-		Me.Label2.Size = New System.Drawing.Size(15, COL_할인율2)
+		Me.Label2.Size = New System.Drawing.Size(15, 18)
 		Me.Label2.Text = "%"
 		Me.Label2.TextAlign = System.Drawing.ContentAlignment.TopCenter
 		'
@@ -1404,7 +1404,7 @@ Partial Class FrmEntry
 		Me.Label74.ForeColor = System.Drawing.Color.Blue
 		Me.Label74.Location = New System.Drawing.Point(9, 275)
 		Me.Label74.Name = "Label74"
-		Me.Label74.Size = New System.Drawing.Size(156, COL_비고2)
+		Me.Label74.Size = New System.Drawing.Size(156, 17)
 		Me.Label74.Text = "*검색된 내역 선택[클릭]"
 		'
 		'Panel82
@@ -1460,7 +1460,7 @@ Partial Class FrmEntry
 		'
 		Me.BtnStrPro14.Location = New System.Drawing.Point(212, 2)
 		Me.BtnStrPro14.Name = "BtnStrPro14"
-		Me.BtnStrPro14.Size = New System.Drawing.Size(COL_순번2, COL_할인율2)
+		Me.BtnStrPro14.Size = New System.Drawing.Size(16, 18)
 		Me.BtnStrPro14.TabIndex = 36
 		Me.BtnStrPro14.Text = "ㅎ"
 		'
@@ -1468,7 +1468,7 @@ Partial Class FrmEntry
 		'
 		Me.BtnStrPro13.Location = New System.Drawing.Point(196, 2)
 		Me.BtnStrPro13.Name = "BtnStrPro13"
-		Me.BtnStrPro13.Size = New System.Drawing.Size(COL_순번2, COL_할인율2)
+		Me.BtnStrPro13.Size = New System.Drawing.Size(16, 18)
 		Me.BtnStrPro13.TabIndex = 35
 		Me.BtnStrPro13.Text = "ㅍ"
 		'
@@ -1476,7 +1476,7 @@ Partial Class FrmEntry
 		'
 		Me.BtnStrPro12.Location = New System.Drawing.Point(180, 2)
 		Me.BtnStrPro12.Name = "BtnStrPro12"
-		Me.BtnStrPro12.Size = New System.Drawing.Size(COL_순번2, COL_할인율2)
+		Me.BtnStrPro12.Size = New System.Drawing.Size(16, 18)
 		Me.BtnStrPro12.TabIndex = 34
 		Me.BtnStrPro12.Text = "ㅌ"
 		'
@@ -1484,7 +1484,7 @@ Partial Class FrmEntry
 		'
 		Me.BtnStrPro11.Location = New System.Drawing.Point(164, 2)
 		Me.BtnStrPro11.Name = "BtnStrPro11"
-		Me.BtnStrPro11.Size = New System.Drawing.Size(COL_순번2, COL_할인율2)
+		Me.BtnStrPro11.Size = New System.Drawing.Size(16, 18)
 		Me.BtnStrPro11.TabIndex = 33
 		Me.BtnStrPro11.Text = "ㅋ"
 		'
@@ -1492,7 +1492,7 @@ Partial Class FrmEntry
 		'
 		Me.BtnStrPro10.Location = New System.Drawing.Point(148, 2)
 		Me.BtnStrPro10.Name = "BtnStrPro10"
-		Me.BtnStrPro10.Size = New System.Drawing.Size(COL_순번2, COL_할인율2)
+		Me.BtnStrPro10.Size = New System.Drawing.Size(16, 18)
 		Me.BtnStrPro10.TabIndex = 32
 		Me.BtnStrPro10.Text = "ㅊ"
 		'
@@ -1500,7 +1500,7 @@ Partial Class FrmEntry
 		'
 		Me.BtnStrPro09.Location = New System.Drawing.Point(132, 2)
 		Me.BtnStrPro09.Name = "BtnStrPro09"
-		Me.BtnStrPro09.Size = New System.Drawing.Size(COL_순번2, COL_할인율2)
+		Me.BtnStrPro09.Size = New System.Drawing.Size(16, 18)
 		Me.BtnStrPro09.TabIndex = 31
 		Me.BtnStrPro09.Text = "ㅈ"
 		'
@@ -1508,7 +1508,7 @@ Partial Class FrmEntry
 		'
 		Me.BtnStrPro08.Location = New System.Drawing.Point(116, 2)
 		Me.BtnStrPro08.Name = "BtnStrPro08"
-		Me.BtnStrPro08.Size = New System.Drawing.Size(COL_순번2, COL_할인율2)
+		Me.BtnStrPro08.Size = New System.Drawing.Size(16, 18)
 		Me.BtnStrPro08.TabIndex = 30
 		Me.BtnStrPro08.Text = "ㅇ"
 		'
@@ -1516,7 +1516,7 @@ Partial Class FrmEntry
 		'
 		Me.BtnStrPro07.Location = New System.Drawing.Point(100, 2)
 		Me.BtnStrPro07.Name = "BtnStrPro07"
-		Me.BtnStrPro07.Size = New System.Drawing.Size(COL_순번2, COL_할인율2)
+		Me.BtnStrPro07.Size = New System.Drawing.Size(16, 18)
 		Me.BtnStrPro07.TabIndex = 29
 		Me.BtnStrPro07.Text = "ㅅ"
 		'
@@ -1524,7 +1524,7 @@ Partial Class FrmEntry
 		'
 		Me.BtnStrPro06.Location = New System.Drawing.Point(84, 2)
 		Me.BtnStrPro06.Name = "BtnStrPro06"
-		Me.BtnStrPro06.Size = New System.Drawing.Size(COL_순번2, COL_할인율2)
+		Me.BtnStrPro06.Size = New System.Drawing.Size(16, 18)
 		Me.BtnStrPro06.TabIndex = 28
 		Me.BtnStrPro06.Text = "ㅂ"
 		'
@@ -1532,7 +1532,7 @@ Partial Class FrmEntry
 		'
 		Me.BtnStrPro05.Location = New System.Drawing.Point(68, 2)
 		Me.BtnStrPro05.Name = "BtnStrPro05"
-		Me.BtnStrPro05.Size = New System.Drawing.Size(COL_순번2, COL_할인율2)
+		Me.BtnStrPro05.Size = New System.Drawing.Size(16, 18)
 		Me.BtnStrPro05.TabIndex = 27
 		Me.BtnStrPro05.Text = "ㅁ"
 		'
@@ -1540,7 +1540,7 @@ Partial Class FrmEntry
 		'
 		Me.BtnStrPro04.Location = New System.Drawing.Point(52, 2)
 		Me.BtnStrPro04.Name = "BtnStrPro04"
-		Me.BtnStrPro04.Size = New System.Drawing.Size(COL_순번2, COL_할인율2)
+		Me.BtnStrPro04.Size = New System.Drawing.Size(16, 18)
 		Me.BtnStrPro04.TabIndex = 26
 		Me.BtnStrPro04.Text = "ㄹ"
 		'
@@ -1548,7 +1548,7 @@ Partial Class FrmEntry
 		'
 		Me.BtnStrPro03.Location = New System.Drawing.Point(36, 2)
 		Me.BtnStrPro03.Name = "BtnStrPro03"
-		Me.BtnStrPro03.Size = New System.Drawing.Size(COL_순번2, COL_할인율2)
+		Me.BtnStrPro03.Size = New System.Drawing.Size(16, 18)
 		Me.BtnStrPro03.TabIndex = 25
 		Me.BtnStrPro03.Text = "ㄷ"
 		'
@@ -1556,7 +1556,7 @@ Partial Class FrmEntry
 		'
 		Me.BtnStrPro02.Location = New System.Drawing.Point(20, 2)
 		Me.BtnStrPro02.Name = "BtnStrPro02"
-		Me.BtnStrPro02.Size = New System.Drawing.Size(COL_순번2, COL_할인율2)
+		Me.BtnStrPro02.Size = New System.Drawing.Size(16, 18)
 		Me.BtnStrPro02.TabIndex = 24
 		Me.BtnStrPro02.Text = "ㄴ"
 		'
@@ -1564,7 +1564,7 @@ Partial Class FrmEntry
 		'
 		Me.BtnStrPro01.Location = New System.Drawing.Point(4, 2)
 		Me.BtnStrPro01.Name = "BtnStrPro01"
-		Me.BtnStrPro01.Size = New System.Drawing.Size(COL_순번2, COL_할인율2)
+		Me.BtnStrPro01.Size = New System.Drawing.Size(16, 18)
 		Me.BtnStrPro01.TabIndex = 23
 		Me.BtnStrPro01.Text = "ㄱ"
 		'
@@ -1596,7 +1596,7 @@ Partial Class FrmEntry
 		Me.Label73.ForeColor = System.Drawing.Color.Blue
 		Me.Label73.Location = New System.Drawing.Point(9, 275)
 		Me.Label73.Name = "Label73"
-		Me.Label73.Size = New System.Drawing.Size(111, COL_할인율2)
+		Me.Label73.Size = New System.Drawing.Size(111, 18)
 		Me.Label73.Text = "*내역 선택[클릭]"
 		'
 		'Panel80
@@ -1651,7 +1651,7 @@ Partial Class FrmEntry
 		'
 		Me.BtnStrCus14.Location = New System.Drawing.Point(212, 2)
 		Me.BtnStrCus14.Name = "BtnStrCus14"
-		Me.BtnStrCus14.Size = New System.Drawing.Size(COL_순번2, COL_할인율2)
+		Me.BtnStrCus14.Size = New System.Drawing.Size(16, 18)
 		Me.BtnStrCus14.TabIndex = 36
 		Me.BtnStrCus14.Text = "ㅎ"
 		'
@@ -1659,7 +1659,7 @@ Partial Class FrmEntry
 		'
 		Me.BtnStrCus13.Location = New System.Drawing.Point(196, 2)
 		Me.BtnStrCus13.Name = "BtnStrCus13"
-		Me.BtnStrCus13.Size = New System.Drawing.Size(COL_순번2, COL_할인율2)
+		Me.BtnStrCus13.Size = New System.Drawing.Size(16, 18)
 		Me.BtnStrCus13.TabIndex = 35
 		Me.BtnStrCus13.Text = "ㅍ"
 		'
@@ -1667,7 +1667,7 @@ Partial Class FrmEntry
 		'
 		Me.BtnStrCus12.Location = New System.Drawing.Point(180, 2)
 		Me.BtnStrCus12.Name = "BtnStrCus12"
-		Me.BtnStrCus12.Size = New System.Drawing.Size(COL_순번2, COL_할인율2)
+		Me.BtnStrCus12.Size = New System.Drawing.Size(16, 18)
 		Me.BtnStrCus12.TabIndex = 34
 		Me.BtnStrCus12.Text = "ㅌ"
 		'
@@ -1675,7 +1675,7 @@ Partial Class FrmEntry
 		'
 		Me.BtnStrCus11.Location = New System.Drawing.Point(164, 2)
 		Me.BtnStrCus11.Name = "BtnStrCus11"
-		Me.BtnStrCus11.Size = New System.Drawing.Size(COL_순번2, COL_할인율2)
+		Me.BtnStrCus11.Size = New System.Drawing.Size(16, 18)
 		Me.BtnStrCus11.TabIndex = 33
 		Me.BtnStrCus11.Text = "ㅋ"
 		'
@@ -1683,7 +1683,7 @@ Partial Class FrmEntry
 		'
 		Me.BtnStrCus10.Location = New System.Drawing.Point(148, 2)
 		Me.BtnStrCus10.Name = "BtnStrCus10"
-		Me.BtnStrCus10.Size = New System.Drawing.Size(COL_순번2, COL_할인율2)
+		Me.BtnStrCus10.Size = New System.Drawing.Size(16, 18)
 		Me.BtnStrCus10.TabIndex = 32
 		Me.BtnStrCus10.Text = "ㅊ"
 		'
@@ -1691,7 +1691,7 @@ Partial Class FrmEntry
 		'
 		Me.BtnStrCus09.Location = New System.Drawing.Point(132, 2)
 		Me.BtnStrCus09.Name = "BtnStrCus09"
-		Me.BtnStrCus09.Size = New System.Drawing.Size(COL_순번2, COL_할인율2)
+		Me.BtnStrCus09.Size = New System.Drawing.Size(16, 18)
 		Me.BtnStrCus09.TabIndex = 31
 		Me.BtnStrCus09.Text = "ㅈ"
 		'
@@ -1699,7 +1699,7 @@ Partial Class FrmEntry
 		'
 		Me.BtnStrCus08.Location = New System.Drawing.Point(116, 2)
 		Me.BtnStrCus08.Name = "BtnStrCus08"
-		Me.BtnStrCus08.Size = New System.Drawing.Size(COL_순번2, COL_할인율2)
+		Me.BtnStrCus08.Size = New System.Drawing.Size(16, 18)
 		Me.BtnStrCus08.TabIndex = 30
 		Me.BtnStrCus08.Text = "ㅇ"
 		'
@@ -1707,7 +1707,7 @@ Partial Class FrmEntry
 		'
 		Me.BtnStrCus07.Location = New System.Drawing.Point(100, 2)
 		Me.BtnStrCus07.Name = "BtnStrCus07"
-		Me.BtnStrCus07.Size = New System.Drawing.Size(COL_순번2, COL_할인율2)
+		Me.BtnStrCus07.Size = New System.Drawing.Size(16, 18)
 		Me.BtnStrCus07.TabIndex = 29
 		Me.BtnStrCus07.Text = "ㅅ"
 		'
@@ -1715,7 +1715,7 @@ Partial Class FrmEntry
 		'
 		Me.BtnStrCus06.Location = New System.Drawing.Point(84, 2)
 		Me.BtnStrCus06.Name = "BtnStrCus06"
-		Me.BtnStrCus06.Size = New System.Drawing.Size(COL_순번2, COL_할인율2)
+		Me.BtnStrCus06.Size = New System.Drawing.Size(16, 18)
 		Me.BtnStrCus06.TabIndex = 28
 		Me.BtnStrCus06.Text = "ㅂ"
 		'
@@ -1723,7 +1723,7 @@ Partial Class FrmEntry
 		'
 		Me.BtnStrCus05.Location = New System.Drawing.Point(68, 2)
 		Me.BtnStrCus05.Name = "BtnStrCus05"
-		Me.BtnStrCus05.Size = New System.Drawing.Size(COL_순번2, COL_할인율2)
+		Me.BtnStrCus05.Size = New System.Drawing.Size(16, 18)
 		Me.BtnStrCus05.TabIndex = 27
 		Me.BtnStrCus05.Text = "ㅁ"
 		'
@@ -1731,7 +1731,7 @@ Partial Class FrmEntry
 		'
 		Me.BtnStrCus04.Location = New System.Drawing.Point(52, 2)
 		Me.BtnStrCus04.Name = "BtnStrCus04"
-		Me.BtnStrCus04.Size = New System.Drawing.Size(COL_순번2, COL_할인율2)
+		Me.BtnStrCus04.Size = New System.Drawing.Size(16, 18)
 		Me.BtnStrCus04.TabIndex = 26
 		Me.BtnStrCus04.Text = "ㄹ"
 		'
@@ -1739,7 +1739,7 @@ Partial Class FrmEntry
 		'
 		Me.BtnStrCus03.Location = New System.Drawing.Point(36, 2)
 		Me.BtnStrCus03.Name = "BtnStrCus03"
-		Me.BtnStrCus03.Size = New System.Drawing.Size(COL_순번2, COL_할인율2)
+		Me.BtnStrCus03.Size = New System.Drawing.Size(16, 18)
 		Me.BtnStrCus03.TabIndex = 25
 		Me.BtnStrCus03.Text = "ㄷ"
 		'
@@ -1747,7 +1747,7 @@ Partial Class FrmEntry
 		'
 		Me.BtnStrCus02.Location = New System.Drawing.Point(20, 2)
 		Me.BtnStrCus02.Name = "BtnStrCus02"
-		Me.BtnStrCus02.Size = New System.Drawing.Size(COL_순번2, COL_할인율2)
+		Me.BtnStrCus02.Size = New System.Drawing.Size(16, 18)
 		Me.BtnStrCus02.TabIndex = 24
 		Me.BtnStrCus02.Text = "ㄴ"
 		'
@@ -1755,7 +1755,7 @@ Partial Class FrmEntry
 		'
 		Me.BtnStrCus01.Location = New System.Drawing.Point(4, 2)
 		Me.BtnStrCus01.Name = "BtnStrCus01"
-		Me.BtnStrCus01.Size = New System.Drawing.Size(COL_순번2, COL_할인율2)
+		Me.BtnStrCus01.Size = New System.Drawing.Size(16, 18)
 		Me.BtnStrCus01.TabIndex = 23
 		Me.BtnStrCus01.Text = "ㄱ"
 		'

@@ -302,12 +302,12 @@ Partial Public Class FrmEntry
                             If sQty1 = "False" Then
                                 '첫라인
                                 PrinterControl.PrinterPrint(itmName + vbCrLf)
-                                PrinterControl.PrinterPrint("  " + Format(itmQty, "").PadLeft(5) + " " + Format(itmSqty, "#,##0.###").PadLeft(COL_비고2) + Format(itmSan, "#,##0.###").PadLeft(COL_비고2) + vbCrLf)
+                                PrinterControl.PrinterPrint("  " + Format(itmQty, "").PadLeft(5) + " " + Format(itmSqty, "#,##0.###").PadLeft(17) + Format(itmSan, "#,##0.###").PadLeft(17) + vbCrLf)
                             Else
                                 '첫라인
 
                                 PrinterControl.PrinterPrint(itmName + vbCrLf)
-                                PrinterControl.PrinterPrint("  " + prtnote.PadLeft(5) + " " + Format(itmSqty, "#,##0.###").PadLeft(COL_비고2) + Format(itmSan, "#,##0.###").PadLeft(COL_비고2) + vbCrLf)
+                                PrinterControl.PrinterPrint("  " + prtnote.PadLeft(5) + " " + Format(itmSqty, "#,##0.###").PadLeft(17) + Format(itmSan, "#,##0.###").PadLeft(17) + vbCrLf)
 
                                 '첫라인
                             End If
@@ -316,12 +316,12 @@ Partial Public Class FrmEntry
                             If sQty1 = "True" Then
                                 '첫라인
                                 PrinterControl.PrinterPrint(itmName + vbCrLf)
-                                PrinterControl.PrinterPrint("  " + prtnote.PadLeft(5) + " " + prtnote.PadLeft(COL_비고2) + Format(itmSan, "#,##0.###").PadLeft(COL_비고2) + vbCrLf)
+                                PrinterControl.PrinterPrint("  " + prtnote.PadLeft(5) + " " + prtnote.PadLeft(17) + Format(itmSan, "#,##0.###").PadLeft(17) + vbCrLf)
 
                             Else
                                 '첫라인
                                 PrinterControl.PrinterPrint(itmName + vbCrLf)
-                                PrinterControl.PrinterPrint("  " + Format(itmQty, "").PadLeft(5) + " " + prtnote.PadLeft(COL_비고2) + Format(itmSan, "#,##0.###").PadLeft(COL_비고2) + vbCrLf)
+                                PrinterControl.PrinterPrint("  " + Format(itmQty, "").PadLeft(5) + " " + prtnote.PadLeft(17) + Format(itmSan, "#,##0.###").PadLeft(17) + vbCrLf)
 
                             End If
                         End If
@@ -370,11 +370,11 @@ Partial Public Class FrmEntry
                             If sQty1 = "False" Then
                                 '첫라인
                                 PrinterControl.PrinterPrint(itmName + vbCrLf)
-                                PrinterControl.PrinterPrint("  " + Format(itmQty, "").PadLeft(5) + " " + Format(itmSqty, "#,##0.###").PadLeft(COL_비고2) + Format(itmSan, "#,##0.###").PadLeft(COL_비고2) + vbCrLf)
+                                PrinterControl.PrinterPrint("  " + Format(itmQty, "").PadLeft(5) + " " + Format(itmSqty, "#,##0.###").PadLeft(17) + Format(itmSan, "#,##0.###").PadLeft(17) + vbCrLf)
                             Else
                                 '첫라인
                                 PrinterControl.PrinterPrint(itmName + vbCrLf)
-                                PrinterControl.PrinterPrint("  " + prtnote.PadLeft(5) + " " + Format(itmSqty, "#,##0.###").PadLeft(COL_비고2) + Format(itmSan, "#,##0.###").PadLeft(COL_비고2) + vbCrLf)
+                                PrinterControl.PrinterPrint("  " + prtnote.PadLeft(5) + " " + Format(itmSqty, "#,##0.###").PadLeft(17) + Format(itmSan, "#,##0.###").PadLeft(17) + vbCrLf)
                                 '첫라인
                             End If
                         Else                                  ' /여백 출력모드 기존에 것
@@ -382,11 +382,11 @@ Partial Public Class FrmEntry
                             If sQty1 = "True" Then
                                 '첫라인
                                 PrinterControl.PrinterPrint(itmName + vbCrLf)
-                                PrinterControl.PrinterPrint("  " + prtnote.PadLeft(5) + " " + prtnote.PadLeft(COL_비고2) + Format(itmSan, "#,##0.###").PadLeft(COL_비고2) + vbCrLf)
+                                PrinterControl.PrinterPrint("  " + prtnote.PadLeft(5) + " " + prtnote.PadLeft(17) + Format(itmSan, "#,##0.###").PadLeft(17) + vbCrLf)
                             Else
                                 '첫라인
                                 PrinterControl.PrinterPrint(itmName + vbCrLf)
-                                PrinterControl.PrinterPrint("  " + Format(itmQty, "").PadLeft(5) + " " + prtnote.PadLeft(COL_비고2) + Format(itmSan, "#,##0.###").PadLeft(COL_비고2) + vbCrLf)
+                                PrinterControl.PrinterPrint("  " + Format(itmQty, "").PadLeft(5) + " " + prtnote.PadLeft(17) + Format(itmSan, "#,##0.###").PadLeft(17) + vbCrLf)
                             End If
                         End If
 
@@ -406,7 +406,7 @@ Partial Public Class FrmEntry
             PrinterControl.PrinterPrint("------------------------------------------" + vbCrLf)
             ' The item count is the number of checked rows, and the amount is the net of normal
             ' and return lines.
-            PrinterControl.PrinterPrint("소계(품목수량:" + ichkCount.ToString.PadLeft(3) + "건):" + Format(slAmnt, "#,##0.###").PadLeft(COL_비고2) + vbCrLf)
+            PrinterControl.PrinterPrint("소계(품목수량:" + ichkCount.ToString.PadLeft(3) + "건):" + Format(slAmnt, "#,##0.###").PadLeft(17) + vbCrLf)
 
             PrinterControl.PrinterPrint("==========================================" + vbCrLf)
 

@@ -222,11 +222,11 @@ Partial Public Class FrmEntry
                     Call Print_Start()
                 ElseIf pPrinter = 15 Then
                     Call Print_Start()
-                ElseIf pPrinter = COL_순번2 Then
+                ElseIf pPrinter = 16 Then
                     Call Print_Start()
-                ElseIf pPrinter = COL_비고2 Then
+                ElseIf pPrinter = 17 Then
                     Call Print_Start()
-                ElseIf pPrinter = COL_할인율2 Then
+                ElseIf pPrinter = 18 Then
                     Call Print_Start()
                 ElseIf pPrinter = 19 Then
                     pnlPreveiw.Location = New Point(g_iOSX, g_iOSY)
