@@ -38,9 +38,9 @@ Partial Public Class FrmEntry
 
         Dim itmBar As String    '품목바코드
         Dim itmName As String   '품목명
-        Dim itmDan As Double    '단가
+        Dim itmDC As Double     '할인액
         Dim itmQty As Double    '수량
-        Dim itmSqty As Double '실수량
+        Dim itmPrice As Double  '단가
         Dim itmSan As Double    '금액
 
         Dim strAccount As String
@@ -272,8 +272,8 @@ Partial Public Class FrmEntry
                         ' the text is converted to Double, so "1,200" becomes 1200. A non-numeric
                         ' cell throws and ends the print in the outer handler.
                         itmQty = IIf(Trim(DGTrade.Item(iRow, 5).ToString.Replace(",", "")) = "0", "1", DGTrade.Item(iRow, 5).ToString.Replace(",", ""))
-                        itmSqty = Trim(DGTrade.Item(iRow, 6).ToString.Replace(",", ""))
-                        itmDan = Trim(DGTrade.Item(iRow, 7).ToString.Replace(",", ""))
+                        itmPrice = Trim(DGTrade.Item(iRow, 6).ToString.Replace(",", ""))
+                        itmDC = Trim(DGTrade.Item(iRow, 7).ToString.Replace(",", ""))
                         itmSan = Trim(DGTrade.Item(iRow, 8).ToString.Replace(",", ""))
                         ' Positive amounts count as normal and zero or negative ones as returns,
                         ' while slAmnt takes the net. For example, lines of 10,000 and -3,000 give
@@ -302,12 +302,12 @@ Partial Public Class FrmEntry
                             If sQty1 = "False" Then
                                 '첫라인
                                 PrinterControl.PrinterPrint(itmName + vbCrLf)
-                                PrinterControl.PrinterPrint("  " + Format(itmQty, "").PadLeft(5) + " " + Format(itmSqty, "#,##0.###").PadLeft(17) + Format(itmSan, "#,##0.###").PadLeft(17) + vbCrLf)
+                                PrinterControl.PrinterPrint("  " + Format(itmQty, "").PadLeft(5) + " " + Format(itmPrice, "#,##0.###").PadLeft(17) + Format(itmSan, "#,##0.###").PadLeft(17) + vbCrLf)
                             Else
                                 '첫라인
 
                                 PrinterControl.PrinterPrint(itmName + vbCrLf)
-                                PrinterControl.PrinterPrint("  " + prtnote.PadLeft(5) + " " + Format(itmSqty, "#,##0.###").PadLeft(17) + Format(itmSan, "#,##0.###").PadLeft(17) + vbCrLf)
+                                PrinterControl.PrinterPrint("  " + prtnote.PadLeft(5) + " " + Format(itmPrice, "#,##0.###").PadLeft(17) + Format(itmSan, "#,##0.###").PadLeft(17) + vbCrLf)
 
                                 '첫라인
                             End If
@@ -346,8 +346,8 @@ Partial Public Class FrmEntry
 
                         itmBar = prtDanBarcode
                         itmQty = IIf(Trim(DGTrade.Item(iRow, 6).ToString.Replace(",", "")) = "0", "1", DGTrade.Item(iRow, 6).ToString.Replace(",", ""))
-                        itmSqty = Trim(DGTrade.Item(iRow, 7).ToString.Replace(",", ""))
-                        itmDan = Trim(DGTrade.Item(iRow, 8).ToString.Replace(",", ""))
+                        itmPrice = Trim(DGTrade.Item(iRow, 7).ToString.Replace(",", ""))
+                        itmDC = Trim(DGTrade.Item(iRow, 8).ToString.Replace(",", ""))
                         itmSan = Trim(DGTrade.Item(iRow, 9).ToString.Replace(",", ""))
                         If itmSan > 0 Then
                             SumPlajuk = SumPlajuk + itmSan
@@ -370,11 +370,11 @@ Partial Public Class FrmEntry
                             If sQty1 = "False" Then
                                 '첫라인
                                 PrinterControl.PrinterPrint(itmName + vbCrLf)
-                                PrinterControl.PrinterPrint("  " + Format(itmQty, "").PadLeft(5) + " " + Format(itmSqty, "#,##0.###").PadLeft(17) + Format(itmSan, "#,##0.###").PadLeft(17) + vbCrLf)
+                                PrinterControl.PrinterPrint("  " + Format(itmQty, "").PadLeft(5) + " " + Format(itmPrice, "#,##0.###").PadLeft(17) + Format(itmSan, "#,##0.###").PadLeft(17) + vbCrLf)
                             Else
                                 '첫라인
                                 PrinterControl.PrinterPrint(itmName + vbCrLf)
-                                PrinterControl.PrinterPrint("  " + prtnote.PadLeft(5) + " " + Format(itmSqty, "#,##0.###").PadLeft(17) + Format(itmSan, "#,##0.###").PadLeft(17) + vbCrLf)
+                                PrinterControl.PrinterPrint("  " + prtnote.PadLeft(5) + " " + Format(itmPrice, "#,##0.###").PadLeft(17) + Format(itmSan, "#,##0.###").PadLeft(17) + vbCrLf)
                                 '첫라인
                             End If
                         Else                                  ' /여백 출력모드 기존에 것
