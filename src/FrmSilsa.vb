@@ -826,9 +826,9 @@ ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtStorePro.KeyPress
         Dim i As Long
         Dim schname As String
 
-        Dim bbbb As String
-        Dim cccc As String
-        Dim dddd As String
+        Dim sPName As String
+        Dim sStock As String
+        Dim sCount As String
 
 
         Dim dQutOne As Double
@@ -900,15 +900,15 @@ ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtStorePro.KeyPress
 
                 For i = 0 To m_RowCount - 1
 
-                    bbbb = DGStore.Item(i, COL_상품명).ToString
-                    cccc = DGStore.Item(i, COL_현재고).ToString
-                    dddd = DGStore.Item(i, COL_실사수량).ToString
+                    sPName = DGStore.Item(i, COL_상품명).ToString
+                    sStock = DGStore.Item(i, COL_현재고).ToString
+                    sCount = DGStore.Item(i, COL_실사수량).ToString
 
-                    .PrinterPrint(HLeft(bbbb, 28, False) & _
-                        Format(Val(cccc), "#,##0.###").PadLeft(7) & Format(Val(dddd), "#,##0.###").PadLeft(7) & vbCrLf)
+                    .PrinterPrint(HLeft(sPName, 28, False) & _
+                        Format(Val(sStock), "#,##0.###").PadLeft(7) & Format(Val(sCount), "#,##0.###").PadLeft(7) & vbCrLf)
 
-                    dQutAll = dQutAll + Val(dddd)
-                    dQutOne = dQutOne + Val(cccc)
+                    dQutAll = dQutAll + Val(sCount)
+                    dQutOne = dQutOne + Val(sStock)
 
                 Next i
 
@@ -942,9 +942,9 @@ ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtStorePro.KeyPress
         Dim i As Long
         Dim schname As String
 
-        Dim bbbb As String
-        Dim cccc As String
-        Dim dddd As String
+        Dim sPName As String
+        Dim sStock As String
+        Dim sCount As String
 
         Dim dQutOne As Double
         Dim dQutAll As Double
@@ -1023,16 +1023,16 @@ ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtStorePro.KeyPress
 
             For i = 0 To m_RowCount - 1
 
-                bbbb = DGStore.Item(i, COL_상품명).ToString
-                cccc = DGStore.Item(i, COL_현재고).ToString
-                dddd = DGStore.Item(i, COL_실사수량).ToString
+                sPName = DGStore.Item(i, COL_상품명).ToString
+                sStock = DGStore.Item(i, COL_현재고).ToString
+                sCount = DGStore.Item(i, COL_실사수량).ToString
 
                 modMain.dllPrinter.SetJustification_Printer(0)
-                modMain.dllPrinter.Save_Spool_Printer(HLeft(bbbb, 28, False) & _
-                             Format(Val(cccc), "#,##0.###").PadLeft(7) & Format(Val(dddd), "#,##0.###").PadLeft(7) & vbCrLf, (0), prt2_char)
+                modMain.dllPrinter.Save_Spool_Printer(HLeft(sPName, 28, False) & _
+                             Format(Val(sStock), "#,##0.###").PadLeft(7) & Format(Val(sCount), "#,##0.###").PadLeft(7) & vbCrLf, (0), prt2_char)
                 modMain.dllPrinter.Print_Spool_Printer(True)
-                dQutAll = dQutAll + Val(dddd)
-                dQutOne = dQutOne + Val(cccc)
+                dQutAll = dQutAll + Val(sCount)
+                dQutOne = dQutOne + Val(sStock)
 
             Next i
 
@@ -1059,9 +1059,9 @@ ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtStorePro.KeyPress
         Dim i As Long
         Dim schname As String
 
-        Dim bbbb As String
-        Dim cccc As String
-        Dim dddd As String
+        Dim sPName As String
+        Dim sStock As String
+        Dim sCount As String
 
 
         Dim dQutOne As Double
@@ -1133,15 +1133,15 @@ ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtStorePro.KeyPress
 
                 For i = 0 To m_RowCount - 1
 
-                    bbbb = DGStore.Item(i, COL_상품명).ToString
-                    cccc = DGStore.Item(i, COL_현재고).ToString
-                    dddd = DGStore.Item(i, COL_실사수량).ToString
+                    sPName = DGStore.Item(i, COL_상품명).ToString
+                    sStock = DGStore.Item(i, COL_현재고).ToString
+                    sCount = DGStore.Item(i, COL_실사수량).ToString
 
-                    .PrinterPrint(HLeft(bbbb, 28, False) & _
-                        Format(Val(cccc), "#,##0.###").PadLeft(7) & Format(Val(dddd), "#,##0.###").PadLeft(7) & vbCrLf)
+                    .PrinterPrint(HLeft(sPName, 28, False) & _
+                        Format(Val(sStock), "#,##0.###").PadLeft(7) & Format(Val(sCount), "#,##0.###").PadLeft(7) & vbCrLf)
 
-                    dQutAll = dQutAll + Val(dddd)
-                    dQutOne = dQutOne + Val(cccc)
+                    dQutAll = dQutAll + Val(sCount)
+                    dQutOne = dQutOne + Val(sStock)
 
                 Next i
 
@@ -1174,9 +1174,9 @@ ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtStorePro.KeyPress
         Dim i As Long
         Dim schname As String
 
-        Dim bbbb As String
-        Dim cccc As String
-        Dim dddd As String
+        Dim sPName As String
+        Dim sStock As String
+        Dim sCount As String
 
         Dim dQutOne As Double
         Dim dQutAll As Double
@@ -1258,15 +1258,15 @@ ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtStorePro.KeyPress
 
                 For i = 0 To m_RowCount - 1
 
-                    bbbb = DGStore.Item(i, COL_상품명).ToString
-                    cccc = DGStore.Item(i, COL_현재고).ToString
-                    dddd = DGStore.Item(i, COL_실사수량).ToString
+                    sPName = DGStore.Item(i, COL_상품명).ToString
+                    sStock = DGStore.Item(i, COL_현재고).ToString
+                    sCount = DGStore.Item(i, COL_실사수량).ToString
 
-                    .PrnDef_TextPacketAddString(HLeft(bbbb, 22, False) & _
-                            Format(Val(cccc), "#,##0.###").PadLeft(5) & Format(Val(dddd), "#,##0.###").PadLeft(5) & vbCrLf)
+                    .PrnDef_TextPacketAddString(HLeft(sPName, 22, False) & _
+                            Format(Val(sStock), "#,##0.###").PadLeft(5) & Format(Val(sCount), "#,##0.###").PadLeft(5) & vbCrLf)
 
-                    dQutAll = dQutAll + Val(dddd)
-                    dQutOne = dQutOne + Val(cccc)
+                    dQutAll = dQutAll + Val(sCount)
+                    dQutOne = dQutOne + Val(sStock)
 
                     If (i Mod 10 = 0) Then
                         .PrnDef_TextPacketSend()
@@ -1315,9 +1315,9 @@ ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtStorePro.KeyPress
         Dim i As Long
         Dim schname As String
 
-        Dim bbbb As String
-        Dim cccc As String
-        Dim dddd As String
+        Dim sPName As String
+        Dim sStock As String
+        Dim sCount As String
 
 
         Dim dQutOne As Double
@@ -1370,16 +1370,16 @@ ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtStorePro.KeyPress
 
             For i = 0 To m_RowCount - 1
 
-                bbbb = DGStore.Item(i, COL_상품명).ToString
-                cccc = DGStore.Item(i, COL_현재고).ToString
-                dddd = DGStore.Item(i, COL_실사수량).ToString
+                sPName = DGStore.Item(i, COL_상품명).ToString
+                sStock = DGStore.Item(i, COL_현재고).ToString
+                sCount = DGStore.Item(i, COL_실사수량).ToString
 
-                bipPrinter.PrintText(HLeft(bbbb, 22, False) & _
-                        Format(Val(cccc), "#,##0.###").PadLeft(5) & Format(Val(dddd), "#,##0.###").PadLeft(5) & vbCrLf, prt2_char)
+                bipPrinter.PrintText(HLeft(sPName, 22, False) & _
+                        Format(Val(sStock), "#,##0.###").PadLeft(5) & Format(Val(sCount), "#,##0.###").PadLeft(5) & vbCrLf, prt2_char)
 
 
-                dQutAll = dQutAll + Val(dddd)
-                dQutOne = dQutOne + Val(cccc)
+                dQutAll = dQutAll + Val(sCount)
+                dQutOne = dQutOne + Val(sStock)
 
             Next i
             bipPrinter.PrintText("================================" & vbCrLf, prt2_char)
