@@ -426,16 +426,17 @@ Partial Public Class FrmEntry
                         AddLog("전  미수액: " & Format(J1gum, "#,##0.###"))
                     End If
 
-                    ' Current balance = previous balance + this slip's line total - total
-                    ' received. For example, 50,000 + 30,000 - 20,000 = 60,000.
-                    baln_amt = J1gum + sale_gum - total_gum
+                    ' Current balance = previous balance + this slip's sales + its returns
+                    ' (negative) - total received. For example, 50,000 + 30,000 - 5,000 -
+                    ' 20,000 = 55,000.
+                    baln_amt = J1gum + sale_gum + ban_gum - total_gum
                 Else
                     ' In the shifted layout, the previous balance also includes the totals of
                     ' earlier sequences (gum) minus what the first sequence received. It is
                     ' rounded to g_iWonDecNum places, while the current balance is rounded to
                     ' whole units.
                     AddLog("전  미수액: " & Format(RoundArith(J1gum + gum - zero_gum, g_iWonDecNum), "#,##0.###"))
-                    baln_amt = J1gum + sale_gum - total_gum + gum - zero_gum
+                    baln_amt = J1gum + sale_gum + ban_gum - total_gum + gum - zero_gum
                 End If
                 If cbWhere.SelectedIndex = 1 Then
                     AddLog("현  미불액: " & Format(RoundArith(baln_amt, 0), "#,##0.###"))

@@ -149,6 +149,30 @@ Public Class EntryTests
         Assert.Contains("  2" & "700".PadLeft(10), sOut)
     End Sub
 
+    ''' <summary>
+    ''' The number after a slip's label, e.g. 82,000 from "전  미수액: 82,000".
+    ''' </summary>
+    Private Shared Function Amount(ByVal sOut As String, ByVal sLabel As String) As Double
+        Return Val(System.Text.RegularExpressions.Regex.Match(sOut, sLabel & "[^:]*:\s*(-?[\d,]+)").Groups(1).Value.Replace(",", ""))
+    End Function
+
+    <Fact>
+    Public Sub TheBP45SlipsBalanceCountsTheReturnLines()
+        SetOptionValue("Printer", 3)
+        SaveLine()
+        m_frm.txtPName.Text = "생수"
+        m_frm.BtnProduct.PerformClick()
+        m_frm.txtQty.Text = "-1"
+        m_frm.BtnSave.PerformClick()
+        m_frm.BtnChk.PerformClick()
+
+        Dim sOut As String = TestSetup.Printed(Sub() m_frm.BtnPrint.PerformClick())
+
+        Assert.Contains("반품합계", sOut)
+        Assert.Equal(Amount(sOut, "전  미수액") + Amount(sOut, "판매합계") + Amount(sOut, "반품합계") - Amount(sOut, "총입금액"),
+                     Amount(sOut, "현  미수액"))
+    End Sub
+
     <Fact>
     Public Sub AQuantityChangedInTheGridStoresTheWholeDiscountItShows()
         m_frm.txtPName.Text = "생수"
