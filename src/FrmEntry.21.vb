@@ -422,15 +422,15 @@ Partial Public Class FrmEntry
                             Else
                                 If ChkAT970Prt_Sale1_Opt = "True" Then bp.PrintText(pname & Format(danga, "#,##0.###").PadLeft(13) & vbCrLf, PrtBold)
                                 If ChkAT970Prt_Sale2_Opt = "True" Then bp.PrintText(Label_upcounter & Format(dcpercent, "#,##0.###").PadLeft(13) & vbCrLf, PrtBold)
-                                If ChkAT970Prt_Sale3_Opt = "True" Then bp.PrintText(tmpstr25 & Format(amt, "#,##0.###").PadLeft(13) & vbCrLf, PrtBold)
+                                If ChkAT970Prt_Sale3_Opt = "True" Then bp.PrintText(Format(amt, "#,##0.###").PadLeft(32) & vbCrLf, PrtBold)
                             End If
                         Else
                             If g_sQut = "True" Then
-                                If ChkAT970Prt_Sale1_Opt = "True" Then bp.PrintText(pname & Format(danga, "#,##0.###").PadLeft(13) & vbCrLf, PrtBold)
+                                If ChkAT970Prt_Sale1_Opt = "True" Then bp.PrintText(pname & vbCrLf, PrtBold)
                                 If ChkAT970Prt_Sale2_Opt = "True" Then bp.PrintText(Label_upcounter & Format(dcpercent, "#,##0.###").PadLeft(13) & vbCrLf, PrtBold)
-                                If ChkAT970Prt_Sale3_Opt = "True" Then bp.PrintText(tmpstr25 & Format(amt, "#,##0.###").PadLeft(13) & vbCrLf, PrtBold)
+                                If ChkAT970Prt_Sale3_Opt = "True" Then bp.PrintText(Format(amt, "#,##0.###").PadLeft(32) & vbCrLf, PrtBold)
                             Else
-                                If ChkAT970Prt_Sale1_Opt = "True" Then bp.PrintText(pname & Format(danga, "#,##0.###").PadLeft(13) & vbCrLf, PrtBold)
+                                If ChkAT970Prt_Sale1_Opt = "True" Then bp.PrintText(pname & vbCrLf, PrtBold)
                                 If ChkAT970Prt_Sale2_Opt = "True" Then bp.PrintText(Label_upcounter & Format(dcpercent, "#,##0.###").PadLeft(13) & vbCrLf, PrtBold)
                                 If ChkAT970Prt_Sale3_Opt = "True" Then bp.PrintText(tmpstr25 & Format(amt, "#,##0.###").PadLeft(13) & vbCrLf, PrtBold)
                             End If
@@ -522,15 +522,15 @@ Partial Public Class FrmEntry
                             Else
                                 If ChkAT970Prt_Sale1_Opt = "True" Then bp.PrintText(pname & Format(danga, "#,##0.###").PadLeft(13) & vbCrLf, PrtBold)
                                 If ChkAT970Prt_Sale2_Opt = "True" Then bp.PrintText(Label_upcounter & Format(dcpercent, "#,##0.###").PadLeft(13) & vbCrLf, PrtBold)
-                                If ChkAT970Prt_Sale3_Opt = "True" Then bp.PrintText(tmpstr25 & Format(amt, "#,##0.###").PadLeft(13) & vbCrLf, PrtBold)
+                                If ChkAT970Prt_Sale3_Opt = "True" Then bp.PrintText(Format(amt, "#,##0.###").PadLeft(32) & vbCrLf, PrtBold)
                             End If
                         Else
                             If g_sQut = "True" Then
-                                If ChkAT970Prt_Sale1_Opt = "True" Then bp.PrintText(pname & Format(danga, "#,##0.###").PadLeft(13) & vbCrLf, PrtBold)
+                                If ChkAT970Prt_Sale1_Opt = "True" Then bp.PrintText(pname & vbCrLf, PrtBold)
                                 If ChkAT970Prt_Sale2_Opt = "True" Then bp.PrintText(Label_upcounter & Format(dcpercent, "#,##0.###").PadLeft(13) & vbCrLf, PrtBold)
-                                If ChkAT970Prt_Sale3_Opt = "True" Then bp.PrintText(tmpstr25 & Format(amt, "#,##0.###").PadLeft(13) & vbCrLf, PrtBold)
+                                If ChkAT970Prt_Sale3_Opt = "True" Then bp.PrintText(Format(amt, "#,##0.###").PadLeft(32) & vbCrLf, PrtBold)
                             Else
-                                If ChkAT970Prt_Sale1_Opt = "True" Then bp.PrintText(pname & Format(danga, "#,##0.###").PadLeft(13) & vbCrLf, PrtBold)
+                                If ChkAT970Prt_Sale1_Opt = "True" Then bp.PrintText(pname & vbCrLf, PrtBold)
                                 If ChkAT970Prt_Sale2_Opt = "True" Then bp.PrintText(Label_upcounter & Format(dcpercent, "#,##0.###").PadLeft(13) & vbCrLf, PrtBold)
                                 If ChkAT970Prt_Sale3_Opt = "True" Then bp.PrintText(tmpstr25 & Format(amt, "#,##0.###").PadLeft(13) & vbCrLf, PrtBold)
                             End If

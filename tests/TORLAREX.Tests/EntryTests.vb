@@ -174,6 +174,29 @@ Public Class EntryTests
     End Sub
 
     <Fact>
+    Public Sub TheBoxSlipLeavesOutTheHiddenPriceAndQuantities()
+        SetOptionValue("Printer", 9)
+        SetOptionValue("PrintDangaNot", "True")
+        SetOptionValue("PrintQutNot", "True")
+        Option_Check()
+        Try
+            SaveLine()
+            m_frm.BtnChk.PerformClick()
+
+            Dim sOut As String = TestSetup.Printed(Sub() m_frm.BtnPrint.PerformClick())
+
+            Assert.Contains("생수/2L", sOut)
+            Assert.DoesNotMatch("생수/2L +\d", sOut)
+            Assert.DoesNotContain("0/2/2", sOut)
+            Assert.Contains("1,400", sOut)
+        Finally
+            SetOptionValue("PrintDangaNot", "False")
+            SetOptionValue("PrintQutNot", "False")
+            Option_Check()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AQuantityChangedInTheGridStoresTheWholeDiscountItShows()
         m_frm.txtPName.Text = "생수"
         m_frm.BtnProduct.PerformClick()
