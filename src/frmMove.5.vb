@@ -244,11 +244,11 @@ Partial Public Class FrmMove
                     ' "61,500". Val stops at the first comma, so every read strips commas first.
                     DGMove(RowNum, COL_금액) = Format(PrevQnt * Price, "#,##0.###")
 
-                    ' The row at VisibleRowCount - 1 gets the deltas added rather than a recount,
-                    ' so its totals stay right only while every quantity edit goes through this
-                    ' handler.
-                    DGMove(Me.DGMove.VisibleRowCount - 1, 4) = Val(DGMove(Me.DGMove.VisibleRowCount - 1, 4).ToString.Replace(",", "")) + CalBonQnt
-                    DGMove(Me.DGMove.VisibleRowCount - 1, 2) = Val(DGMove(Me.DGMove.VisibleRowCount - 1, 2).ToString.Replace(",", "")) + CalBonPice
+                    ' The total row, the last (m_RowCount - 1), gets the deltas added rather than a
+                    ' recount, so its totals stay right only while every quantity edit goes through
+                    ' this handler.
+                    DGMove(m_RowCount - 1, 4) = Val(DGMove(m_RowCount - 1, 4).ToString.Replace(",", "")) + CalBonQnt
+                    DGMove(m_RowCount - 1, 2) = Val(DGMove(m_RowCount - 1, 2).ToString.Replace(",", "")) + CalBonPice
 
                     Call Trade_Change(ProductCode, MovePcode, PrevQnt, Val(g_sNum), PrevPiceQnt, Price)
 
@@ -303,9 +303,9 @@ Partial Public Class FrmMove
 
                     UpdateMoveInvnQnt(LendStorage, ProductVat, PrevQnt, MovePcode)
 
-                    DGMove(Me.DGMove.VisibleRowCount - 1, 2) = Val(DGMove(Me.DGMove.VisibleRowCount - 1, 2).ToString.Replace(",", "")) + CalBonPice
-                    DGMove(Me.DGMove.VisibleRowCount - 1, 4) = Val(DGMove(Me.DGMove.VisibleRowCount - 1, 4).ToString.Replace(",", "")) + CalBonQnt
-                    DGMove(Me.DGMove.VisibleRowCount - 1, 3) = Val(DGMove(Me.DGMove.VisibleRowCount - 1, 3).ToString.Replace(",", "")) + CalBonPice2
+                    DGMove(m_RowCount - 1, 2) = Val(DGMove(m_RowCount - 1, 2).ToString.Replace(",", "")) + CalBonPice
+                    DGMove(m_RowCount - 1, 4) = Val(DGMove(m_RowCount - 1, 4).ToString.Replace(",", "")) + CalBonQnt
+                    DGMove(m_RowCount - 1, 3) = Val(DGMove(m_RowCount - 1, 3).ToString.Replace(",", "")) + CalBonPice2
                 End If
             Case COL_단가
                 g_sNum = DGMove(RowNum, COL_단가).ToString.Replace(",", "")

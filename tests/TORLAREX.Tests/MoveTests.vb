@@ -54,6 +54,42 @@ Public Class MoveTests
         Assert.Equal(dIn, Stock("10003", 2))
     End Sub
 
+    ''' <summary>
+    ''' More moves than the list shows: a piece count changed on the pad (3 pieces more) is added
+    ''' to the total row, the last.
+    ''' </summary>
+    <Fact>
+    Public Sub AnEditedPieceCountIsAddedToTheTotalRow()
+        Dim dOut As Double = Stock("10001", 1), dIn As Double = Stock("10001", 2)
+        For i As Integer = 1 To 10
+            SqlExecute("INSERT INTO invn_move (scode_o, scode_o_name, scode_i, scode_i_name, pcode, pname, boxqnt, piceqnt, qnt, price, dealdate, ucode) VALUES (1, '본창고', 2, '차량창고', '10001', '참깨라면', 0, 1, 1, 900, '2001-01-01', @p0)", g_sUsercode)
+        Next
+        Dim frm As New FrmMove
+        frm.Show()
+        Dim nLast As Integer = CType(frm.DGMove.DataSource, DataTable).Rows.Count - 1
+        Dim dPice As Double = Val(frm.DGMove(nLast, 3).ToString), dQnt As Double = Val(frm.DGMove(nLast, 4).ToString)
+        Dim nRow As Integer = 0
+        While frm.DGMove(nRow, 8).ToString <> "10001"
+            nRow += 1
+        End While
+        Using tmr As New System.Windows.Forms.Timer With {.Interval = 100}
+            AddHandler tmr.Tick, Sub()
+                                     Dim pad As FrmNum = System.Windows.Forms.Application.OpenForms.OfType(Of FrmNum)().FirstOrDefault()
+                                     If pad Is Nothing Then Return
+                                     pad.TxtNum.Text = "4"
+                                     pad.BtnApply.PerformClick()
+                                 End Sub
+            tmr.Start()
+            frm.DGMove.CurrentCell = New System.Windows.Forms.DataGridCell(nRow, 3)
+        End Using
+        Dim sTotal As String = frm.DGMove(nLast, 1).ToString & " " & frm.DGMove(nLast, 3).ToString & " " & frm.DGMove(nLast, 4).ToString
+        frm.Close()
+        SqlExecute("DELETE FROM invn_move WHERE pcode = '10001' AND dealdate = '2001-01-01'")
+        SqlExecute("UPDATE invn_real SET qnt = @p0 WHERE pcode = '10001' AND scode = 1", dOut)
+        SqlExecute("UPDATE invn_real SET qnt = @p0 WHERE pcode = '10001' AND scode = 2", dIn)
+        Assert.Equal("합계 " & (dPice + 3) & " " & (dQnt + 3), sTotal)
+    End Sub
+
     <Fact>
     Public Sub TheTickedMovesPrintOnBluebirdAndStm()
         Dim frm As FrmMove = Move("10002", "", "1")
