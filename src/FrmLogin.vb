@@ -143,6 +143,7 @@ Public Class FrmLogin
             LabSendDate.Text = "★최종전송일(PC->PDA):" & GetSqlScalar("udate", "sdate", "code = 1")
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
             Me.txtID.Focus()
         End Try
         Me.CmbPicel.Visible = False
