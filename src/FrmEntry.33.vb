@@ -162,8 +162,8 @@ Partial Public Class FrmEntry
                         iTotal = iTotal + iNowPrice
                         sPrintitemname = CType(DGTrade.Item(iCount, 14), String)
 
-                        ' When the print-name column is empty or "0", the item name gets a "*"
-                        ' prefix while ChkStarOpt is on, which is its default.
+                        ' Column 14 is the line's VAT. When it is empty or "0" (a tax-free line),
+                        ' the item name gets a "*" prefix while ChkStarOpt is on, its default.
                         If sPrintitemname = "" Or sPrintitemname = "0" Then
                             If GetOptionValue("ChkStarOpt", "True") = "True" Then
                                 sPrintitemname = "*" & DGTrade.Item(iCount, 1)

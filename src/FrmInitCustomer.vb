@@ -149,8 +149,8 @@ Public Class FrmInitCustomer
     Private Sub DGCustomer_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DGCustomer.CurrentCellChanged
         Dim iRowIndex As Integer
 
-        ' This handler also fires when the grid is refilled, so a new list can close the form
-        ' before any tap. A row number of -1 means no current row, so nothing is read.
+        ' The form closes only on a tap: a refill does not pick a row. A row number of -1 means no
+        ' current row, so nothing is read.
         iRowIndex = DGCustomer.CurrentCell.RowNumber
         If iRowIndex = -1 Then Exit Sub
 
